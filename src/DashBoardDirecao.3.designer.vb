@@ -1,0 +1,73 @@
+Imports Gizmox.WebGUI.Forms
+
+Partial Class DashBoardDirecao
+    Inherits Gizmox.WebGUI.Forms.UserControl
+
+    Friend WithEvents Label21 As Label
+    Friend WithEvents Panel28 As Panel
+    Friend WithEvents lblNRegistosComportamento As Label
+    Friend WithEvents Label36 As Label
+    Friend WithEvents Panel30 As Panel
+    Friend WithEvents lblNAcoesDisciplinares As Label
+    Friend WithEvents Label40 As Label
+    Friend WithEvents Panel31 As Panel
+    Friend WithEvents lblNFaltas As Label
+    Friend WithEvents Label42 As Label
+    Friend WithEvents Panel32 As Panel
+    Friend WithEvents lblNSumariosEmFalta As Label
+    Friend WithEvents Label44 As Label
+    Friend WithEvents PATituloAteHoje As Panel
+    Friend WithEvents Label45 As Label
+    Friend WithEvents Panel43 As Panel
+    Friend WithEvents Panel41 As Panel
+    Friend WithEvents Panel42 As Panel
+    Friend WithEvents Label54 As Label
+    Friend WithEvents aspAtividadesRealizadasPAA As Gizmox.WebGUI.Forms.Hosts.AspPageBox
+    Friend WithEvents aspCumprimentoAulasPrevistas As Gizmox.WebGUI.Forms.Hosts.AspPageBox
+    Friend WithEvents aspFaltasPorTempoDoDia As Gizmox.WebGUI.Forms.Hosts.AspPageBox
+    Friend WithEvents aspFaltasPorDiaDaSemana As Gizmox.WebGUI.Forms.Hosts.AspPageBox
+    Friend WithEvents aspFaltasPorGenero As Gizmox.WebGUI.Forms.Hosts.AspPageBox
+    Friend WithEvents flowCabecalho As FlowLayoutPanel
+    Friend WithEvents Label13 As Label
+    Friend WithEvents Label17 As Label
+    Friend WithEvents Label23 As Label
+    Friend WithEvents Label25 As Label
+    Friend WithEvents Label27 As Label
+    Friend WithEvents Label29 As Label
+    Friend WithEvents lblH As Panel
+    Friend WithEvents lblM As Panel
+    Friend WithEvents Label34 As Label
+    Friend WithEvents PATurmas As Panel
+    Friend WithEvents Label46 As Label
+    Friend WithEvents Label43 As Label
+    Friend WithEvents Label41 As Label
+    Friend WithEvents Label37 As Label
+    Friend WithEvents Label38 As Label
+    Friend WithEvents PACtrlTurmas As Panel
+    Friend WithEvents CheckTurmas As Panel
+    Friend WithEvents Panel21 As Panel
+    Friend WithEvents Label32 As Label
+    Friend WithEvents PACkbTurmas As Panel
+    Friend WithEvents btApply As Panel
+    Friend WithEvents btTurmas As Panel
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents pnlDetailsCaract As Panel
+    Friend WithEvents Panel23 As Panel
+    Friend WithEvents pnlDetalhe As Panel
+    Friend WithEvents Panel25 As Panel
+    Friend WithEvents pnlDetalheRepetentes As Panel
+    Friend WithEvents Panel26 As Panel
+    Friend WithEvents pnlDetalheEmApoio As Panel
+    Friend WithEvents Panel27 As Panel
+    Friend WithEvents pnlDetalheNEE As Panel
+    Friend WithEvents Panel33 As Panel
+    Friend WithEvents pnlDetalheASE As Panel
+    Friend WithEvents Panel29 As Panel
+    Friend WithEvents pnlDetalheDL54 As Panel
+    Friend WithEvents Panel34 As Panel
+    Friend WithEvents pnlDetalheDisciplinares As Panel
+    Friend WithEvents Panel36 As Panel
+    Friend WithEvents pnlDetalheComportamentos As Panel
+    Friend WithEvents pnlDetalheFaltas As Panel
+    Friend WithEvents Panel35 As Panel
+End Class

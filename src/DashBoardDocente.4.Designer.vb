@@ -1,0 +1,74 @@
+Imports Gizmox.WebGUI.Forms
+
+Partial Class DashBoardDocente
+    Inherits Gizmox.WebGUI.Forms.UserControl
+
+    Friend WithEvents indisciplina3p As Panel
+    Friend WithEvents lbl1P3 As Label
+    Friend WithEvents lbl2P3 As Label
+    Friend WithEvents lbl3P3 As Label
+    Friend WithEvents indisciplina21p As Panel
+    Friend WithEvents indisciplina22p As Panel
+    Friend WithEvents indisciplina23p As Panel
+    Friend WithEvents lbl1P6 As Label
+    Friend WithEvents lbl2P6 As Label
+    Friend WithEvents lbl3P6 As Label
+    Friend WithEvents absentismo1p As Panel
+    Friend WithEvents absentismo2p As Panel
+    Friend WithEvents absentismo3p As Panel
+    Friend WithEvents lbl1P2 As Label
+    Friend WithEvents lbl2P2 As Label
+    Friend WithEvents lbl3P2 As Label
+    Friend WithEvents outrasFaltas1p As Panel
+    Friend WithEvents outrasFaltas2p As Panel
+    Friend WithEvents outrasFaltas3p As Panel
+    Friend WithEvents lbl1P5 As Label
+    Friend WithEvents lbl2P5 As Label
+    Friend WithEvents lbl3P5 As Label
+    Friend WithEvents qualSucesso1p As Panel
+    Friend WithEvents qualSucesso2p As Panel
+    Friend WithEvents qualSucesso3p As Panel
+    Friend WithEvents lbl1P4 As Label
+    Friend WithEvents lbl2P4 As Label
+    Friend WithEvents lbl3P4 As Label
+    Friend WithEvents lbl3P1 As Label
+    Friend WithEvents lbl2P1 As Label
+    Friend WithEvents lbl1P1 As Label
+    Friend WithEvents sucesso3p As Panel
+    Friend WithEvents sucesso2p As Panel
+    Friend WithEvents sucesso1p As Panel
+    Friend WithEvents Label38 As Label
+    Friend WithEvents Label37 As Label
+    Friend WithEvents Label35 As Label
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents Panel43 As Panel
+    Friend WithEvents Panel41 As Panel
+    Friend WithEvents PATurmas As Panel
+    Friend WithEvents CheckTurmas As Panel
+    Friend WithEvents PACkbTurmas As Panel
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents btApply As Panel
+    Friend WithEvents Label39 As Label
+    Friend WithEvents PACtrlTurmas As Panel
+    Friend WithEvents flowCabecalho As FlowLayoutPanel
+    Friend WithEvents Label40 As Label
+    Friend WithEvents Label43 As Label
+    Friend WithEvents Label42 As Label
+    Friend WithEvents Label44 As Label
+    Friend WithEvents Label46 As Label
+    Friend WithEvents Label47 As Label
+    Friend WithEvents Label48 As Label
+    Friend WithEvents Label49 As Label
+    Friend WithEvents Label50 As Label
+    Friend WithEvents Label51 As Label
+    Friend WithEvents Label52 As Label
+    Friend WithEvents lblH As Panel
+    Friend WithEvents lblM As Panel
+    Friend WithEvents Label53 As Label
+    Friend WithEvents Panel42 As Panel
+    Friend WithEvents btTurmas As Panel
+    Friend WithEvents Label54 As Label
+    Friend WithEvents Panel17 As Panel
+    Friend WithEvents lblNEstrangeiros As Label
+    Friend WithEvents Label56 As Label
+End Class

@@ -1,0 +1,22 @@
+Partial Class DashBoardDocente
+    Inherits Gizmox.WebGUI.Forms.UserControl
+
+    Private escolhaTurma As New Dictionary(Of String, Boolean)
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the WebGUI Form Designer
+    Private components As System.ComponentModel.IContainer
+
+End Class

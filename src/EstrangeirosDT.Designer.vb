@@ -1,0 +1,74 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class EstrangeirosDT
+    Inherits Gizmox.WebGUI.Forms.UserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the WebGUI Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    ' NOTE: The following procedure is required by the WebGUI Form Designer
+    ' It can be modified using the WebGUI Form Designer.  
+    ' Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.pnlListaNacionalidades = New Gizmox.WebGUI.Forms.Panel()
+        Me.AspPageBox1 = New Gizmox.WebGUI.Forms.Hosts.AspPageBox()
+        Me.lblNumNacionalides = New Gizmox.WebGUI.Forms.Label()
+        Me.SuspendLayout()
+        '
+        'pnlListaNacionalidades
+        '
+        Me.pnlListaNacionalidades.AutoScroll = True
+        Me.pnlListaNacionalidades.Dock = Gizmox.WebGUI.Forms.DockStyle.Right
+        Me.pnlListaNacionalidades.DockPadding.Left = 5
+        Me.pnlListaNacionalidades.Location = New System.Drawing.Point(535, 0)
+        Me.pnlListaNacionalidades.Name = "pnlListaNacionalidades"
+        Me.pnlListaNacionalidades.Padding = New Gizmox.WebGUI.Forms.Padding(5, 0, 0, 0)
+        Me.pnlListaNacionalidades.Size = New System.Drawing.Size(200, 210)
+        Me.pnlListaNacionalidades.TabIndex = 1
+        '
+        'AspPageBox1
+        '
+        Me.AspPageBox1.Dock = Gizmox.WebGUI.Forms.DockStyle.Left
+        Me.AspPageBox1.Location = New System.Drawing.Point(0, 0)
+        Me.AspPageBox1.Name = "AspPageBox1"
+        Me.AspPageBox1.Path = Nothing
+        Me.AspPageBox1.Size = New System.Drawing.Size(535, 185)
+        Me.AspPageBox1.TabIndex = 2
+        '
+        'lblNumNacionalides
+        '
+        Me.lblNumNacionalides.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
+        Me.lblNumNacionalides.Font = New System.Drawing.Font("Trebuchet MS", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblNumNacionalides.ForeColor = System.Drawing.Color.White
+        Me.lblNumNacionalides.Location = New System.Drawing.Point(0, 185)
+        Me.lblNumNacionalides.Name = "lblNumNacionalides"
+        Me.lblNumNacionalides.Size = New System.Drawing.Size(535, 25)
+        Me.lblNumNacionalides.TabIndex = 0
+        Me.lblNumNacionalides.Text = "..."
+        Me.lblNumNacionalides.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'EstrangeirosDT
+        '
+        Me.Controls.Add(Me.AspPageBox1)
+        Me.Controls.Add(Me.lblNumNacionalides)
+        Me.Controls.Add(Me.pnlListaNacionalidades)
+        Me.DockPadding.Right = 11
+        Me.Padding = New Gizmox.WebGUI.Forms.Padding(0, 0, 11, 0)
+        Me.Size = New System.Drawing.Size(746, 210)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents pnlListaNacionalidades As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents AspPageBox1 As Gizmox.WebGUI.Forms.Hosts.AspPageBox
+    Friend WithEvents lblNumNacionalides As Gizmox.WebGUI.Forms.Label
+
+End Class

@@ -1,0 +1,115 @@
+Imports Gizmox.WebGUI.Forms
+Imports System.Timers
+Imports System.Threading
+Imports System.Math
+
+Public Class Form1
+    Dim dash As JShowDash
+    Dim lblwarning As Label
+
+#Region "Botões"
+    Private Sub btShowDash_Click(sender As Object, e As EventArgs) Handles btShowDash.Click
+        ' After FechaDash clears dash, the button does nothing.
+        If dash Is Nothing Then Return
+        dash.ShowDialog()
+    End Sub
+#End Region
+
+
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
+
+        ' The core SQL layer and the SubSonic providers each hold their own connection strings.
+        ' They are set before the dashboard is created and populated below.
+        InovarMais.Core.SQL.SetConnectionString(InovarMais.Core.Shared.BdItem.Identificacao, "Data Source=203.0.113.8\testing; Database=dInovarIdent; User Id=sa; Password=<password>;")
+        InovarMais.Core.SQL.SetConnectionString(InovarMais.Core.Shared.BdItem.EnsinoBasico, "Data Source=203.0.113.8\testing; Database=dInovarPreCicloUm; User Id=sa; Password=<password>;")
+        InovarMais.Core.SQL.SetConnectionString(InovarMais.Core.Shared.BdItem.Profissional, "Data Source=203.0.113.8\testing; Database=dInovarProfissional; User Id=sa; Password=<password>;")
+
+        SubSonic.DataService.Providers("SubSonicProviderEnsinoBasico").DefaultConnectionString = "Data Source=203.0.113.8\testing; Database=dInovarPreCicloUm; User Id=sa; Password=<password>;"
+        SubSonic.DataService.Providers("SubSonicProviderIdentificacao").DefaultConnectionString = "Data Source=203.0.113.8\testing; Database=dInovarIdent; User Id=sa; Password=<password>;"
+        SubSonic.DataService.Providers("SubSonicProviderProfissional").DefaultConnectionString = "Data Source=203.0.113.8\testing; Database=dInovarProfissional; User Id=sa; Password=<password>;"
+
+        If dash Is Nothing Then
+            dash = New JShowDash("xxxxx", 2023, True, True, New xXXXXXXXX, "9e21d5cf-5321-4f5c-a420-3b6bd8e83155")
+        End If
+        AddHandler dash.Miminized, AddressOf Min
+
+        dash.Populate(True, 1557)
+        ' The dashboard takes the form's height at load time.
+        dash.Height = Me.Height
+        dash.ShowDialog()
+    End Sub
+
+    Private Sub Warning()
+
+        Dim y As Double
+        Dim z As Integer
+
+        ' This centres the 500-wide label. On the 1122-wide form, 1122 / 2 - 250 = 311.
+        y = ((MyBase.Width / 2) - 250)
+        z = 300
+
+        lblwarning = New Label With {.AutoSize = False,
+                                    .Width = 500,
+                                    .Height = 50,
+                                    .Location = New Point(CInt(y), z)
+                                    }
+
+        lblwarning.Text = "O carregamento do seu Dashboard finalizou, pode consultar a informação assim que desejar!"
+        lblwarning.BackColor = Color.Black
+        lblwarning.ForeColor = Color.White
+        lblwarning.TextAlign = ContentAlignment.MiddleCenter
+
+        lblwarning.Cursor = Cursors.Hand
+        lblwarning.BorderStyle = BorderStyle.FixedSingle
+        lblwarning.BorderWidth = 3
+        lblwarning.BorderColor = Color.FromArgb(37, 56, 73)
+
+        Me.Controls.Add(lblwarning)
+        ' The notice hides on a click or when the timer elapses.
+        AddHandler lblwarning.Click, Sub() esconde()
+
+        ' The interval is 5000 ms, which is 5 seconds.
+        Dim tmr As New Timers.Timer(5000)
+        tmr.Start()
+        AddHandler tmr.Elapsed, Sub() esconde()
+
+    End Sub
+
+    Private Sub esconde()
+        MyBase.Controls.Remove(Me.lblwarning)
+        lblwarning.Visible = False
+        lblwarning.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Clearing dash makes btShowDash_Click return early from then on.
+    ''' </summary>
+    Private Sub FechaDash()
+        dash.Close()
+        dash.Dispose()
+        dash = Nothing
+    End Sub
+
+    Private Sub Min()
+
+        ' Warning is hooked only here, so the notice shows only if loading finishes after the
+        ' dashboard was minimized. Close, unlike FechaDash, keeps dash so it can be shown again.
+        AddHandler dash.FinishedPopulating, AddressOf Warning
+        dash.Close()
+    End Sub
+
+    ''' <summary>
+    ''' GetNaoMostrarAoEntrar always returns False and the setter stores nothing.
+    ''' </summary>
+    Public Class xXXXXXXXX
+        Implements IPreferences
+        Public Function GetNaoMostrarAoEntrar() As Boolean Implements IPreferences.GetNaoMostrarAoEntrar
+            Return False
+        End Function
+
+        Public Sub SetNaoMostrarAoEntrar(val As Boolean) Implements IPreferences.SetNaoMostrarAoEntrar
+
+        End Sub
+    End Class
+
+End Class

@@ -1,0 +1,64 @@
+Imports Gizmox.WebGUI.Forms.Hosts
+Imports System.Drawing
+Imports System.Collections.Generic
+''' <summary>
+''' Panel with one bar chart of budgeted revenue and expense. It is fed through the session and
+''' exported from it.
+''' </summary>
+Public Class OrcAnalogo
+
+    Dim dtSource As Estatistica
+
+    Private Const Cor As String = "colors:['#2359B8','#7991CF']"
+    Dim SID1 As String 'ID session do gráfico
+
+    Public Sub Populate(ByVal source As Estatistica)
+
+        SimpleBarChart(Me.graficoBarrasAnalogo, source.dataSourceOrcamentoAnalogo, "Orçamento da receita e despesa, análogo (€)", Cor)
+
+    End Sub
+
+    Private Sub SimpleBarChart(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+
+        Dim ID_Grafico As String = Guid.NewGuid.ToString() 'Gerando ID da session para o gráfico
+        ' A new key on every call; SID1 keeps only the latest, so export follows the chart drawn
+        ' last.
+        SID1 = ID_Grafico
+
+        SessionH.GrafSession(ID_Grafico) = New GraphCashe()
+        SessionH.GrafSession(ID_Grafico).DataSource = dtSource
+        SessionH.GrafSession(ID_Grafico).Titutlo = titulo
+        SessionH.GrafSession(ID_Grafico).Cor = cor
+        ' Chart size follows the container, 550 by 470 here.
+        SessionH.GrafSession(ID_Grafico).GWidth = container.Width
+        SessionH.GrafSession(ID_Grafico).GHeight = container.Height
+        ' The URL carries only the key, so the entry is complete before Path is set.
+        container.Path = "WebComponent/Graph/Orcamento/SingleBarGraphAnalogo.aspx?ID_Graf=" + ID_Grafico
+        container.Update()
+
+    End Sub
+
+    Public Function GetImagensPNG() As List(Of Byte())
+
+        Dim LstRetrurn As New List(Of Byte())
+        LstRetrurn.Add(GetImagemPng(SID1))
+
+        Return LstRetrurn
+
+    End Function
+
+    Private Function GetImagemPng(ID As String) As Byte()
+        'Irá buscar o grafico rendereizado (chart.Image) e convertido em base64 na Session
+        If SessionH.GrafSession(ID) Is Nothing Then Return Nothing
+
+        Dim ImgBase64 As String = SessionH.GrafSession(ID).ImagemBase64Url
+        ' Nothing before rendering, so the export list may hold Nothing.
+        If ImgBase64 Is Nothing Then Return Nothing
+        'Converter o base64 em Byte()
+        ImgBase64 = ImgBase64.Replace("data:image/png;base64,", "")
+        Dim BImage As Byte() = System.Convert.FromBase64String(ImgBase64)
+
+        Return BImage
+    End Function
+
+End Class

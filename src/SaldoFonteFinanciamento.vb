@@ -1,0 +1,64 @@
+''' <summary>
+''' Chart data lives in GrafSession under a new key; the control keeps only that key in SID1.
+''' </summary>
+Public Class SaldoFonteFinanciamento
+
+    Private dtSource As Estatistica
+    Private Const Cor As String = "colors:['#c89600','#efb300', '#ffca69', '#ffddad']"
+    Private SID1 As String
+
+    Public Sub Populate(ByVal source As Estatistica)
+
+        MultipleBarWithAverageLine(graficoBarrasFonteFinanciamento, source.dataSourceSaldoFonteFinanciamento, "Saldo disponível para pagamento (€)", Cor)
+    End Sub
+
+    Private Sub MultipleBarWithAverageLine(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cores As String)
+
+
+        Dim keyT As String = Guid.NewGuid().ToString()
+
+        Me.SID1 = keyT
+
+        GrafSession(keyT) = New GraphCashe()
+        GrafSession(keyT).DataSource = dtSource
+        GrafSession(keyT).Titutlo = titulo
+        GrafSession(keyT).Cor = cores
+        ' Size is copied once, so resizing the container later does not reach the chart.
+        GrafSession(keyT).GWidth = container.Width
+        GrafSession(keyT).GHeight = container.Height
+
+
+        ' ID_Graf must carry the same key the entry was stored under above.
+        container.Path = "WebComponent/Graph/Saldo/ComboGraphSaldoFonteFinanciamento.aspx?ID_Graf=" + keyT
+
+        container.Update()
+    End Sub
+
+    Public Function GetImagensPNG() As List(Of Byte())
+
+        Dim listIMG As New List(Of Byte())
+
+        listIMG.Add(GetImagemPng(Me.SID1))
+        Return listIMG
+    End Function
+
+
+    Private Function GetImagemPng(ByVal ID As String) As Byte()
+
+        If (GrafSession(ID) Is Nothing) Then
+            Return Nothing
+        End If
+
+        Dim temp As String = GrafSession(ID).ImagemBase64Url
+
+        If (temp Is Nothing) Then
+            Return Nothing
+        End If
+
+        ' Only the PNG data URL prefix is stripped; any other text makes Convert.FromBase64String
+        ' throw FormatException.
+        temp = temp.Replace("data:image/png;base64,", "")
+        Return Convert.FromBase64String(temp)
+
+    End Function
+End Class
