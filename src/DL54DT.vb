@@ -46,11 +46,11 @@ Public Class DL54DT
     Private Sub SimplePieChart(container As Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String)
         ' A new key per call keeps each chart's data separate in GrafSession.
         Dim GraphHash As String = Guid.NewGuid.ToString
-        GrafSession(GraphHash) = New GraphCache
-        GrafSession(GraphHash).DataSource = dtSource
-        GrafSession(GraphHash).Titutlo = titulo
-        GrafSession(GraphHash).GWidth = container.Width
-        GrafSession(GraphHash).GHeight = container.Height
+        SessionH.GrafSession(GraphHash) = New GraphCache
+        SessionH.GrafSession(GraphHash).DataSource = dtSource
+        SessionH.GrafSession(GraphHash).Titutlo = titulo
+        SessionH.GrafSession(GraphHash).GWidth = container.Width
+        SessionH.GrafSession(GraphHash).GHeight = container.Height
         ' The session entry must be complete before Path is set, since the page finds it by
         ' ID_Graf.
         container.Path = "WebComponent/Graph/DonutGraphDTBlack.aspx?ID_Graf=" & GraphHash

@@ -53,8 +53,8 @@ Partial Public Class DashBoardDirecao
             Dim ckb = TryCast(ctrl, CheckBox)
             If ckb Is Nothing Then Continue For
             ' Every listed class is first stored as False, so unchecked classes are saved as
-            ' hidden rather than just left out. The Tag must hold idNivelMedidaAno as text to
-            ' match the query below.
+            ' hidden rather than just left out. The Tag holds nomeTurmaEscola (BuildClassList), the key
+            ' the query below matches.
             escolhaTurma(ckb.Tag()) = False
             If ckb.Checked = True Then
                 escolhaTurma(ckb.Tag()) = True
@@ -74,7 +74,7 @@ Partial Public Class DashBoardDirecao
 
         ' The descending sort and DockStyle.Bottom together set the on-screen order. Changing
         ' either one reverses the list. Each class control is followed by a 1-pixel white spacer.
-        For Each turma In (From l In dtSource.lTurmas Where tmp.Contains(CStr(l.idNivelMedidaAno)) Order By l.idAno Descending, l.nomeTurmaEscola Descending)
+        For Each turma In (From l In dtSource.lTurmas Where tmp.Contains(CStr(l.nomeTurmaEscola)) Order By l.idAno Descending, l.nomeTurmaEscola Descending)
             Dim ctrl As New ctrlTurmas()
             ctrl.Dock = DockStyle.Bottom
             ctrl.Populate(turma)

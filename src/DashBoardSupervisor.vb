@@ -2,7 +2,7 @@ Imports GalmelioDal.Dashboard_Supervisor_Dao
 Imports GalmelioDal.Dashboard_Supervisor_helper
 Imports RestSharp
 Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Extensions
+Imports InovarMais.Core.Extensions
 Public Class DashBoardSupervisor
 
     Public Sub New()

@@ -25,7 +25,7 @@ Partial Public Class DataGeneratorDT
             ' start to the next term's start, and BETWEEN includes both ends. UNION drops
             ' identical rows, but each branch carries its own Periodo literal and groups by
             ' FK_TipoFalta, so no row is lost and at most six rows come back.
-            Dim sql = "select count(distinct PK_LinhaMatriculaFalta) NumFaltas, FK_TipoFalta, 1 Periodo from M_Matricula " &
+            Dim query = "select count(distinct PK_LinhaMatriculaFalta) NumFaltas, FK_TipoFalta, 1 Periodo from M_Matricula " &
                 "join M_LinhaMatricula on PK_Matricula = FK_Matricula" &
                 " join M_LinhaMatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " &
                 " join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta" &
@@ -67,7 +67,7 @@ Partial Public Class DataGeneratorDT
                 " and M_Turma.FK_EscolaAgrupamento = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
                 " group by FK_TipoFalta "
             ' Each date is cut to midnight with .Date before binding.
-            dt = SQL.Q(BdItem.Default, sql, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo),
+            dt = SQL.Q(BdItem.Default, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo),
                        SQL.Parameter(Of Date)("inicio1p", inicio1p.Date), SQL.Parameter(Of Date)("inicio2p", inicio2p.Date),
                        SQL.Parameter(Of Date)("inicio3p", inicio3p.Date), SQL.Parameter(Of Date)("fim3p", fim3p.Date),
                        SQL.Parameter(Of Integer)("idEscola", t.idEscola), SQL.Parameter(Of Integer)("idAno", t.idAno),
@@ -76,7 +76,7 @@ Partial Public Class DataGeneratorDT
             ' This schema keeps absences in M_MatriculaFalta and matches the class on
             ' FK_Escola instead of FK_EscolaAgrupamento, with no M_TempoTipoFalta or
             ' C_DistribuicaoCurricular join.
-            Dim sql = "select count(distinct PK_MatriculaFalta) NumFaltas, FK_TipoFalta, 1 Periodo from M_Turma " &
+            Dim query = "select count(distinct PK_MatriculaFalta) NumFaltas, FK_TipoFalta, 1 Periodo from M_Turma " &
                 " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
                 " join M_LinhaMatricula on PK_Matricula = FK_Matricula " &
                 " join M_MatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " &
@@ -111,7 +111,7 @@ Partial Public Class DataGeneratorDT
                 " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta between @inicio3p and @fim3p " &
                 " and M_Turma.FK_Escola = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
                 " group by FK_TipoFalta "
-            dt = SQL.Q(BdItem.Legacy, sql, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo),
+            dt = SQL.Q(BdItem.Legacy, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo),
                        SQL.Parameter(Of Date)("inicio1p", inicio1p.Date), SQL.Parameter(Of Date)("inicio2p", inicio2p.Date),
                        SQL.Parameter(Of Date)("inicio3p", inicio3p.Date), SQL.Parameter(Of Date)("fim3p", fim3p.Date),
                        SQL.Parameter(Of Integer)("idEscola", t.idEscola), SQL.Parameter(Of Integer)("idAno", t.idAno),
@@ -178,7 +178,7 @@ Partial Public Class DataGeneratorDT
                 ' The period Id is written into the select list as Momento so each row stays
                 ' tied to its period after the results are merged. The loop below maps it back
                 ' to the period.
-                Dim sql = "select count(distinct PK_LinhaMatriculaFalta) NumFaltas, FK_TipoFalta, " & periodo.Id & " Momento from M_Matricula " &
+                Dim query = "select count(distinct PK_LinhaMatriculaFalta) NumFaltas, FK_TipoFalta, " & periodo.Id & " Momento from M_Matricula " &
                 "join M_LinhaMatricula on PK_Matricula = FK_Matricula" &
                 " join M_LinhaMatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " &
                 " join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta" &
@@ -199,8 +199,8 @@ Partial Public Class DataGeneratorDT
                 ' The first result becomes dt and later ones are merged into it. The table has
                 ' no primary key, so Merge appends the rows.
                 If dt Is Nothing Then
-                    dt = SQL.Q(BdItem.Default, sql, SQL.Parameter(Of Date)("Inicio", periodo.Inicio.Date), params.ToArray)
-                Else : dt.Merge(SQL.Q(BdItem.Default, sql, SQL.Parameter(Of Date)("Inicio", periodo.Inicio.Date), params.ToArray))
+                    dt = SQL.Q(BdItem.Default, query, SQL.Parameter(Of Date)("Inicio", periodo.Inicio.Date), params.ToArray)
+                Else : dt.Merge(SQL.Q(BdItem.Default, query, SQL.Parameter(Of Date)("Inicio", periodo.Inicio.Date), params.ToArray))
                 End If
             Next
         Else
@@ -209,7 +209,7 @@ Partial Public Class DataGeneratorDT
                 Dim fim = periodo.Fim
                 If temProxPeriodo Then fim = momentos.FirstOrDefault(Function(x) x.Inicio > periodo.Inicio).Inicio
 
-                Dim sql = "select count(distinct PK_MatriculaFalta) NumFaltas, FK_TipoFalta, " & periodo.Id & " Momento from M_Turma " &
+                Dim query = "select count(distinct PK_MatriculaFalta) NumFaltas, FK_TipoFalta, " & periodo.Id & " Momento from M_Turma " &
                 " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
                 " join M_LinhaMatricula on PK_Matricula = FK_Matricula " &
                 " join M_MatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " &
@@ -224,8 +224,8 @@ Partial Public Class DataGeneratorDT
                 Dim params = New List(Of SqlParameter)(baseParams)
                 params.Add(SQL.Parameter(Of Date)("Fim", fim.Date))
                 If dt Is Nothing Then
-                    dt = SQL.Q(BdItem.Legacy, sql, SQL.Parameter(Of Date)("Inicio", periodo.Inicio.Date), params.ToArray)
-                Else : dt.Merge(SQL.Q(BdItem.Legacy, sql, SQL.Parameter(Of Date)("Inicio", periodo.Inicio.Date), params.ToArray))
+                    dt = SQL.Q(BdItem.Legacy, query, SQL.Parameter(Of Date)("Inicio", periodo.Inicio.Date), params.ToArray)
+                Else : dt.Merge(SQL.Q(BdItem.Legacy, query, SQL.Parameter(Of Date)("Inicio", periodo.Inicio.Date), params.ToArray))
                 End If
             Next
         End If
@@ -265,7 +265,7 @@ Partial Public Class DataGeneratorDT
     Private Sub GetAbsentismoOutras(dto As DashBoardDT, t As Turma, inicio1p As Date, inicio2p As Date, inicio3p As Date, fim3p As Date)
         Dim dt As DataTable
         If t.eProfissional Then
-            Dim sql = "select count(distinct PK_LinhaMatriculaFalta) NumFaltas, FK_TipoFalta, 1 Periodo from M_Matricula " &
+            Dim query = "select count(distinct PK_LinhaMatriculaFalta) NumFaltas, FK_TipoFalta, 1 Periodo from M_Matricula " &
             "join M_LinhaMatricula on PK_Matricula = FK_Matricula" &
             " join M_LinhaMatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " &
             " join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta" &
@@ -306,13 +306,13 @@ Partial Public Class DataGeneratorDT
             " where AnoLectivo =  @anoLetivo and FK_TipoFalta not in (1, 4, 3) and DataFalta between @inicio3p and @fim3p " &
             " and M_Turma.FK_EscolaAgrupamento = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
             " group by FK_TipoFalta "
-            dt = SQL.Q(BdItem.Default, sql, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo),
+            dt = SQL.Q(BdItem.Default, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo),
                        SQL.Parameter(Of Date)("inicio1p", inicio1p.Date), SQL.Parameter(Of Date)("inicio2p", inicio2p.Date),
                        SQL.Parameter(Of Date)("inicio3p", inicio3p.Date), SQL.Parameter(Of Date)("fim3p", fim3p.Date),
                        SQL.Parameter(Of Integer)("idEscola", t.idEscola), SQL.Parameter(Of Integer)("idAno", t.idAno),
                        SQL.Parameter(Of String)("designacao", t.designacao))
         Else
-            Dim sql = "select count(distinct PK_MatriculaFalta) NumFaltas, FK_TipoFalta, 1 Periodo from M_Turma " &
+            Dim query = "select count(distinct PK_MatriculaFalta) NumFaltas, FK_TipoFalta, 1 Periodo from M_Turma " &
                 " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
                 " join M_LinhaMatricula on PK_Matricula = FK_Matricula " &
                 " join M_MatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " &
@@ -347,7 +347,7 @@ Partial Public Class DataGeneratorDT
                 " where AnoLectivo =  @anoLetivo and FK_TipoFalta not in (1, 4, 3) and DataFalta between @inicio3p and @fim3p " &
                 " and M_Turma.FK_Escola = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
                 " group by FK_TipoFalta"
-            dt = SQL.Q(BdItem.Legacy, sql, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo),
+            dt = SQL.Q(BdItem.Legacy, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo),
                        SQL.Parameter(Of Date)("inicio1p", inicio1p.Date), SQL.Parameter(Of Date)("inicio2p", inicio2p.Date),
                        SQL.Parameter(Of Date)("inicio3p", inicio3p.Date), SQL.Parameter(Of Date)("fim3p", fim3p.Date),
                        SQL.Parameter(Of Integer)("idEscola", t.idEscola), SQL.Parameter(Of Integer)("idAno", t.idAno),

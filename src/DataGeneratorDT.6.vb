@@ -24,7 +24,7 @@ Partial Public Class DataGeneratorDT
             Sql.Parameter("idAno", t.idAno),
             Sql.Parameter("designacao", t.designacao)
         }
-        ' Vocational classes are read from the Inovar database and matched by
+        ' Vocational classes are read from the vocational database and matched by
         ' FK_EscolaAgrupamento. Regular classes come from SGE and are matched by FK_Escola.
         If t.eProfissional Then
             For Each item As OrganizacaoPeriodo In momentos
@@ -68,11 +68,11 @@ Partial Public Class DataGeneratorDT
                 ' The first period's result becomes the table, and later ones are merged in as
                 ' extra rows.
                 If dt Is Nothing Then
-                    dt = Sql.Q(BdItem.Inovar, strSql,
+                    dt = Sql.Q(BdItem.Profissional, strSql,
                                Sql.Parameter("Inicio", item.Inicio.Date),
                                lstSql.ToArray)
                 Else
-                    dt.Merge(Sql.Q(BdItem.Inovar, strSql,
+                    dt.Merge(Sql.Q(BdItem.Profissional, strSql,
                                Sql.Parameter("Inicio", item.Inicio.Date),
                                lstSql.ToArray))
                 End If
@@ -173,11 +173,11 @@ Partial Public Class DataGeneratorDT
         If t.eProfissional Then
             ' Each part of the UNION is an ungrouped COUNT, so it always yields one row, with 0
             ' when nothing matches. The distinct Periodo constants keep UNION from collapsing
-            ' equal counts. The records table lives in the InovarAlunos database and is reached by
+            ' equal counts. The records table lives in the shared database and is reached by
             ' name from the query's database. Vocational records are tied to the class directly
             ' and filtered to aplicacaoorigem 1.
             Dim sqlAluno As String = "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, 1 Periodo from M_Turma " &
-                                     "join " & Sql.GetBdName(BdItem.InovarAlunos) & ".dbo.M_MatriculaComportamentoAluno r on Pk_turma = fk_turma " &
+                                     "join " & Sql.GetBdName(BdItem.Identificacao) & ".dbo.M_MatriculaComportamentoAluno r on Pk_turma = fk_turma " &
                                      "where AnoLectivo = @anoLetivo " &
                                      " and M_Turma.FK_EscolaAgrupamento = @idEscola" &
                                      " and FK_Ano = @idAno" &
@@ -186,7 +186,7 @@ Partial Public Class DataGeneratorDT
                                      " and r.Data between @inicio1p and @inicio2p" &
                                      " union " &
                                      "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, 2 Periodo from M_Turma " &
-                                     "join " & Sql.GetBdName(BdItem.InovarAlunos) & ".dbo.M_MatriculaComportamentoAluno r on Pk_turma = fk_turma " &
+                                     "join " & Sql.GetBdName(BdItem.Identificacao) & ".dbo.M_MatriculaComportamentoAluno r on Pk_turma = fk_turma " &
                                      "where AnoLectivo = @anoLetivo " &
                                      " and M_Turma.FK_EscolaAgrupamento = @idEscola" &
                                      " and FK_Ano = @idAno" &
@@ -195,7 +195,7 @@ Partial Public Class DataGeneratorDT
                                      " and r.Data between @inicio2p and @inicio3p" &
                                      " union " &
                                      "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, 3 Periodo from M_Turma " &
-                                     "join " & Sql.GetBdName(BdItem.InovarAlunos) & ".dbo.M_MatriculaComportamentoAluno r on Pk_turma = fk_turma " &
+                                     "join " & Sql.GetBdName(BdItem.Identificacao) & ".dbo.M_MatriculaComportamentoAluno r on Pk_turma = fk_turma " &
                                      "where AnoLectivo = @anoLetivo " &
                                      " and M_Turma.FK_EscolaAgrupamento = @idEscola" &
                                      " and FK_Ano = @idAno" &
@@ -203,7 +203,7 @@ Partial Public Class DataGeneratorDT
                                      " and r.aplicacaoorigem = 1" &
                                      " and r.Data between @inicio3p and @fim3p "
 
-            dt = Sql.Q(BdItem.Inovar, sqlAluno,
+            dt = Sql.Q(BdItem.Profissional, sqlAluno,
                                     Sql.Parameter("anoLetivo", anoLetivo),
                                     {
                                         Sql.Parameter("inicio1p", inicio1p.Date),
@@ -220,7 +220,7 @@ Partial Public Class DataGeneratorDT
             ' today are counted.
             Dim sqlAluno As String = "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, 1 Periodo from M_Turma " &
                                      "join M_Matricula on PK_Turma = FK_Turma " &
-                                     "join " & Sql.GetBdName(BdItem.InovarAlunos) & ".dbo.M_MatriculaComportamentoAluno r on PK_Matricula = fk_matricula " &
+                                     "join " & Sql.GetBdName(BdItem.Identificacao) & ".dbo.M_MatriculaComportamentoAluno r on PK_Matricula = fk_matricula " &
                            "where AnoLectivo = @anoLetivo " &
                            "and Fk_SituacaoDaMatricula in (1, 8) " &
                            " and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Now)" &
@@ -232,7 +232,7 @@ Partial Public Class DataGeneratorDT
                            " union " &
                                      "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, 2 Periodo from M_Turma " &
                                      "join M_Matricula on PK_Turma = FK_Turma " &
-                                     "join " & Sql.GetBdName(BdItem.InovarAlunos) & ".dbo.M_MatriculaComportamentoAluno r on PK_Matricula = fk_matricula " &
+                                     "join " & Sql.GetBdName(BdItem.Identificacao) & ".dbo.M_MatriculaComportamentoAluno r on PK_Matricula = fk_matricula " &
                            "where AnoLectivo = @anoLetivo " &
                            "and Fk_SituacaoDaMatricula in (1, 8) " &
                            " and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Now)" &
@@ -244,7 +244,7 @@ Partial Public Class DataGeneratorDT
                            " union " &
                                      "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, 3 Periodo from M_Turma " &
                                      "join M_Matricula on PK_Turma = FK_Turma " &
-                                     "join " & Sql.GetBdName(BdItem.InovarAlunos) & ".dbo.M_MatriculaComportamentoAluno r on PK_Matricula = fk_matricula " &
+                                     "join " & Sql.GetBdName(BdItem.Identificacao) & ".dbo.M_MatriculaComportamentoAluno r on PK_Matricula = fk_matricula " &
                            "where AnoLectivo = @anoLetivo " &
                            "and Fk_SituacaoDaMatricula in (1, 8) " &
                            " and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Now)" &
@@ -320,7 +320,7 @@ Partial Public Class DataGeneratorDT
                 ' Ungrouped COUNT, so every momento returns exactly one row. Unlike the
                 ' other-absences chart, each period gets a series even when its count is 0.
                 Dim sqlAluno As String = "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, " & item.Id & " Momento from M_Turma " &
-                                         "join " & Sql.GetBdName(BdItem.InovarAlunos) & ".dbo.M_MatriculaComportamentoAluno r on Pk_turma = fk_turma " &
+                                         "join " & Sql.GetBdName(BdItem.Identificacao) & ".dbo.M_MatriculaComportamentoAluno r on Pk_turma = fk_turma " &
                                          "where AnoLectivo = @anoLetivo " &
                                          " and M_Turma.FK_EscolaAgrupamento = @idEscola" &
                                          " and FK_Ano = @idAno" &
@@ -332,11 +332,11 @@ Partial Public Class DataGeneratorDT
                 lstSql.Add(Sql.Parameter("Fim", fim.Date))
 
                 If dt Is Nothing Then
-                    dt = Sql.Q(BdItem.Inovar, sqlAluno,
+                    dt = Sql.Q(BdItem.Profissional, sqlAluno,
                             Sql.Parameter("Inicio", item.Inicio.Date),
                            lstSql.ToArray)
                 Else
-                    dt.Merge(Sql.Q(BdItem.Inovar, sqlAluno,
+                    dt.Merge(Sql.Q(BdItem.Profissional, sqlAluno,
                                Sql.Parameter("Inicio", item.Inicio.Date),
                               lstSql.ToArray))
                 End If
@@ -352,7 +352,7 @@ Partial Public Class DataGeneratorDT
 
                 Dim sqlAluno As String = "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, " & item.Id & " Momento from M_Turma " &
                                          "join M_Matricula on PK_Turma = FK_Turma " &
-                                         "join " & Sql.GetBdName(BdItem.InovarAlunos) & ".dbo.M_MatriculaComportamentoAluno r on PK_Matricula = fk_matricula " &
+                                         "join " & Sql.GetBdName(BdItem.Identificacao) & ".dbo.M_MatriculaComportamentoAluno r on PK_Matricula = fk_matricula " &
                                "where AnoLectivo = @anoLetivo " &
                                "and Fk_SituacaoDaMatricula in (1, 8) " &
                                " and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Now)" &

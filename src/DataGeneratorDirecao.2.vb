@@ -185,7 +185,7 @@ Partial Public Class DataGeneratorDirecao
 
         ' All absences of the year are loaded at once with their date. They are split into
         ' moments in memory rather than with one query per moment.
-        Dim lFaltas = SQL.Q(SQL.Cursos.Inovar, query, SQL.Parameter(Of Integer)("anoLetivo", Me.anoLetivo)) _
+        Dim lFaltas = SQL.Q(SQL.Cursos.InovarProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", Me.anoLetivo)) _
                                                                 .ToTypedList(Of Faltas)()
 
         Dim currentPeriodo = 0

@@ -8,22 +8,22 @@ Partial Public Class DataGeneratorDirecao
 
     Private Sub GetFaltasPorDiaDaSemana()
 
-        Dim sql As String
+        Dim query As String
         ' DATEPART(DW) depends on the session's DATEFIRST setting. The mapping below assumes
         ' Sunday = 1 and Monday = 2, which is the SQL Server default for us_english. Sunday rows
         ' (1) match no branch and are dropped.
-        sql = "select DATEPART(DW, M_MatriculaFalta.DataFalta) Dia, count(PK_MatriculaFalta) FaltasPorDia from M_MatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and Fk_SituacaoDaMatricula in (1, 8, 6)  and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data)" &
+        query = "select DATEPART(DW, M_MatriculaFalta.DataFalta) Dia, count(PK_MatriculaFalta) FaltasPorDia from M_MatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and Fk_SituacaoDaMatricula in (1, 8, 6)  and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data)" &
                 "group by DATEPART(DW, M_MatriculaFalta.DataFalta)"
         Dim dtFaltas As DataTable
-        dtFaltas = SQL.Q(BdItem.BdEducar, sql, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
+        dtFaltas = SQL.Q(BdItem.BdEducar, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
 
         If temProfissional Then
 
-            sql = "select DATEPART(DW, M_LinhaMatriculaFalta.DataFalta) Dia, count(PK_LinhaMatriculaFalta) FaltasPorDia from M_LinhaMatriculaFalta join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular join M_Turma on FK_Turma = PK_Turma " &
+            query = "select DATEPART(DW, M_LinhaMatriculaFalta.DataFalta) Dia, count(PK_LinhaMatriculaFalta) FaltasPorDia from M_LinhaMatriculaFalta join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular join M_Turma on FK_Turma = PK_Turma " &
                   " where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1, 8) and (DataSituacao is null or DataSituacao > @Data) " &
                   " group by DATEPART(DW, M_LinhaMatriculaFalta.DataFalta)"
 
-            dtFaltas.Merge(SQL.Q(BdItem.BdProfissional, sql, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date)))
+            dtFaltas.Merge(SQL.Q(BdItem.BdProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date)))
         End If
 
         Dim faltasPorDiaTeorico = 0
@@ -96,23 +96,23 @@ Partial Public Class DataGeneratorDirecao
 
     Private Sub GetFaltasPorSexo()
 
-        Dim sql As String
+        Dim query As String
         ' Only enrolments still active today are counted: those with no situation date, or one
         ' after Now.Date.
-        sql = "select SEXO, count(distinct PK_MatriculaFalta) FaltasPorSexo from M_MatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.I_IdentAluno on FK_Aluno = PK_IdentAluno join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and Fk_SituacaoDaMatricula in (1, 8, 6)  and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data)" &
+        query = "select SEXO, count(distinct PK_MatriculaFalta) FaltasPorSexo from M_MatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.I_IdentAluno on FK_Aluno = PK_IdentAluno join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and Fk_SituacaoDaMatricula in (1, 8, 6)  and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data)" &
         "group by SEXO "
 
         Dim dtFaltas As DataTable
-        dtFaltas = SQL.Q(BdItem.BdEducar, sql, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
+        dtFaltas = SQL.Q(BdItem.BdEducar, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
 
         If temProfissional Then
 
             ' The join to M_TempoTipoFalta can return several rows for one absence. The distinct
             ' makes each absence count once.
-            sql = "select SEXO, count(distinct PK_LinhaMatriculaFalta) FaltasPorSexo from M_LinhaMatriculaFalta join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.I_IdentAluno on FK_Aluno = PK_IdentAluno join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1) and (DataSituacao is null or DataSituacao > @Data) " &
+            query = "select SEXO, count(distinct PK_LinhaMatriculaFalta) FaltasPorSexo from M_LinhaMatriculaFalta join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.I_IdentAluno on FK_Aluno = PK_IdentAluno join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1) and (DataSituacao is null or DataSituacao > @Data) " &
                     "group by SEXO"
 
-            dtFaltas.Merge(SQL.Q(BdItem.BdProfissional, sql, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date)))
+            dtFaltas.Merge(SQL.Q(BdItem.BdProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date)))
 
         End If
 
@@ -154,14 +154,14 @@ Partial Public Class DataGeneratorDirecao
     Private Sub GetAcoesDisciplinares()
 
 
-        Dim sql As String
+        Dim query As String
         ' Each query keeps only its own AplicacaoOrigem value (2 here, 1 below). A record has only
         ' one such value, so it is counted by at most one of the two queries.
-        sql = "select count(PK_RegistoDisciplinar) AccaoDisciplinares, FK_Ano, FK_Escola, Designacao from M_Turma join M_Matricula on PK_Turma = FK_Turma join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.M_RegistoDisciplinar on PK_Matricula = FK_Matricula where AnoLectivo = @anoLetivo and Fk_SituacaoDaMatricula in (1, 8, 6)  and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data)" & _
+        query = "select count(PK_RegistoDisciplinar) AccaoDisciplinares, FK_Ano, FK_Escola, Designacao from M_Turma join M_Matricula on PK_Turma = FK_Turma join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.M_RegistoDisciplinar on PK_Matricula = FK_Matricula where AnoLectivo = @anoLetivo and Fk_SituacaoDaMatricula in (1, 8, 6)  and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data)" & _
               " and AplicacaoOrigem = 2 group by FK_Ano, FK_Escola, Designacao order by FK_Ano "
 
         Dim dtRegistos As DataTable
-        dtRegistos = SQL.Q(BdItem.BdEducar, sql, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
+        dtRegistos = SQL.Q(BdItem.BdEducar, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
 
         ' data.lTurmas is not cleared here. Counts are added onto whatever entries the list
         ' already holds, so running this method twice doubles them.
@@ -191,10 +191,10 @@ Partial Public Class DataGeneratorDirecao
         ' This part only runs when temProfissional is set. The vocational schema reaches the class
         ' through M_OfertaCurricular and M_OfertaTurno, and uses FK_EscolaAgrupamento for the
         ' school.
-        sql = "select count(distinct PK_RegistoDisciplinar) AccaoDisciplinares, FK_Ano, FK_EscolaAgrupamento, Designacao from M_Turma join M_OfertaCurricular on PK_Turma = FK_Turma join M_OfertaTurno on PK_OfertaCurricular = FK_OfertaCurricular join M_LinhaMatricula lm on PK_OfertaTurno = FK_OfertaTurno join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.M_RegistoDisciplinar r on lm.FK_Matricula = r.FK_Matricula where AnoLectivo = @anoLetivo and FK_SituacaoMatricula in (1, 8) and (DataSituacao is null or DataSituacao > @Data)" & _
+        query = "select count(distinct PK_RegistoDisciplinar) AccaoDisciplinares, FK_Ano, FK_EscolaAgrupamento, Designacao from M_Turma join M_OfertaCurricular on PK_Turma = FK_Turma join M_OfertaTurno on PK_OfertaCurricular = FK_OfertaCurricular join M_LinhaMatricula lm on PK_OfertaTurno = FK_OfertaTurno join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.M_RegistoDisciplinar r on lm.FK_Matricula = r.FK_Matricula where AnoLectivo = @anoLetivo and FK_SituacaoMatricula in (1, 8) and (DataSituacao is null or DataSituacao > @Data)" & _
               " and AplicacaoOrigem = 1 group by FK_Ano, FK_EscolaAgrupamento, Designacao order by FK_Ano"
 
-        dtRegistos = SQL.Q(BdItem.BdProfissional, sql, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
+        dtRegistos = SQL.Q(BdItem.BdProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
 
         For Each row As DataRow In dtRegistos.Rows
 

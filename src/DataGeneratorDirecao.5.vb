@@ -65,7 +65,7 @@ Partial Public Class DataGeneratorDirecao
             End If
 
             'Ciclo
-            Dim ciclo = lNiveis.FirstOrDefault(Function(x) x.IdNivelEnsino = turma.idNivelEnsino)
+            Dim ciclo = lNiveis.FirstOrDefault(Function(x) x.IdNivelEnsino = ano.Fk_NivelEnsino)
             Dim cicloStr = ciclo.Abreviatura
             ' Only SEC and PRE are renamed. Any other abbreviation is used as the key unchanged.
             If cicloStr = "SEC" Then
@@ -154,7 +154,7 @@ Partial Public Class DataGeneratorDirecao
             End If
 
             'Ciclo
-            Dim ciclo = lNiveis.FirstOrDefault(Function(x) x.IdNivelEnsino = turma.idNivelEnsino)
+            Dim ciclo = lNiveis.FirstOrDefault(Function(x) x.IdNivelEnsino = ano.Fk_NivelEnsino)
             Dim cicloStr = ciclo.Abreviatura
             If cicloStr = "SEC" Then
                 cicloStr = "Secundário"

@@ -39,11 +39,11 @@ Partial Public Class DataGeneratorDirecao
         'PLNMProfissional
         If temProfissional Then
             ' When no subject has this internal code the id falls back to 0.
-            Dim idDisciplina = DataTables.FirstCell(Of Int32)(SQL.Q(BdItem.ident, "select pk_disciplina from c_disciplina where codigointernodiscipextra = 3", SQL.EmptyParam), 0)
+            Dim idDisciplina = DataTables.FirstCell(Of Int32)(SQL.Q(BdItem.Profissional, "select pk_disciplina from c_disciplina where codigointernodiscipextra = 3", SQL.EmptyParam), 0)
             ' Unlike the regular query, this one has no exit-date filter, counts lines rather than
             ' distinct enrolments, and keeps only offers with a positive workload.
             Dim qPlnPro As String = "select count(fk_matricula) MatriculasPLNM, M_Turma.FK_EscolaAgrupamento, FK_Ano, Designacao from C_MatrizCurricular join C_DistribuicaoCurricular on PK_MatrizCurricular = FK_MatrizCurricular join M_OfertaCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular join M_OfertaTurno on FK_OfertaCurricular = PK_OfertaCurricular join M_LinhaMatricula on PK_OfertaTurno = FK_OfertaTurno join M_Turma on FK_Turma = PK_Turma where FK_Disciplina = @idDisciplina And AnoLectivo = @anoLetivo and FK_SituacaoMatricula = 1  AND M_OfertaCurricular.cargahoraria> 0 group by M_Turma.FK_EscolaAgrupamento, FK_Ano, Designacao"
-            Dim dplnPRo As DataTable = SQL.Q(BdItem.ident, qPlnPro, SQL.Parameter(Of Int32)("idDisciplina", idDisciplina), SQL.Parameter(Of Int32)("anoLetivo", anoLetivo))
+            Dim dplnPRo As DataTable = SQL.Q(BdItem.Profissional, qPlnPro, SQL.Parameter(Of Int32)("idDisciplina", idDisciplina), SQL.Parameter(Of Int32)("anoLetivo", anoLetivo))
             For Each row As DataRow In dplnPRo.Rows
                 ' The "Pro - " prefix keeps professional class names apart from regular ones with
                 ' the same year and designation.
@@ -124,7 +124,7 @@ Partial Public Class DataGeneratorDirecao
             qApoio = "select distinct c.Sigla, m.fk_aluno, t.fk_ano from M_Turma t join M_Matricula m on t.PK_Turma = m.FK_Aluno join M_LinhaMatricula on m.PK_Matricula = FK_Matricula join A_FichaAlunoApoio fa on t.AnoLectivo = fa.AnoLectivo and m.FK_Aluno = fa.FK_Aluno join C_Disciplina c on fa.fk_disciplina = pk_disciplina" &
                               " where t.AnoLectivo = @anoLetivo and FK_SituacaoMatricula = 1  and (DataSituacao is null or DataSituacao > @Data)"
 
-            dApoio = SQL.Q(BdItem.ident, qApoio, SQL.Parameter(Of Int32)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", dataSituacao))
+            dApoio = SQL.Q(BdItem.Profissional, qApoio, SQL.Parameter(Of Int32)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", dataSituacao))
 
             ' Pupils from the professional query are added on top of the regular total, so a pupil
             ' present in both sets is counted twice.

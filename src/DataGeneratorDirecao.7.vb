@@ -54,7 +54,7 @@ Partial Public Class DataGeneratorDirecao
 
         ' There is one row per teacher assigned to a lesson's shift, so a lesson with two teachers
         ' is checked, and can be counted, twice. Lessons without a class are left out.
-        Dim horariosMark = SQL.Q(BdProfissional,
+        Dim horariosMark = SQL.Q([Shared].BdItem.BdProfissional,
             DB.Select(
                 HorarioData.Pk_HorarioDatasColumn.QualifiedName,
                 HorarioData.DataColumn.QualifiedName,
@@ -80,7 +80,7 @@ Partial Public Class DataGeneratorDirecao
         ' Nulls become 0 or '' here so that the DataTable filter below can compare every column
         ' with plain equality. Style 112 renders the date as yyyymmdd text, which must match the
         ' format dia.ToSqlDate() produces. Otherwise no summary ever matches.
-        Dim sumariosMark = SQL.Q(BdProfissional,
+        Dim sumariosMark = SQL.Q([Shared].BdItem.BdProfissional,
             DB.Select(
                 "ISNULL(" & ProfessorSumario.Fk_TurmaColumn.QualifiedName & ", 0) TurmaId",
                 "ISNULL(" & ProfessorSumario.Fk_DisciplinaColumn.QualifiedName & ", 0) DisciplinaId",

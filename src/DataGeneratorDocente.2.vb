@@ -92,7 +92,7 @@ Partial Public Class DataGeneratorDocente
             Dim pkAno As Integer = r.Try("FK_Ano", 0)
             Dim designacao As String = r.Try("Designacao")
 
-            Dim nomeTurma As String = BuildClassName(pkEscola, pkAno, designacao, False)
+            Dim nomeTurma As String = DataGeneratorDT.BuildClassName(pkEscola, pkAno, designacao, False)
 
 
             ' The class is matched by its composed name, not by id, so BuildClassName must produce
@@ -218,7 +218,7 @@ Partial Public Class DataGeneratorDocente
             Dim pkAno As Integer = r.Try("FK_Ano", 0)
             Dim designacao As String = r.Try("Designacao")
 
-            Dim nomeTurma As String = BuildClassName(pkEscola, pkAno, designacao, False)
+            Dim nomeTurma As String = DataGeneratorDT.BuildClassName(pkEscola, pkAno, designacao, False)
 
             Dim t As DashBoardProfessor.Turma = data.lTurmas.Find(Function(o) o.nomeTurmaEscola = nomeTurma)
 
@@ -324,7 +324,7 @@ Partial Public Class DataGeneratorDocente
             Dim pkAno As Integer = r.Try("FK_Ano", 0)
             Dim designacao As String = r.Try("Designacao")
 
-            Dim nomeTurma As String = BuildClassName(pkEscola, pkAno, designacao, False)
+            Dim nomeTurma As String = DataGeneratorDT.BuildClassName(pkEscola, pkAno, designacao, False)
 
             Dim t As DashBoardProfessor.Turma = data.lTurmas.Find(Function(o) o.nomeTurmaEscola = nomeTurma)
 

@@ -125,7 +125,7 @@ Partial Public Class DataGeneratorDocente
          " order by M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_MatrizCurricular.Ordem "
 
     ' .Date passes each bound at midnight, dropping any time part.
-    Dim dt As DataTable = SQL.Q(BdItem.Inovar, sqlText, SQL.Parameter("anoLetivo", anoLetivo),
+    Dim dt As DataTable = SQL.Q(BdItem.Profissional, sqlText, SQL.Parameter("anoLetivo", anoLetivo),
                                 SQL.Parameter("inicio1p", inicio1p.Date),
                                 SQL.Parameter("inicio2p", inicio2p.Date),
                                 SQL.Parameter("inicio3p", inicio3p.Date),
@@ -141,14 +141,14 @@ Partial Public Class DataGeneratorDocente
     For Each r As DataRow In dt.Rows
 
       ' The name built here must match a class's idUrl. Missing or null columns fall back to 0.
-      strID = BuildClassName(
+      strID = DataGeneratorDT.BuildClassName(
           r.Try("FK_EscolaAgrupamento", CInt(0)),
           r.Try("FK_Ano", CInt(0)),
           r.Try("Designacao"), True)
 
       ' Class ids in the query all come from lTurmas, so each row is expected to find its class
       ' here.
-      Dim currTurma = Me.data.lTurmas.Find(Function(t) t.idUrl.Equals(strID))
+      Dim currTurma = Me.data.lTurmas.Find(Function(t) t.nomeTurmaEscola.Equals(strID))
 
 
       sName = r.Try("Sigla")
@@ -246,18 +246,18 @@ Partial Public Class DataGeneratorDocente
       ' it, so the loop below reads one table.
       If ds.Tables.Count = 0 Then
         ds.Tables.Add(
-            SQL.Q(BdItem.Inovar, sqlText.FormatWith(m.Id, m.Inicio.ToSqlDate, endDate.ToSqlDate, "F", "1, 4"),
+            SQL.Q(BdItem.Profissional, sqlText.FormatWith(m.Id, m.Inicio.ToSqlDate, endDate.ToSqlDate, "F", "1, 4"),
                         SQL.Parameter("anoLetivo", anoLetivo)))
         ds.Tables(0).Merge(
-            SQL.Q(BdItem.Inovar, sqlText.FormatWith(m.Id, m.Inicio.ToSqlDate, endDate.ToSqlDate, "FP", "5"),
+            SQL.Q(BdItem.Profissional, sqlText.FormatWith(m.Id, m.Inicio.ToSqlDate, endDate.ToSqlDate, "FP", "5"),
                         SQL.Parameter("anoLetivo", anoLetivo)))
       Else
 
         ds.Tables(0).Merge(
-            SQL.Q(BdItem.Inovar, sqlText.FormatWith(m.Id, m.Inicio.ToSqlDate, endDate.ToSqlDate, "F", "1, 4"),
+            SQL.Q(BdItem.Profissional, sqlText.FormatWith(m.Id, m.Inicio.ToSqlDate, endDate.ToSqlDate, "F", "1, 4"),
                         SQL.Parameter("anoLetivo", anoLetivo)))
         ds.Tables(0).Merge(
-            SQL.Q(BdItem.Inovar, sqlText.FormatWith(m.Id, m.Inicio.ToSqlDate, endDate.ToSqlDate, "FP", "5"),
+            SQL.Q(BdItem.Profissional, sqlText.FormatWith(m.Id, m.Inicio.ToSqlDate, endDate.ToSqlDate, "FP", "5"),
                         SQL.Parameter("anoLetivo", anoLetivo)))
       End If
 
@@ -275,12 +275,12 @@ Partial Public Class DataGeneratorDocente
     For Each r As DataRow In ds.Tables(0).Rows
 
       ' The name must match idUrl exactly, as in the overload with fixed dates.
-      strID = BuildClassName(
+      strID = DataGeneratorDT.BuildClassName(
           r.Try("FK_EscolaAgrupamento", CInt(0)),
           r.Try("FK_Ano", CInt(0)),
           r.Try("Designacao"), True)
 
-      Dim currTurma = Me.data.lTurmas.Find(Function(t) t.idUrl.Equals(strID))
+      Dim currTurma = Me.data.lTurmas.Find(Function(t) t.nomeTurmaEscola.Equals(strID))
 
 
       sName = r.Try("Sigla")

@@ -103,8 +103,8 @@ Partial Public Class DataGeneratorDocente
         For Each row As DataRow In dt.Rows
             ' Every class the query returns must be in data.lTurmas under the name BuildClassName
             ' gives it. A missing name leaves turmaData Nothing and the loop throws.
-            Dim turma As String = BuildClassName(row.Try("FK_Escola", 0), row.Try("FK_Ano", 0), row.Try("Designacao"), False)
-            Dim turmaData As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.nome = turma)
+            Dim turma As String = DataGeneratorDT.BuildClassName(row.Try("FK_Escola", 0), row.Try("FK_Ano", 0), row.Try("Designacao"), False)
+            Dim turmaData As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = turma)
             Dim serieName As String = row.Try("Sigla")
             ' Term labels come out as "1 P", "2 P" and "3 P".
             Dim momento As String = row.Try("Periodo") & " P"
@@ -200,8 +200,8 @@ Partial Public Class DataGeneratorDocente
             End If
         Next
         For Each row As DataRow In dt.Rows
-            Dim turma As String = BuildClassName(row.Try("FK_Escola", 0), row.Try("FK_Ano", 0), row.Try("Designacao"), False)
-            Dim turmaData As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.nome = turma)
+            Dim turma As String = DataGeneratorDT.BuildClassName(row.Try("FK_Escola", 0), row.Try("FK_Ano", 0), row.Try("Designacao"), False)
+            Dim turmaData As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = turma)
             Dim serieName As String = row.Try("Sigla")
             Dim momento As Integer = row.Try("Momento", 0)
             ' The id always resolves, since every Momento value was written into the query from
@@ -263,8 +263,8 @@ Partial Public Class DataGeneratorDocente
             ' AplicacaoOrigem 2, the vocational one those with 1.
             Dim dt As DataTable = SQL.Q(BdItem.BD, sqlAccoes, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of Date)("Data", Now.Date))
             For Each row As DataRow In dt.Rows
-                Dim turma As String = BuildClassName(row.Try("FK_Escola", 0), row.Try("FK_Ano", 0), row.Try("Designacao"), False)
-                Dim turmaData As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.nome = turma)
+                Dim turma As String = DataGeneratorDT.BuildClassName(row.Try("FK_Escola", 0), row.Try("FK_Ano", 0), row.Try("Designacao"), False)
+                Dim turmaData As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = turma)
                 ' Counts are added to the value the class already holds rather than replacing it.
                 turmaData.numAcoesDisciplinares += row.Try("AccaoDisciplinares", 0)
             Next
@@ -297,8 +297,8 @@ Partial Public Class DataGeneratorDocente
                 For Each row As DataRow In dt.Rows
                     ' Vocational rows name the school by FK_EscolaAgrupamento and pass True, and
                     ' the result must equal the class's nome in data.lTurmas.
-                    Dim turma As String = BuildClassName(row.Try("FK_EscolaAgrupamento", 0), row.Try("FK_Ano", 0), row.Try("Designacao"), True)
-                    Dim turmaData As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.nome = turma)
+                    Dim turma As String = DataGeneratorDT.BuildClassName(row.Try("FK_EscolaAgrupamento", 0), row.Try("FK_Ano", 0), row.Try("Designacao"), True)
+                    Dim turmaData As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = turma)
                     turmaData.numAcoesDisciplinares += row.Try("AccaoDisciplinares", 0)
                 Next
             End If

@@ -30,11 +30,11 @@ Partial Public Class DataGeneratorDocente
 
             Dim dt As DataTable = SQL.Q(BdItem.SUCESSO, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
             For Each dr As DataRow In dt.Rows
-                Dim claasName As String = BuildClassName(dr.Try("FK_Escola", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), False)
+                Dim claasName As String = DataGeneratorDT.BuildClassName(dr.Try("FK_Escola", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), False)
                 ' Rows are matched back by the name built from school, year and designation, not
                 ' by class id, so each returned group is expected to name a class already in
                 ' lTurmas.
-                Dim turma As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.class = claasName)
+                Dim turma As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = claasName)
                 turma.numRegistosComportamento = dr.Try("FaltasComportamento", 0)
             Next
         End If
@@ -52,8 +52,8 @@ Partial Public Class DataGeneratorDocente
                           "group by FK_Ano, FK_EscolaAgrupamento, Designacao "
                 Dim dt As DataTable = SQL.Q(BdItem.IDU, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo))
                 For Each dr As DataRow In dt.Rows
-                    Dim claasName As String = BuildClassName(dr.Try("FK_EscolaAgrupamento", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), True)
-                    Dim turma = data.lTurmas.Find(Function(t) t.class = claasName)
+                    Dim claasName As String = DataGeneratorDT.BuildClassName(dr.Try("FK_EscolaAgrupamento", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), True)
+                    Dim turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = claasName)
                     turma.numRegistosComportamento = dr.Try("FaltasComportamento", 0)
                 Next
             End If
@@ -75,8 +75,8 @@ Partial Public Class DataGeneratorDocente
                       "group by FK_Ano, FK_Escola, Designacao order by FK_Ano"
             Dim dt = SQL.Q(BdItem.SUCESSO, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
             For Each dr As DataRow In dt.Rows
-                Dim claasName As String = BuildClassName(dr.Try("FK_Escola", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), False)
-                Dim turma = data.lTurmas.Find(Function(t) t.class = claasName)
+                Dim claasName As String = DataGeneratorDT.BuildClassName(dr.Try("FK_Escola", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), False)
+                Dim turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = claasName)
                 turma.numFaltasDisciplinares = dr.Try("FaltasDisciplinares", 0)
             Next
         End If
@@ -99,8 +99,8 @@ Partial Public Class DataGeneratorDocente
                           " order by FK_Ano"
                 Dim dt As DataTable = SQL.Q(BdItem.PROFISSIONAL, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
                 For Each dr As DataRow In dt.Rows
-                    Dim claasName As String = BuildClassName(dr.Try("FK_EscolaAgrupamento", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), True)
-                    Dim turma = data.lTurmas.Find(Function(t) t.class = claasName)
+                    Dim claasName As String = DataGeneratorDT.BuildClassName(dr.Try("FK_EscolaAgrupamento", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), True)
+                    Dim turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = claasName)
                     turma.numFaltasDisciplinares = dr.Try("FaltasDisciplinares", 0)
                 Next
             End If
@@ -123,8 +123,8 @@ Partial Public Class DataGeneratorDocente
 
         Dim dt = SQL.Q(BdItem.SUCESSO, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date), SQL.Parameter(Of Integer)("idProfessor", idProfessor))
         For Each dr As DataRow In dt.Rows
-            Dim className As String = BuildClassName(dr.Try("FK_Escola", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), False)
-            Dim turma = data.lTurmas.Find(Function(t) t.class = className)
+            Dim className As String = DataGeneratorDT.BuildClassName(dr.Try("FK_Escola", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), False)
+            Dim turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = className)
             ' Classes the teacher teaches but not yet in lTurmas are created here, so later
             ' lookups by name find them.
             If turma Is Nothing Then
@@ -182,8 +182,8 @@ Partial Public Class DataGeneratorDocente
                   " and fk_professor = @idProfessor order by FK_Ano"
             dt = SQL.Q(BdItem.PROFISSIONAL, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date), SQL.Parameter(Of Integer)("idProfessor", idProfessor))
             For Each dr As DataRow In dt.Rows
-                Dim className As String = BuildClassName(dr.Try("FK_EscolaAgrupamento", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), True)
-                Dim turma As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.class = className)
+                Dim className As String = DataGeneratorDT.BuildClassName(dr.Try("FK_EscolaAgrupamento", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), True)
+                Dim turma As DashBoardProfessor.Turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = className)
                 If turma Is Nothing Then
                     turma = New DashBoardProfessor.Turma(dr.Try("PK_Turma", 0), True)
                     turma.nomeTurmaEscola = className
@@ -270,8 +270,8 @@ Partial Public Class DataGeneratorDocente
                             ") group by M_Turma.FK_Escola, FK_Ano, Designacao, pk_turma order by FK_Ano"
         Dim dt As DataTable = SQL.Q(BdItem.SUCESSO, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of Integer)("idProfessor", idProfessor), SQL.Parameter(Of DateTime)("Data", Now.Date))
         For Each dr As DataRow In dt.Rows
-            Dim className As String = BuildClassName(dr.Try("FK_Escola", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), False)
-            Dim turma = data.lTurmas.Find(Function(t) t.class = className)
+            Dim className As String = DataGeneratorDT.BuildClassName(dr.Try("FK_Escola", 0), dr.Try("FK_Ano", 0), dr.Try("Designacao"), False)
+            Dim turma = data.lTurmas.Find(Function(t) t.nomeTurmaEscola = className)
             If turma Is Nothing Then
                 turma = New DashBoardProfessor.Turma(dr.Try("PK_Turma", 0), False)
                 turma.nomeTurmaEscola = className

@@ -25,7 +25,7 @@ Partial Public Class DataGeneratorDocente
         ' {1} and {2} receive parameter names, not values, so the dates still travel as
         ' parameters. BETWEEN includes both ends, so each term runs from its own start through
         ' the next term's start.
-        Dim sql As String = "select count(PK_MatriculaFalta) NumFaltas, FK_TipoFalta, {0} Periodo from M_Turma " &
+        Dim query As String = "select count(PK_MatriculaFalta) NumFaltas, FK_TipoFalta, {0} Periodo from M_Turma " &
          " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
          " join M_LinhaMatricula on PK_Matricula = FK_Matricula " &
          " join M_MatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " &
@@ -38,9 +38,9 @@ Partial Public Class DataGeneratorDocente
          " and fk_professor = @idProfessor group by FK_TipoFalta "
 
         Dim aSql As New List(Of String)
-        aSql.Add(sql.FormatWith(1, "@inicio1p", "@inicio2p"))
-        aSql.Add(sql.FormatWith(2, "@inicio2p", "@inicio3p"))
-        aSql.Add(sql.FormatWith(3, "@inicio3p", "@fim3p"))
+        aSql.Add(query.FormatWith(1, "@inicio1p", "@inicio2p"))
+        aSql.Add(query.FormatWith(2, "@inicio2p", "@inicio3p"))
+        aSql.Add(query.FormatWith(3, "@inicio3p", "@fim3p"))
 
         ' A plain union removes duplicate rows, but each row carries its own Periodo and
         ' FK_TipoFalta, so no count is lost.
@@ -52,9 +52,9 @@ Partial Public Class DataGeneratorDocente
                                     SQL.Parameter(Of DateTime)("fim3p", fim3p.Date))
 
         aSql.Clear()
-        aSql.Add(sql.FormatWith(1, "@inicio1p", "@inicio2p"))
-        aSql.Add(sql.FormatWith(2, "@inicio2p", "@inicio3p"))
-        aSql.Add(sql.FormatWith(3, "@inicio3p", "@fim3p"))
+        aSql.Add(query.FormatWith(1, "@inicio1p", "@inicio2p"))
+        aSql.Add(query.FormatWith(2, "@inicio2p", "@inicio3p"))
+        aSql.Add(query.FormatWith(3, "@inicio3p", "@fim3p"))
 
         ' The same three term queries, run for the previous school year with its own dates.
         Dim dtAnoAnterior As DataTable = SQL.Q(BdItem.i9Core, String.Join(" union ", aSql), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
@@ -70,7 +70,7 @@ Partial Public Class DataGeneratorDocente
             ' Periodo, so its rows can be merged into dt and found by the same Select filters.
             ' COUNT counts joined rows, so an absence line with several M_TempoTipoFalta rows
             ' counts once per row.
-            sql = "select count(PK_LinhaMatriculaFalta) NumFaltas, FK_TipoFalta, {0} Periodo from M_Matricula" &
+            query = "select count(PK_LinhaMatriculaFalta) NumFaltas, FK_TipoFalta, {0} Periodo from M_Matricula" &
             " join M_LinhaMatricula on PK_Matricula = FK_Matricula" &
             " join M_LinhaMatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " &
             " join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta" &
@@ -86,9 +86,9 @@ Partial Public Class DataGeneratorDocente
 
 
             aSql.Clear()
-            aSql.Add(sql.FormatWith(1, "@inicio1p", "@inicio2p"))
-            aSql.Add(sql.FormatWith(2, "@inicio2p", "@inicio3p"))
-            aSql.Add(sql.FormatWith(3, "@inicio3p", "@fim3p"))
+            aSql.Add(query.FormatWith(1, "@inicio1p", "@inicio2p"))
+            aSql.Add(query.FormatWith(2, "@inicio2p", "@inicio3p"))
+            aSql.Add(query.FormatWith(3, "@inicio3p", "@fim3p"))
 
             ' After the merge, a term and type can have one row from each database. This is
             ' why the loops below add every matching row instead of reading just one.
@@ -100,9 +100,9 @@ Partial Public Class DataGeneratorDocente
                                         SQL.Parameter(Of DateTime)("fim3p", fim3p.Date)))
 
             aSql.Clear()
-            aSql.Add(sql.FormatWith(1, "@inicio1p", "@inicio2p"))
-            aSql.Add(sql.FormatWith(2, "@inicio2p", "@inicio3p"))
-            aSql.Add(sql.FormatWith(3, "@inicio3p", "@fim3p"))
+            aSql.Add(query.FormatWith(1, "@inicio1p", "@inicio2p"))
+            aSql.Add(query.FormatWith(2, "@inicio2p", "@inicio3p"))
+            aSql.Add(query.FormatWith(3, "@inicio3p", "@fim3p"))
 
             dtAnoAnterior.Merge(SQL.Q(BdItem.Profissional, String.Join(" union ", aSql), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
                                         SQL.Parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior),
@@ -180,7 +180,7 @@ Partial Public Class DataGeneratorDocente
     ''' </summary>
     Private Sub GetAbsentismo(momentos As List(Of OrganizacaoPeriodo), momentosAnteriores As List(Of OrganizacaoPeriodo))
 
-        Dim sql As String = "select count(PK_MatriculaFalta) NumFaltas, FK_TipoFalta, {0} Momento from M_Turma " &
+        Dim query As String = "select count(PK_MatriculaFalta) NumFaltas, FK_TipoFalta, {0} Momento from M_Turma " &
                             " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
                             " join M_LinhaMatricula on PK_Matricula = FK_Matricula " &
                             " join M_MatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " &
@@ -228,12 +228,12 @@ Partial Public Class DataGeneratorDocente
 
             'ANO
             If dataMomento Is Nothing Then
-                dataMomento = SQL.Q(BdItem.i9Core, sql.FormatWith(m.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
+                dataMomento = SQL.Q(BdItem.i9Core, query.FormatWith(m.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
                                     SQL.Parameter(Of Integer)("anoLetivo", anoLetivo),
                                     SQL.Parameter(Of DateTime)("inicio", m.Inicio.Date),
                                     SQL.Parameter(Of DateTime)("fim", fimLimite.Date))
             Else
-                dataMomento.Merge(SQL.Q(BdItem.i9Core, sql.FormatWith(m.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
+                dataMomento.Merge(SQL.Q(BdItem.i9Core, query.FormatWith(m.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
                                     SQL.Parameter(Of Integer)("anoLetivo", anoLetivo),
                                     SQL.Parameter(Of DateTime)("inicio", m.Inicio.Date),
                                     SQL.Parameter(Of DateTime)("fim", fimLimite.Date)))
@@ -249,12 +249,12 @@ Partial Public Class DataGeneratorDocente
             If dataMomentoAnterior Is Nothing Then
                 ' Rows are tagged with momentoAnterior.ID, which is the ID the totals loop
                 ' filters on. The year is anoLetivo - 1, not the anoLetivoAnoAnterior field.
-                dataMomentoAnterior = SQL.Q(BdItem.i9Core, sql.FormatWith(momentoAnterior.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
+                dataMomentoAnterior = SQL.Q(BdItem.i9Core, query.FormatWith(momentoAnterior.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
                                     SQL.Parameter(Of Integer)("anoLetivo", anoLetivo - 1),
                                     SQL.Parameter(Of DateTime)("inicio", inicioPeriodoAnoPassado.Date),
                                     SQL.Parameter(Of DateTime)("fim", fimPeriodoAnoPassado.Date))
             Else
-                dataMomentoAnterior.Merge(SQL.Q(BdItem.i9Core, sql.FormatWith(momentoAnterior.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
+                dataMomentoAnterior.Merge(SQL.Q(BdItem.i9Core, query.FormatWith(momentoAnterior.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
                                     SQL.Parameter(Of Integer)("anoLetivo", anoLetivo - 1),
                                     SQL.Parameter(Of DateTime)("inicio", inicioPeriodoAnoPassado.Date),
                                     SQL.Parameter(Of DateTime)("fim", fimPeriodoAnoPassado.Date)))

@@ -1,5 +1,5 @@
 Imports System.Collections.Generic
-Imports GraphCache
+Imports galnevex.Dashboard.GraphCache
 Imports galnevex.Dashboard.DashBoardProfessor
 Imports InovarDal
 Imports InovarDal.DALIDENT
@@ -180,7 +180,7 @@ Partial Public Class DataGeneratorDocente
     ''' </summary>
     Private Sub GetStuffPAA(ByVal acessKeyPAA As String)
         Try
-            Dim pp As String = SQL.Q(SQL.BdItem.Inovar, "select url from ApiEndPoint where AppItem = 19", SQL.EmptyParam).FirstCell(Of String)("")
+            Dim pp As String = SQL.Q(SQL.BdItem.Ident, "select url from ApiEndPoint where AppItem = 19", SQL.EmptyParam).FirstCell(Of String)("")
             If pp Is Nothing OrElse pp.Trim = "" Then
                 Return
             End If
@@ -250,8 +250,8 @@ Partial Public Class DataGeneratorDocente
             Dim Designacao As String = l.Try("Designacao")
             ' The name must match the format of the names stored in data.lTurmas, or the lookup
             ' below finds nothing.
-            Dim nome As String = BuildClassName(idEscola, idano, Designacao, False)
-            Dim lll As Turma = data.lTurmas.Find(Function(k) k.nome = nome)
+            Dim nome As String = DataGeneratorDT.BuildClassName(idEscola, idano, Designacao, False)
+            Dim lll As Turma = data.lTurmas.Find(Function(k) k.nomeTurmaEscola = nome)
             Dim periodo As String = l.Try("Periodo")
             Dim P As String = periodo & " P"
             Dim nPositivas As Integer = l.Try("Positivas", 0)

@@ -18,11 +18,11 @@ Public Class EmApoioDT
 
     Private Sub SimpleBarChart(container As Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String)
         Dim GraphHash As String = Guid.NewGuid.ToString
-        GrafSession(GraphHash) = New GraphCache
-        GrafSession(GraphHash).DataSource = dtSource
-        GrafSession(GraphHash).Titutlo = titulo
-        GrafSession(GraphHash).GWidth = container.Width
-        GrafSession(GraphHash).GHeight = container.Height
+        SessionH.GrafSession(GraphHash) = New GraphCache
+        SessionH.GrafSession(GraphHash).DataSource = dtSource
+        SessionH.GrafSession(GraphHash).Titutlo = titulo
+        SessionH.GrafSession(GraphHash).GWidth = container.Width
+        SessionH.GrafSession(GraphHash).GHeight = container.Height
         ' GrafSession must hold the entry before Path points the page at it.
         container.Path = "WebComponent/Graph/SingleBarGraphDTBlack.aspx?ID_Graf=" & GraphHash
         container.Update()

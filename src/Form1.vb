@@ -18,15 +18,15 @@ Public Class Form1
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
 
-        ' The core SQL layer and the SubSonic providers each hold their own connection strings.
-        ' They are set before the dashboard is created and populated below.
-        InovarMais.Core.SQL.SetConnectionString(InovarMais.Core.Shared.BdItem.Identificacao, "Data Source=203.0.113.8\testing; Database=dInovarIdent; User Id=sa; Password=<password>;")
-        InovarMais.Core.SQL.SetConnectionString(InovarMais.Core.Shared.BdItem.EnsinoBasico, "Data Source=203.0.113.8\testing; Database=dInovarPreCicloUm; User Id=sa; Password=<password>;")
-        InovarMais.Core.SQL.SetConnectionString(InovarMais.Core.Shared.BdItem.Profissional, "Data Source=203.0.113.8\testing; Database=dInovarProfissional; User Id=sa; Password=<password>;")
+        ' The core SQL layer and the SubSonic providers each hold their own connection strings,
+        ' read from the application's configuration before the dashboard is created and populated.
+        InovarMais.Core.SQL.SetConnectionString(InovarMais.Core.Shared.BdItem.Identificacao, System.Configuration.ConfigurationManager.ConnectionStrings("dInovarIdent").ConnectionString)
+        InovarMais.Core.SQL.SetConnectionString(InovarMais.Core.Shared.BdItem.EnsinoBasico, System.Configuration.ConfigurationManager.ConnectionStrings("dInovarPreCicloUm").ConnectionString)
+        InovarMais.Core.SQL.SetConnectionString(InovarMais.Core.Shared.BdItem.Profissional, System.Configuration.ConfigurationManager.ConnectionStrings("dInovarProfissional").ConnectionString)
 
-        SubSonic.DataService.Providers("SubSonicProviderEnsinoBasico").DefaultConnectionString = "Data Source=203.0.113.8\testing; Database=dInovarPreCicloUm; User Id=sa; Password=<password>;"
-        SubSonic.DataService.Providers("SubSonicProviderIdentificacao").DefaultConnectionString = "Data Source=203.0.113.8\testing; Database=dInovarIdent; User Id=sa; Password=<password>;"
-        SubSonic.DataService.Providers("SubSonicProviderProfissional").DefaultConnectionString = "Data Source=203.0.113.8\testing; Database=dInovarProfissional; User Id=sa; Password=<password>;"
+        SubSonic.DataService.Providers("SubSonicProviderEnsinoBasico").DefaultConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings("dInovarPreCicloUm").ConnectionString
+        SubSonic.DataService.Providers("SubSonicProviderIdentificacao").DefaultConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings("dInovarIdent").ConnectionString
+        SubSonic.DataService.Providers("SubSonicProviderProfissional").DefaultConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings("dInovarProfissional").ConnectionString
 
         If dash Is Nothing Then
             dash = New JShowDash("xxxxx", 2023, True, True, New xXXXXXXXX, "9e21d5cf-5321-4f5c-a420-3b6bd8e83155")

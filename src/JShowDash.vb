@@ -27,14 +27,14 @@ Public Class JShowDash
 
     Private d As DashBoardDirecao
     Private docente As DashBoardDocente
-    Private dicDTs As New Dictionary(Of InovarMais.Core.DataGeneratorDT.Turma, DashBoardDiretorTurma)
+    Private dicDTs As New Dictionary(Of DataGeneratorDT.Turma, DashBoardDiretorTurma)
 
     Private direcaoJaPreenchida As Boolean
     Private docenteJaPreenhido As Boolean
 
-    Dim turmasJaPreenchidas As New Dictionary(Of InovarMais.Core.DataGeneratorDT.Turma, Boolean)
+    Dim turmasJaPreenchidas As New Dictionary(Of DataGeneratorDT.Turma, Boolean)
 
-    Private dMapaTurmas As New Dictionary(Of String, InovarMais.Core.DataGeneratorDT.Turma)
+    Private dMapaTurmas As New Dictionary(Of String, DataGeneratorDT.Turma)
 
 #End Region
 
@@ -66,16 +66,16 @@ Public Class JShowDash
         ' chosen.
         direcaoJaPreenchida = False
         docenteJaPreenhido = False
-        turmasJaPreenchidas = New Dictionary(Of InovarMais.Core.DataGeneratorDT.Turma, Boolean)
+        turmasJaPreenchidas = New Dictionary(Of DataGeneratorDT.Turma, Boolean)
     End Sub
 #End Region
 
 
 #Region "Populate"
 
-    Dim objDiretor As InovarMais.Core.DataGeneratorDirecao
-    Dim dicObjDT As New Dictionary(Of InovarMais.Core.DataGeneratorDT.Turma, InovarMais.Core.DataGeneratorDT)
-    Dim objDocente As InovarMais.Core.DataGeneratorDocente
+    Dim objDiretor As DataGeneratorDirecao
+    Dim dicObjDT As New Dictionary(Of DataGeneratorDT.Turma, DataGeneratorDT)
+    Dim objDocente As DataGeneratorDocente
 
     'US DB 12
     Public Sub Populate(eAdministrador As Boolean, idProfessor As Integer)

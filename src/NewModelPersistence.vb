@@ -24,15 +24,15 @@ Public Class NewModelPersistence
     Private Shared Sub CreateDataStore()
         If DataStoreCreated Then Return
 
-        SQL.X(_9, "if not exists (select table_name from information_schema.tables where table_name = '{0}')create table dbo.{0} (Pk_NewModelPersistence varchar(100) primary key, Model text, CreatedOn datetime, ModifiedOn datetime)".FormatWith(DataStoreName), SQL.EmptyParam)
+        SQL.X([Shared].BdItem.Identificacao, "if not exists (select table_name from information_schema.tables where table_name = '{0}')create table dbo.{0} (Pk_NewModelPersistence varchar(100) primary key, Model text, CreatedOn datetime, ModifiedOn datetime)".FormatWith(DataStoreName), SQL.EmptyParam)
 
         ' Old rows are copied only while the new table is empty, so later runs don't re-insert
         ' keys that would clash with the primary key.
-        Dim newTableFilled = _9.Q("select count(*) from _NewModelPersistence", SQL.EmptyParam).FirstCell(Of Integer)(0) > 0
+        Dim newTableFilled = SQL.Q([Shared].BdItem.Identificacao, "select count(*) from _NewModelPersistence", SQL.EmptyParam).FirstCell(Of Integer)(0) > 0
         If Not newTableFilled Then
             ' Copied rows get the current time as ModifiedOn, so they count as fresh right after
             ' the copy.
-            SQL.X(_9, "if exists (select table_name from information_schema.tables where table_name = '{0}')insert into {1} (Pk_NewModelPersistence, Model, CreatedOn, ModifiedOn) select Pk_ModelPressistence, Model, getdate(), getdate() from {0}".FormatWith(OldDataStoreName, DataStoreName), SQL.EmptyParam)
+            SQL.X([Shared].BdItem.Identificacao, "if exists (select table_name from information_schema.tables where table_name = '{0}')insert into {1} (Pk_NewModelPersistence, Model, CreatedOn, ModifiedOn) select Pk_ModelPressistence, Model, getdate(), getdate() from {0}".FormatWith(OldDataStoreName, DataStoreName), SQL.EmptyParam)
         End If
 
         ' Set only after both statements succeed; if either throws, the next call tries again.
@@ -77,10 +77,10 @@ Public Class NewModelPersistence
     Private Const updateQuery As String = "update {0} set Model = @value, ModifiedOn = getdate() where {1} = @key"
     Private Shared Sub Update(key As String, value As String)
         SQL.X(
-            _9,
+            [Shared].BdItem.Identificacao,
             updateQuery.FormatWith(DataStoreName, PkField),
-            Parameter(Of String)("value", value.EscapeToSql),
-            Parameter(Of String)("key", key)
+            SQL.Parameter(Of String)("value", value.EscapeToSql),
+            SQL.Parameter(Of String)("key", key)
         )
     End Sub
 
@@ -90,18 +90,18 @@ Public Class NewModelPersistence
     Private Const insertQuery As String = "insert into {0} values(@key, @value, getdate(), getdate())"
     Private Shared Sub Insert(key As String, value As String)
         SQL.X(
-            _9,
+            [Shared].BdItem.Identificacao,
             insertQuery.FormatWith(DataStoreName),
-            Parameter(Of String)("key", key),
-            Parameter(Of String)("value", value.EscapeToSql)
+            SQL.Parameter(Of String)("key", key),
+            SQL.Parameter(Of String)("value", value.EscapeToSql)
         )
     End Sub
 
     Private Const existsQuery As String = "select 1 from {0} where {1} = @key"
     Private Shared Function Exists(key As String) As Boolean
-        Return _9.Q(
+        Return SQL.Q([Shared].BdItem.Identificacao,
             existsQuery.FormatWith(DataStoreName, PkField),
-            Parameter(Of String)("key", key)
+            SQL.Parameter(Of String)("key", key)
         ).FirstCell(Of Integer)(0) > 0
     End Function
 
@@ -111,18 +111,18 @@ Public Class NewModelPersistence
     ''' clock, not the web server's.
     ''' </summary>
     Private Shared Function IsFresherThan(key As String, validity As Date) As Boolean
-        Return _9.Q(
+        Return SQL.Q([Shared].BdItem.Identificacao,
             tooOldQuery.FormatWith(DataStoreName, PkField),
-            Parameter(Of String)("key", key),
-            Parameter(Of Date)("validity", validity)
+            SQL.Parameter(Of String)("key", key),
+            SQL.Parameter(Of Date)("validity", validity)
         ).FirstCell(Of Integer)(0) > 0
     End Function
 
     Private Const loadQuery As String = "select Model from {0} where {1} = @key"
     Private Shared Function Load(key As String) As String
-        Return _9.Q(
+        Return SQL.Q([Shared].BdItem.Identificacao,
             loadQuery.FormatWith(DataStoreName, PkField),
-            Parameter(Of String)("key", key)
+            SQL.Parameter(Of String)("key", key)
         ).FirstCell(Of String)("")
     End Function
 

@@ -17,10 +17,10 @@ Public Class RegistosComportamento
         pnlDetalhe2.BackgroundImageLayout = ImageLayout.Stretch
         pnlDetalhe3.BackgroundImageLayout = ImageLayout.Stretch
         pnlDetalhe4.BackgroundImageLayout = ImageLayout.Stretch
-        pnlDetalhe1.BackgroundImage = MyResources.GetIcon(Constants.MyResourcesIcons.table)
-        pnlDetalhe2.BackgroundImage = MyResources.GetIcon(Constants.MyResourcesIcons.table)
-        pnlDetalhe3.BackgroundImage = MyResources.GetIcon(Constants.MyResourcesIcons.table)
-        pnlDetalhe4.BackgroundImage = MyResources.GetIcon(Constants.MyResourcesIcons.table)
+        pnlDetalhe1.BackgroundImage = MyResources.GetIcon(MyResourcesIcons.table)
+        pnlDetalhe2.BackgroundImage = MyResources.GetIcon(MyResourcesIcons.table)
+        pnlDetalhe3.BackgroundImage = MyResources.GetIcon(MyResourcesIcons.table)
+        pnlDetalhe4.BackgroundImage = MyResources.GetIcon(MyResourcesIcons.table)
 
 
         ' VB gives each variable in this Dim its own New list, so the five series lists never
@@ -58,7 +58,7 @@ Public Class RegistosComportamento
         SimplePieChart(AspPageBox5, lGraf5, "Ano (negativos)")
         SimplePieChart(AspPageBox4, lGraf4, "Período letivo")
 
-        pnlSwitch.BackgroundImage = MyResources.GetIcon(Constants.MyResourcesIcons.greenToggle)
+        pnlSwitch.BackgroundImage = MyResources.GetIcon(MyResourcesIcons.greenToggle)
         ' AspPageBox3 and AspPageBox5 fill the same panel. Only one may show, and each Populate
         ' returns to the positive view with the green toggle.
         AspPageBox3.Visible = True
@@ -85,7 +85,7 @@ Public Class RegistosComportamento
         ' Flipping both keeps exactly one visible, because Populate set them opposite.
         AspPageBox3.Visible = Not AspPageBox3.Visible
         AspPageBox5.Visible = Not AspPageBox5.Visible
-        pnlSwitch.BackgroundImage = If(AspPageBox3.Visible, MyResources.GetIcon(Constants.MyResourcesIcons.greenToggle), MyResources.GetIcon(Constants.MyResourcesIcons.redToggle))
+        pnlSwitch.BackgroundImage = If(AspPageBox3.Visible, MyResources.GetIcon(MyResourcesIcons.greenToggle), MyResources.GetIcon(MyResourcesIcons.redToggle))
     End Sub
 
     Private Sub pnlDetalhe1_Click(sender As Object, e As EventArgs) Handles pnlDetalhe1.Click

@@ -1,6 +1,6 @@
 Imports Gizmox.WebGUI.Forms
 Imports System.Web.HttpContext
-Imports DashBoardProfessor
+Imports galnevex.Dashboard.DashBoardProfessor
 
 Public Class ctrlTurmasDocente
 
@@ -49,7 +49,7 @@ Public Class ctrlTurmasDocente
 		MultiBarChart(aspAbsentismo, t.dataSourceAbsentismoPorPeriodo, "")
 
 	End Sub
-	Private Sub SimpleBarChart(container As AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String)
+	Private Sub SimpleBarChart(container As Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String)
 
 		Dim ID As String = System.Guid.NewGuid.ToString()
 
@@ -65,7 +65,7 @@ Public Class ctrlTurmasDocente
 		container.Update()
 
 	End Sub
-	Private Sub LineChart(container As AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String)
+	Private Sub LineChart(container As Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String)
 
 		Dim ID As String = System.Guid.NewGuid.ToString()
 
@@ -78,7 +78,7 @@ Public Class ctrlTurmasDocente
 		container.Update()
 
 	End Sub
-	Private Sub MultiBarChart(container As AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String)
+	Private Sub MultiBarChart(container As Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String)
 
 		Dim ID As String = System.Guid.NewGuid.ToString()
 
