@@ -108,23 +108,20 @@ Public Class DL54
     End Sub
 
     Private Sub pnlDetalhe1_Click(sender As Object, e As EventArgs) Handles pnlDetalhe1.Click
-        Using form As New ShowDetails
-            form.Populate(lDetails1)
-            form.Show()
-        End Using
+        Dim form As New ShowDetails
+        form.Populate(lDetails1)
+        form.Show()
     End Sub
 
     Private Sub pnlDetalhe2_Click(sender As Object, e As EventArgs) Handles pnlDetalhe2.Click
-        Using form As New ShowDetails
-            form.Populate(lDetails2)
-            form.Show()
-        End Using
+        Dim form As New ShowDetails
+        form.Populate(lDetails2)
+        form.Show()
     End Sub
 
     Private Sub pnlDetalhe3_Click(sender As Object, e As EventArgs) Handles pnlDetalhe3.Click
-        Using form As New ShowDetails
-            form.Populate(lDetails3)
-            form.Show()
-        End Using
+        Dim form As New ShowDetails
+        form.Populate(lDetails3)
+        form.Show()
     End Sub
 End Class

@@ -62,10 +62,9 @@ Public Class DL54DT
     Dim lDetails1 As List(Of Tuple(Of String, String))
 
     Private Sub pnlDetalhe1_Click(sender As Object, e As EventArgs) Handles pnlDetalhe1.Click
-        Using sh = New ShowDetails()
-            sh.Populate(lDetails1)
-            sh.Show()
-        End Using
+        Dim sh = New ShowDetails()
+        sh.Populate(lDetails1)
+        sh.Show()
     End Sub
 
 #End Region

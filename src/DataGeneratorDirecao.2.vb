@@ -204,7 +204,7 @@ Partial Public Class DataGeneratorDirecao
 
             If lFaltasP.Any = False Then Continue For
 
-            Dim idEscolaAgrupamento = lFaltasP.FirstOrDefault().FK_Escola
+            Dim idEscolaAgrupamento = lFaltasP.FirstOrDefault().FK_EscolaAgrupamento
             Dim idAno = lFaltasP.FirstOrDefault().FK_Ano
             Dim designacao = lFaltasP.FirstOrDefault().Designacao
 

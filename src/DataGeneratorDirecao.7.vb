@@ -32,6 +32,8 @@ Partial Public Class DataGeneratorDirecao
 #Region "Faltas"
     Private Class Faltas
         Public Property FK_Escola As Integer
+        ' The vocational query names the school column FK_EscolaAgrupamento.
+        Public Property FK_EscolaAgrupamento As Integer
         Public Property FK_Ano As Integer
         Public Property Designacao As String
         Public Property Sigla As String

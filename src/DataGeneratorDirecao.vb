@@ -125,6 +125,7 @@ Partial Public Class DataGeneratorDirecao
         If res IsNot Nothing Then
             ' CInt rounds half to even, so a red line of 72.5 becomes 72 and 73.5 becomes 74.
             data.dataSourceCumprimentoDeAulas.Add(New Info With {.SerieName = "", .DicValues = res.dataSource, .RedLine = CInt(res.percentagemRedLine), .Tooltip = "Dados calculados a " + res.data.ToString})
+            data.dataDeCalculoCumprimentoDeAulas = res.data
         End If
 
 

@@ -151,6 +151,7 @@ Partial Public Class DataGeneratorDocente
               .RedLine = CInt(pp.Item(idProfessor).percentagemRedLine),
               .Tooltip = "Dados calculados a " & pp.Item(idProfessor).data.ToString
                 })
+            data.dataDeCalculoCumprimentoDeAulas = pp.Item(idProfessor).data
         End If
     End Sub
 

@@ -119,25 +119,21 @@ Public Class EmApoio
 
     Private Sub pnlDetalhe1_Click(sender As Object, e As EventArgs) Handles pnlDetalhe1.Click
 
-        Using dlg = New ShowDetails
+        Dim dlg = New ShowDetails
 
-            dlg.Populate(lDetails1)
+        dlg.Populate(lDetails1)
 
-            dlg.Show()
-
-        End Using
+        dlg.Show()
 
     End Sub
 
     Private Sub pnlDetalhe2_Click(sender As Object, e As EventArgs) Handles pnlDetalhe2.Click
 
-        Using dlg = New ShowDetails
+        Dim dlg = New ShowDetails
 
-            dlg.Populate(lDetails2)
+        dlg.Populate(lDetails2)
 
-            dlg.Show()
-
-        End Using
+        dlg.Show()
 
     End Sub
 End Class

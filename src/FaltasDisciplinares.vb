@@ -89,28 +89,25 @@ Public Class FaltasDisciplinares
    
     Private Sub pnlDetalhe1_Click(sender As Object, e As EventArgs) Handles pnlDetalhe1.Click
 
-        Using details As New ShowDetails()
-            details.Populate(lDetalhe1)
-            details.Show()
-        End Using
+        Dim details As New ShowDetails()
+        details.Populate(lDetalhe1)
+        details.Show()
 
     End Sub
 
     Private Sub pnlDetalhe2_Click(sender As Object, e As EventArgs) Handles pnlDetalhe2.Click
 
-        Using details As New ShowDetails()
-            details.Populate(lDetalhe2)
-            details.Show()
-        End Using
+        Dim details As New ShowDetails()
+        details.Populate(lDetalhe2)
+        details.Show()
 
     End Sub
 
     Private Sub pnlDetalhe3_Click(sender As Object, e As EventArgs) Handles pnlDetalhe3.Click
 
-        Using details As New ShowDetails()
-            details.Populate(lDetalhe3)
-            details.Show()
-        End Using
+        Dim details As New ShowDetails()
+        details.Populate(lDetalhe3)
+        details.Show()
 
     End Sub
 

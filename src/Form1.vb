@@ -28,15 +28,18 @@ Public Class Form1
         SubSonic.DataService.Providers("SubSonicProviderIdentificacao").DefaultConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings("dInovarIdent").ConnectionString
         SubSonic.DataService.Providers("SubSonicProviderProfissional").DefaultConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings("dInovarProfissional").ConnectionString
 
+        Dim preferencias As New xXXXXXXXX With {.User = "xxxxx"}
         If dash Is Nothing Then
-            dash = New JShowDash("xxxxx", 2023, True, True, New xXXXXXXXX, "9e21d5cf-5321-4f5c-a420-3b6bd8e83155")
+            dash = New JShowDash("xxxxx", 2023, True, True, preferencias, "9e21d5cf-5321-4f5c-a420-3b6bd8e83155")
         End If
         AddHandler dash.Miminized, AddressOf Min
 
         dash.Populate(True, 1557)
         ' The dashboard takes the form's height at load time.
         dash.Height = Me.Height
-        dash.ShowDialog()
+        ' On entry the dialog opens only while the user has not asked to skip it; the "Show"
+        ' button still opens it.
+        If Not preferencias.GetNaoMostrarAoEntrar() Then dash.ShowDialog()
     End Sub
 
     Private Sub Warning()
@@ -99,16 +102,19 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' GetNaoMostrarAoEntrar always returns False and the setter stores nothing.
+    ''' Keeps the "don't show on entry" flag per user in the model store, as the class choice is
+    ''' kept; a user with nothing stored gets False.
     ''' </summary>
     Public Class xXXXXXXXX
         Implements IPreferences
+        Public Property User As String
+
         Public Function GetNaoMostrarAoEntrar() As Boolean Implements IPreferences.GetNaoMostrarAoEntrar
-            Return False
+            Return NewModelPersistence.DeSerializeModel(Of Boolean)("NaoMostrarAoEntrar#" & User)
         End Function
 
         Public Sub SetNaoMostrarAoEntrar(val As Boolean) Implements IPreferences.SetNaoMostrarAoEntrar
-
+            NewModelPersistence.SerializeModel(val, "NaoMostrarAoEntrar#" & User)
         End Sub
     End Class
 

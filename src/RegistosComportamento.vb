@@ -89,35 +89,31 @@ Public Class RegistosComportamento
     End Sub
 
     Private Sub pnlDetalhe1_Click(sender As Object, e As EventArgs) Handles pnlDetalhe1.Click
-        Using frm As New ShowDetails
-            frm.Populate(lDetalhe1)
-            frm.Show()
-        End Using
+        Dim frm As New ShowDetails
+        frm.Populate(lDetalhe1)
+        frm.Show()
     End Sub
 
     Private Sub pnlDetalhe2_Click(sender As Object, e As EventArgs) Handles pnlDetalhe2.Click
-        Using frm As New ShowDetails
-            frm.Populate(lDetalhe2)
-            frm.Show()
-        End Using
+        Dim frm As New ShowDetails
+        frm.Populate(lDetalhe2)
+        frm.Show()
     End Sub
 
     Private Sub pnlDetalhe3_Click(sender As Object, e As EventArgs) Handles pnlDetalhe3.Click
-        Using frm As New ShowDetails
-            ' The detail list follows whichever year chart is on screen.
-            If AspPageBox3.Visible Then
-                frm.Populate(lDetalhe31)
-            Else
-                frm.Populate(lDetalhe32)
-            End If
-            frm.Show()
-        End Using
+        Dim frm As New ShowDetails
+        ' The detail list follows whichever year chart is on screen.
+        If AspPageBox3.Visible Then
+            frm.Populate(lDetalhe31)
+        Else
+            frm.Populate(lDetalhe32)
+        End If
+        frm.Show()
     End Sub
 
     Private Sub pnlDetalhe4_Click(sender As Object, e As EventArgs) Handles pnlDetalhe4.Click
-        Using frm As New ShowDetails
-            frm.Populate(lDetalhe4)
-            frm.Show()
-        End Using
+        Dim frm As New ShowDetails
+        frm.Populate(lDetalhe4)
+        frm.Show()
     End Sub
 End Class

@@ -79,16 +79,14 @@ Public Class Repetentes
     End Sub
 
     Private Sub pnlDetalhe1_Click(sender As Object, e As EventArgs) Handles pnlDetalhe1.Click
-        Using show As New ShowDetails()
-            show.Populate(lDetails1)
-            show.Show()
-        End Using
+        Dim show As New ShowDetails()
+        show.Populate(lDetails1)
+        show.Show()
     End Sub
 
     Private Sub pnlDetalhe2_Click(sender As Object, e As EventArgs) Handles pnlDetalhe2.Click
-        Using show As New ShowDetails()
-            show.Populate(lDetails2)
-            show.Show()
-        End Using
+        Dim show As New ShowDetails()
+        show.Populate(lDetails2)
+        show.Show()
     End Sub
 End Class
