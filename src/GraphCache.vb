@@ -5,6 +5,10 @@ Public Class GraphCache
     Public Property GWidth As Integer
     Public Property GHeight As Integer
     Public Property Titutlo As String
+    ''' <summary>
+    ''' Colour option of the accounting charts, e.g. "colors:['#123456']".
+    ''' </summary>
+    Public Property Cor As String
     Public Property RedLine As Integer
     Public Property DontSort As Boolean
     ''' <summary>
@@ -25,5 +29,10 @@ Public Class GraphCache
         Public Property DicValues2 As New Dictionary(Of String, String)
         Public Property Tooltip As String
     End Class
+
+    ''' <summary>
+    ''' The drawn chart as a data URL, sent back by the chart page.
+    ''' </summary>
+    Public Property ImagemBase64Url As String
 
 End Class

@@ -223,8 +223,6 @@ CREATE TABLE IF NOT EXISTS OrganizacaoPeriodo (
     AnoLetivo INT NOT NULL,
     Inicio DATE NULL,
     Fim DATE NULL,
-    DataInicio DATE NULL,
-    DataFim DATE NULL,
     DesignacaoCurta VARCHAR(20) NULL,           -- series label, e.g. '1.º S'
     Designacao VARCHAR(100) NULL,
     Intercalar TINYINT(1) NOT NULL DEFAULT 0,

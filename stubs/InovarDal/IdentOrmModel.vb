@@ -18,8 +18,23 @@ Namespace InovarDal.IdentOrmModel
         Public Property AnoLetivo As Integer
         Public Property Inicio As Date
         Public Property Fim As Date
+        ''' <summary>The same dates as Inicio and Fim, under the names part of the code reads.</summary>
         Public Property DataInicio As Date
+            Get
+                Return Inicio
+            End Get
+            Set(value As Date)
+                Inicio = value
+            End Set
+        End Property
         Public Property DataFim As Date
+            Get
+                Return Fim
+            End Get
+            Set(value As Date)
+                Fim = value
+            End Set
+        End Property
         ''' <summary>Short label, used as the series name of the charts (e.g. "1.º S").</summary>
         Public Property DesignacaoCurta As String
         Public Property Designacao As String
@@ -60,7 +75,7 @@ Namespace InovarDal.DataAcessFactorys
         ''' </summary>
         Public Shared Function GetAllPeriodosOrganizacoesDisponiveis(anoLetivo As Integer) As List(Of OrganizacaoPeriodo)
             Dim dt = SQL.Q([Shared].BdItem.Identificacao,
-                           "select Id, AnoLetivo, Inicio, Fim, DataInicio, DataFim, DesignacaoCurta, Designacao, Intercalar, Nivel, PeriodoClassico, DataAtivacao" &
+                           "select Id, AnoLetivo, Inicio, Fim, DesignacaoCurta, Designacao, Intercalar, Nivel, PeriodoClassico, DataAtivacao" &
                            " from " & DatabasePrefix() & "OrganizacaoPeriodo where AnoLetivo = @anoLetivo order by Inicio, Id",
                            SQL.Parameter("anoLetivo", anoLetivo))
             Dim result As New List(Of OrganizacaoPeriodo)
@@ -70,8 +85,6 @@ Namespace InovarDal.DataAcessFactorys
                     .AnoLetivo = RowValues.ToInt(row, "AnoLetivo"),
                     .Inicio = RowValues.ToDate(row, "Inicio"),
                     .Fim = RowValues.ToDate(row, "Fim"),
-                    .DataInicio = RowValues.ToDate(row, "DataInicio"),
-                    .DataFim = RowValues.ToDate(row, "DataFim"),
                     .DesignacaoCurta = RowValues.ToStr(row, "DesignacaoCurta"),
                     .Designacao = RowValues.ToStr(row, "Designacao"),
                     .Intercalar = RowValues.ToBool(row, "Intercalar"),

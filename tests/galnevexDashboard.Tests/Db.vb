@@ -16,6 +16,14 @@ Public Module Db
             SQL.SetConnectionString(BdItem.EnsinoBasico, ConfigurationManager.ConnectionStrings("dInovarPreCicloUm").ConnectionString)
             SQL.SetConnectionString(BdItem.Profissional, ConfigurationManager.ConnectionStrings("dInovarProfissional").ConnectionString)
             ready = True
+            ' Reference rows every test shares: school 1 counts in semesters from 2080 on, so
+            ' years before 2080 run in term mode and years from 2080 on in semester mode.
+            Exec(BdItem.Identificacao, "replace into Escola (PK_Escola, UsaSemestres, AnoInicialSemestres) values (1, 1, 2080);" &
+                 "replace into EscolasAgrupamento (PK_EscolasAgrupamento, Sigla, NomeEscola) values (1, 'ESA', 'Escola A'), (2, 'ESB', 'Escola B');" &
+                 "replace into NivelEnsino (IdNivelEnsino, Abreviatura) values (1, 'PRE'), (2, '1C'), (3, '2C'), (4, '3C'), (5, 'SEC');" &
+                 "replace into Nacionalidade_Misi (IdNacionalidade, Nacionalidade) values (620, 'Portuguesa'), (76, 'Brasileira'), (724, 'Espanhola');" &
+                 "replace into NomeAnoEscolar (Pk_NomeAnoEscolar, NomeAbreviadoParaTurma, Fk_NivelEnsino) values (1, 'Pré', 1), (5, '1.º', 2), (6, '2.º', 2), (7, '3.º', 2), (8, '4.º', 2)," &
+                 " (9, '5.º', 3), (10, '6.º', 3), (11, '7.º', 4), (12, '8.º', 4), (13, '9.º', 4), (14, '10.º', 5), (15, '11.º', 5), (16, '12.º', 5)")
         End If
         If System.Web.HttpContext.Current Is Nothing Then System.Web.HttpContext.Current = Launcher.NewHttpContext()
     End Sub
