@@ -2,6 +2,9 @@ Imports System.Configuration
 Imports InovarMais.Core
 Imports InovarMais.Core.Shared
 
+' The tests share one database and the UI thread's session, so they run one at a time.
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Points the SQL helper at the test MariaDB (App.config) as Form1 does, and gives the test
 ''' thread an HttpContext with a session, as the launcher gives the UI thread.
