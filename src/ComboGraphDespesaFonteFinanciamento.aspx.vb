@@ -9,6 +9,8 @@ Public Class ComboGraphDespesaFonteFinanciamento
         Dim id = Request.QueryString("ID_Graf")
         If Not SessionH.GrafSession.ContainsKey(id) Then Exit Sub
         Dim g = SessionH.GrafSession(id)
+        ' The page posts the drawn chart back as a data URL.
+        If Request.HttpMethod = "POST" Then g.ImagemBase64Url = Request.Form("ImagemBase64Url")
         Titutlo = g.Titutlo
         Cor = g.Cor
         ' A 400x300 graph gives "width:380px; height:265px;".
@@ -17,7 +19,7 @@ Public Class ComboGraphDespesaFonteFinanciamento
     End Sub
 
 
-    Private Sub BuildMulti(g As GraphCashe)
+    Private Sub BuildMulti(g As GraphCache)
         Dim data As New List(Of String)
         If g.DataSource.Count = 0 Then Exit Sub
         If g.DataSource.First.DicValues.Count = 0 Then Exit Sub

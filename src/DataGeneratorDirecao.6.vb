@@ -241,9 +241,8 @@ Partial Public Class DataGeneratorDirecao
             If professor < 0 Then Continue For
 
             Dim precisaSumario As Boolean = False
-            ' A scheduled lesson with a matching teacher-absence record counts as missing
-            ' regardless of any summary. Every field has to match, including shift and subject
-            ' type.
+            ' A scheduled lesson with a matching teacher-absence record needs no summary. Every
+            ' field has to match, including shift and subject type.
             Dim semSumario = faltas.Select(String.Join(" AND ", "Dia = '" & dia.ToSqlDate & "'",
                                                        "HoraInicio = '" & hi & "'",
                                                        "HoraTermo = '" & ht & "'",
@@ -255,7 +254,7 @@ Partial Public Class DataGeneratorDirecao
                                                        "TipoDisciplinaId = " & tipoDisc))
 
             If semSumario.Length > 0 Then
-                precisaSumario = True
+                Continue For
             End If
 
             If Not precisaSumario Then

@@ -141,7 +141,7 @@ Partial Public Class DataGeneratorDirecao
 
                 ' A summary written by a different teacher for the same slot does not cover this
                 ' teacher. The lesson still counts as missing for them.
-                If Not identifiedAsEmptyClass AndAlso Not Array.Exists(sumariosPresentes, Function(r) r.Try(Of Integer)(ProfessorSumario.Columns.Fk_Professor, 0) = professorId) Then
+                If Not identifiedAsEmptyClass AndAlso Not Array.Exists(sumariosPresentes, Function(r) r.Try(Of Integer)("ProfessorId", 0) = professorId) Then
                     identifiedAsEmptyClass = True
                 End If
             End If

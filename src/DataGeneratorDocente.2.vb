@@ -39,7 +39,7 @@ Partial Public Class DataGeneratorDocente
             "join AvaliacaoNotas n on a.NotaId = n.Id " &
             "where T2.AnoLectivo = @anoLetivo " & _
                 "and T2.PK_Turma IN (" & String.Join(", ", turmas) & ") " & _
-                "and n.valor {4} ({1}) " & _
+                "and n.valor {4} ({1}) and a.Momento = {0} " & _
                 "and T2.FK_Ano {2} (14, 15, 16) " & _
                 "and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data) " & _
             "group by FK_Escola, FK_Ano, Designacao "
@@ -275,7 +275,7 @@ Partial Public Class DataGeneratorDocente
             "join AvaliacaoNotas n on a.NotaId = n.Id " &
             "where t2.AnoLectivo = @anoLetivo " & _
                 "and T2.PK_Turma IN (" & String.Join(", ", turmas) & ") " & _
-                "and n.maximobase100 >= 50 " & _
+                "and n.maximobase100 >= 50 and a.Momento = {0} " & _
                 "and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data) " & _
             "group by FK_Escola, FK_Ano, Designacao "
 
@@ -287,7 +287,7 @@ Partial Public Class DataGeneratorDocente
             "join AvaliacaoNotas n on a.NotaId = n.Id " &
             "where t2.AnoLectivo = @anoLetivo " & _
                 "and T2.PK_Turma IN (" & String.Join(", ", turmas) & ") " & _
-                "and n.maximobase100 < 50 " & _
+                "and n.maximobase100 < 50 and a.Momento = {0} " & _
                 "and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data) " & _
             "group by FK_Escola, FK_Ano, Designacao "
 

@@ -163,8 +163,8 @@ Partial Public Class DataGeneratorDocente
       ' so later indexer reads and writes always find an existing key.
       If cInfo1Disciplina Is Nothing Then
         Dim infoNew As New Dictionary(Of String, Double)
-        infoNew.Add("F", CDbl(r.Try("NumFaltas", CInt(0))))
-        infoNew.Add("FP", 0)
+        infoNew.Add("F", If(r.Try("Tipo") = "F", CDbl(r.Try("NumFaltas", CInt(0))), 0))
+        infoNew.Add("FP", If(r.Try("Tipo") = "FP", CDbl(r.Try("NumFaltas", CInt(0))), 0))
 
         currTurma.dataSourceAbsentismoPorDisciplina.Add(
           New GraphCache.Info With {.SerieName = sName, .DicValues = infoNew})
@@ -180,8 +180,8 @@ Partial Public Class DataGeneratorDocente
       ' row of 5 for another discipline brings it to 8.
       If cInfo1Periodo Is Nothing Then
         Dim infoNew As New Dictionary(Of String, Double)
-        infoNew.Add("F", CDbl(r.Try("NumFaltas", CInt(0))))
-        infoNew.Add("FP", 0)
+        infoNew.Add("F", If(r.Try("Tipo") = "F", CDbl(r.Try("NumFaltas", CInt(0))), 0))
+        infoNew.Add("FP", If(r.Try("Tipo") = "FP", CDbl(r.Try("NumFaltas", CInt(0))), 0))
 
         currTurma.dataSourceAbsentismoPorPeriodo.Add(
           New GraphCache.Info With {.SerieName = momento, .DicValues = infoNew})
@@ -297,8 +297,8 @@ Partial Public Class DataGeneratorDocente
       ' Both keys are seeded here, so the indexer reads below on either Tipo always find a key.
       If cInfo1Disciplina Is Nothing Then
         Dim infoNew As New Dictionary(Of String, Double)
-        infoNew.Add("F", CDbl(r.Try("NumFaltas", CInt(0))))
-        infoNew.Add("FP", 0)
+        infoNew.Add("F", If(r.Try("Tipo") = "F", CDbl(r.Try("NumFaltas", CInt(0))), 0))
+        infoNew.Add("FP", If(r.Try("Tipo") = "FP", CDbl(r.Try("NumFaltas", CInt(0))), 0))
 
         currTurma.dataSourceAbsentismoPorDisciplina.Add(
           New GraphCache.Info With {.SerieName = sName, .DicValues = infoNew})
@@ -313,8 +313,8 @@ Partial Public Class DataGeneratorDocente
       ' is the same rule as the overload with fixed dates.
       If cInfo1Periodo Is Nothing Then
         Dim infoNew As New Dictionary(Of String, Double)
-        infoNew.Add("F", CDbl(r.Try("NumFaltas", CInt(0))))
-        infoNew.Add("FP", 0)
+        infoNew.Add("F", If(r.Try("Tipo") = "F", CDbl(r.Try("NumFaltas", CInt(0))), 0))
+        infoNew.Add("FP", If(r.Try("Tipo") = "FP", CDbl(r.Try("NumFaltas", CInt(0))), 0))
 
         currTurma.dataSourceAbsentismoPorPeriodo.Add(
           New GraphCache.Info With {.SerieName = strMomento, .DicValues = infoNew})

@@ -115,8 +115,8 @@ Partial Public Class DataGeneratorDocente
                 ' Both keys are seeded at creation, so the += reads further down always find F and
                 ' FP.
                 Dim val As New Dictionary(Of String, Double)
-                val("F") = row.Try("NumFaltas", 0)
-                val("FP") = 0
+                val("F") = If(row.Try("Tipo") = "F", row.Try("NumFaltas", 0), 0)
+                val("FP") = If(row.Try("Tipo") = "FP", row.Try("NumFaltas", 0), 0)
 
                 turmaData.dataSourceAbsentismoPorDisciplina.Add(New GraphCache.Info() With {
                                                                 .SerieName = serieName,
@@ -130,8 +130,8 @@ Partial Public Class DataGeneratorDocente
             Dim serieP As GraphCache.Info = turmaData.dataSourceAbsentismoPorPeriodo.Find(Function(s) s.SerieName = momento)
             If serieP Is Nothing Then
                 Dim val As New Dictionary(Of String, Double)
-                val("F") = row.Try("NumFaltas", 0)
-                val("FP") = 0
+                val("F") = If(row.Try("Tipo") = "F", row.Try("NumFaltas", 0), 0)
+                val("FP") = If(row.Try("Tipo") = "FP", row.Try("NumFaltas", 0), 0)
                 turmaData.dataSourceAbsentismoPorPeriodo.Add(New GraphCache.Info() With {
                                                                 .SerieName = momento,
                                                                 .DicValues = val
@@ -212,8 +212,8 @@ Partial Public Class DataGeneratorDocente
             Dim serie As GraphCache.Info = turmaData.dataSourceAbsentismoPorDisciplina.Find(Function(s) s.SerieName = serieName)
             If serie Is Nothing Then
                 Dim val As New Dictionary(Of String, Double)
-                val("F") = row.Try("NumFaltas", 0)
-                val("FP") = 0
+                val("F") = If(row.Try("Tipo") = "F", row.Try("NumFaltas", 0), 0)
+                val("FP") = If(row.Try("Tipo") = "FP", row.Try("NumFaltas", 0), 0)
                 turmaData.dataSourceAbsentismoPorDisciplina.Add(New GraphCache.Info() With {
                                                                 .SerieName = serieName,
                                                                 .DicValues = val
@@ -226,8 +226,8 @@ Partial Public Class DataGeneratorDocente
             Dim serieP As GraphCache.Info = turmaData.dataSourceAbsentismoPorPeriodo.Find(Function(s) s.SerieName = Momento_designacao)
             If serieP Is Nothing Then
                 Dim val As New Dictionary(Of String, Double)
-                val("F") = row.Try("NumFaltas", 0)
-                val("FP") = 0
+                val("F") = If(row.Try("Tipo") = "F", row.Try("NumFaltas", 0), 0)
+                val("FP") = If(row.Try("Tipo") = "FP", row.Try("NumFaltas", 0), 0)
                 turmaData.dataSourceAbsentismoPorPeriodo.Add(New GraphCache.Info() With {
                                                                 .SerieName = Momento_designacao,
                                                                 .DicValues = val

@@ -22,7 +22,7 @@ Partial Public Class DataGeneratorDocente
                 " from M_Turma " &
                 "join M_Matricula on PK_Turma = FK_Turma " &
                 "join " & SQL.GetBdName(BdItem.IDU) & ".dbo.M_MatriculaComportamentoAluno r on PK_Matricula = r.fk_matricula " &
-                "where AnoLectivo = @anoLetivo " &
+                "where AnoLectivo = @anoLetivo and r.aplicacaoorigem = 2 " &
                 "and pk_turma in (" & String.Join(", ", pksTurmas) & ") " &
                 "and FK_SituacaoDaMatricula in (1) " &
                 " and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data) " &
@@ -201,6 +201,9 @@ Partial Public Class DataGeneratorDocente
                 Dim AlunoNEE As Boolean = dr.Try(Of Boolean)("AlunoComNEE", False)
                 Dim ASE As String = dr.Try(Of String)("EscalaoAse", "")
                 Dim CEI As Boolean = dr.Try(Of Boolean)("AlunoCEI", False)
+                If idNacionalidade <> "620" Then
+                    turma.numEstrangeiros += 1
+                End If
                 If CEI Then
                     turma.numCEI += 1
                 End If

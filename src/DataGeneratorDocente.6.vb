@@ -161,10 +161,10 @@ Partial Public Class DataGeneratorDocente
         Dim todos As DataTable = Nothing
 
         For Each mnt In momentos
-            ' Only moments whose Id also appears in momentosAnteriores are queried; the output
-            ' loop applies the same filter, so if none match the tables stay Nothing and are
-            ' never read.
-            Dim mntant = momentosAnteriores.FirstOrDefault(Function(Q) Q.Id = mnt.id)
+            ' Only moments with a previous-year moment of the same PeriodoClassico are queried;
+            ' the output loop applies the same filter, so if none match the tables stay Nothing
+            ' and are never read.
+            Dim mntant = momentosAnteriores.FirstOrDefault(Function(Q) Q.PeriodoClassico = mnt.PeriodoClassico)
             If mntant Is Nothing Then Continue For
             Dim qpositivas As String
             ' A grade counts as positive at 50 or more on the 0–100 scale; {0} writes the
@@ -236,7 +236,7 @@ Partial Public Class DataGeneratorDocente
         Next
 
         For Each momento In momentos
-            Dim momentoAnterior = momentosAnteriores.FirstOrDefault(Function(Q) Q.Id = momento.id)
+            Dim momentoAnterior = momentosAnteriores.FirstOrDefault(Function(Q) Q.PeriodoClassico = momento.PeriodoClassico)
             If momentoAnterior Is Nothing Then Continue For
 
             ' DesignacaoCurta is the chart series name, so two moments sharing it write to the
@@ -273,7 +273,6 @@ Partial Public Class DataGeneratorDocente
             End If
 
             Dim positivasanerior As Integer = 0
-            ' momentoAnterior.Id equals momento.Id because of the lookup above.
             For Each rw In todosanoatual.Select("Momento = " & momentoAnterior.Id)
                 positivasanerior = positivasanerior + rw.Try("Positivas", 0)
             Next

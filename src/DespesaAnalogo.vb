@@ -8,13 +8,13 @@ Public Class DespesaAnalogo
         SimpleBarChart(graficoBarrasAnalogo, source.dataSourceDespesaAnalogo, "Despesa análogo (€)", Cor)
     End Sub
 
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cor As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
 
         Dim ID_Graf As String = System.Guid.NewGuid().ToString()
         ' Only the last chart's ID is kept, and GetImagensPNG reads it.
         SID1 = ID_Graf
 
-        galnevex.Dashboard.SessionH.GrafSession(ID_Graf) = New GraphCashe
+        galnevex.Dashboard.SessionH.GrafSession(ID_Graf) = New GraphCache
         Dashboard.SessionH.GrafSession(ID_Graf).DataSource = dtSource
         Dashboard.SessionH.GrafSession(ID_Graf).Titutlo = titulo
         Dashboard.SessionH.GrafSession(ID_Graf).Cor = cor

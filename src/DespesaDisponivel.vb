@@ -18,11 +18,11 @@ Public Class DespesaDisponivel
     ''' <summary>
     ''' A new GUID key per call; SID1 keeps the latest one for export.
     ''' </summary>
-    Private Sub SimpleBarChart(ByVal container As Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, cor As String)
+    Private Sub SimpleBarChart(ByVal container As Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, cor As String)
 
         Dim Gid As String = System.Guid.NewGuid.ToString
         SID1 = Gid
-        SessionH.GrafSession(Gid) = New GraphCashe
+        SessionH.GrafSession(Gid) = New GraphCache
         SessionH.GrafSession(Gid).DataSource = dtSource
         SessionH.GrafSession(Gid).Titutlo = titulo
         SessionH.GrafSession(Gid).Cor = cor

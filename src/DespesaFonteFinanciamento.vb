@@ -15,12 +15,12 @@ Public Class DespesaFonteFinanciamento
         MultipleBarWithAverageLine(graficoBarrasFonteFinanciamento, source.dataSourceDespesaFonteFinanciamento, "Ciclo despesa (€)", Cor)
     End Sub
 
-    Private Sub MultipleBarWithAverageLine(ByVal container As Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, cor As String)
+    Private Sub MultipleBarWithAverageLine(ByVal container As Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, cor As String)
 
         ' A new GUID key per call; SID1 keeps the latest one for export.
         Dim Gid As String = System.Guid.NewGuid.ToString
         SID1 = Gid
-        SessionH.GrafSession(Gid) = New GraphCashe
+        SessionH.GrafSession(Gid) = New GraphCache
         SessionH.GrafSession(Gid).DataSource = dtSource
         SessionH.GrafSession(Gid).Titutlo = titulo
         SessionH.GrafSession(Gid).Cor = cor

@@ -22,11 +22,11 @@ Public Class DespesaGeral
         SimplePieChart(graficoCircularReceita, source.dataSourceDespesaGeralCircular, "Orçamento da despesa por fase (€)", CorCircular)
     End Sub
 
-    Private Sub SimplePieChart(ByVal container As Hosts.AspPageBox, dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+    Private Sub SimplePieChart(ByVal container As Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
         ' A new GUID per render keys this chart's cache entry; SID2 keeps it for export.
         Dim Gid As String = System.Guid.NewGuid.ToString
         SID2 = Gid
-        SessionH.GrafSession(Gid) = New GraphCashe
+        SessionH.GrafSession(Gid) = New GraphCache
         SessionH.GrafSession(Gid).DataSource = dtSource
         SessionH.GrafSession(Gid).Titutlo = titulo
         SessionH.GrafSession(Gid).Cor = cor
@@ -39,11 +39,11 @@ Public Class DespesaGeral
         container.Update()
     End Sub
 
-    Private Sub SimpleBarChart(ByVal container As Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, cor As String)
+    Private Sub SimpleBarChart(ByVal container As Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, cor As String)
 
         Dim Gid As String = System.Guid.NewGuid.ToString
         SID1 = Gid
-        SessionH.GrafSession(Gid) = New GraphCashe
+        SessionH.GrafSession(Gid) = New GraphCache
         SessionH.GrafSession(Gid).DataSource = dtSource
         SessionH.GrafSession(Gid).Titutlo = titulo
         SessionH.GrafSession(Gid).Cor = cor

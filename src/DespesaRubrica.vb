@@ -16,12 +16,12 @@ Public Class DespesaRubrica
     Dim SID1 As String
 
     'Gráfico de Barras Simples
-    Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+    Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
         Dim GID = Guid.NewGuid().ToString
         SID1 = GID
         ' The chart page finds this entry by the ID_Graf query value, so it must be filled before
         ' Path is set below.
-        SessionH.GrafSession(GID) = New GraphCashe
+        SessionH.GrafSession(GID) = New GraphCache
         SessionH.GrafSession(GID).DataSource = dtSource
         SessionH.GrafSession(GID).Titutlo = titulo
         SessionH.GrafSession(GID).Cor = cor

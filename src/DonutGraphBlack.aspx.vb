@@ -12,9 +12,12 @@ Partial Public Class DonutGraphBlack
         Dim id As String = Request.QueryString("ID_Graf")
         ' The ID_Graf key must already be in the session dictionary, or the indexer throws.
         Dim g = SessionH.GrafSession(id)
+        ' The accounting pages post the drawn chart back as a data URL.
+        If Request.HttpMethod = "POST" Then g.ImagemBase64Url = Request.Form("ImagemBase64Url")
         style = "width:180px; height:150px;"
 
         Titutlo = g.Titutlo
+        Cor = g.Cor
 
         Dim Lista As New List(Of String)
         For Each i In g.DataSource

@@ -1,5 +1,6 @@
 Imports Microsoft.VisualBasic
 Imports System
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class EstatisticaContabilidade
     Inherits Gizmox.WebGUI.Forms.UserControl
 

@@ -20,14 +20,14 @@ Public Class FornecedorAnalogo
         SimpleBarChart(Me.graficoBarrasAnalogo, source.dataSourceFornecedorAnalogo, "Fornecedores análogo (€)", Cor)
     End Sub
 
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, cor As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, cor As String)
         Dim ID_Graf = System.Guid.NewGuid().ToString()
 
         ' Only the newest chart ID is kept, so after repeated Populate calls, export returns only
         ' the last chart.
         SID1 = ID_Graf
 
-        SessionH.GrafSession(ID_Graf) = New GraphCashe()
+        SessionH.GrafSession(ID_Graf) = New GraphCache()
 
         SessionH.GrafSession(ID_Graf).DataSource = dtSource
         SessionH.GrafSession(ID_Graf).Titutlo = titulo

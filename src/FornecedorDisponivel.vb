@@ -21,13 +21,13 @@ Public Class FornecedorDisponivel
         SimpleBarChart(Me.graficoBarrasReceitaDisponivel, source.dataSourceFornecedorDisponibilidade, "Pagamento por fornecedor (€)", Cor)
     End Sub
 
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, cor As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, cor As String)
         Dim ID_Graf = System.Guid.NewGuid().ToString()
 
         ' Each Populate makes a fresh GUID, so export always follows the most recent chart only.
         SID1 = ID_Graf
 
-        SessionH.GrafSession(ID_Graf) = New GraphCashe()
+        SessionH.GrafSession(ID_Graf) = New GraphCache()
         SessionH.GrafSession(ID_Graf).DataSource = dtSource
         SessionH.GrafSession(ID_Graf).Titutlo = titulo
         SessionH.GrafSession(ID_Graf).Cor = cor

@@ -19,14 +19,14 @@ Public Class FornecedorFonteFinanciamento
         MultipleBar(Me.graficoBarrasFonteFinanciamento, source.dataSourceFornecedorFonteFinanciamento, "Obrigação por fornecedor(€)", Cor)
     End Sub
 
-    Private Sub MultipleBar(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, cor As String)
+    Private Sub MultipleBar(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, cor As String)
 
         Dim ID_Graf = System.Guid.NewGuid().ToString()
 
         ' A new GUID per call means only the latest combo chart can be exported.
         SID1 = ID_Graf
 
-        SessionH.GrafSession(ID_Graf) = New GraphCashe()
+        SessionH.GrafSession(ID_Graf) = New GraphCache()
         SessionH.GrafSession(ID_Graf).DataSource = dtSource
         SessionH.GrafSession(ID_Graf).Titutlo = titulo
         SessionH.GrafSession(ID_Graf).Cor = cor

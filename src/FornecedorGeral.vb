@@ -11,12 +11,12 @@ Public Class FornecedorGeral
         SimpleBarChart(graficoBarrasVerticaisReceita, source.dataSourceFornecedorGeralBarras, "Fornecedores (€)", Cor)
         SimplePieChart(graficoCircularReceita, source.dataSourceFornecedorGeralCircular, "Fornecedores (€)", CorCircular)
     End Sub
-    Private Sub SimplePieChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cor As String)
+    Private Sub SimplePieChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         ' A fresh GUID per call gives each chart its own session cache entry, passed to the page
         ' as ID_Graf.
         Dim SID As String = Guid.NewGuid.ToString()
         SID2 = SID
-        SessionH.GrafSession(SID) = New GraphCashe
+        SessionH.GrafSession(SID) = New GraphCache
         SessionH.GrafSession(SID).DataSource = dtSource
         SessionH.GrafSession(SID).Titutlo = titulo
         SessionH.GrafSession(SID).Cor = cor
@@ -27,10 +27,10 @@ Public Class FornecedorGeral
         container.Path = "WebComponent/Graph/Fornecedor/DonutGraphFornecedorGeral.aspx?ID_Graf=" + SID
         container.Update()
     End Sub
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cor As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         Dim SID As String = Guid.NewGuid.ToString()
         SID1 = SID
-        SessionH.GrafSession(SID) = New GraphCashe
+        SessionH.GrafSession(SID) = New GraphCache
         SessionH.GrafSession(SID).DataSource = dtSource
         SessionH.GrafSession(SID).Titutlo = titulo
         SessionH.GrafSession(SID).Cor = cor

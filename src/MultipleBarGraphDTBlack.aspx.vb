@@ -24,10 +24,10 @@ Public Class MultipleBarGraphDTBlack
 
         For Each Serie In g.DataSource.OrderBy(Function(x) x.SerieName)
             Dim lVal As New List(Of String)
-            For Each val In Serie.DicValues
+            For Each v In Serie.DicValues
                 ' Rounds half away from zero, e.g. 2.345 gives 2.35, and turns a decimal comma
                 ' into a dot for script.
-                lVal.Add(Math.Round(val.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", "."))
+                lVal.Add(Math.Round(v.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", "."))
             Next
             l.Add("['" & Serie.SerieName & "'," & String.Join(",", lVal) & "]")
         Next

@@ -79,7 +79,7 @@ Public Class NewModelPersistence
         SQL.X(
             [Shared].BdItem.Identificacao,
             updateQuery.FormatWith(DataStoreName, PkField),
-            SQL.Parameter(Of String)("value", value.EscapeToSql),
+            SQL.Parameter(Of String)("value", value),
             SQL.Parameter(Of String)("key", key)
         )
     End Sub
@@ -93,7 +93,7 @@ Public Class NewModelPersistence
             [Shared].BdItem.Identificacao,
             insertQuery.FormatWith(DataStoreName),
             SQL.Parameter(Of String)("key", key),
-            SQL.Parameter(Of String)("value", value.EscapeToSql)
+            SQL.Parameter(Of String)("value", value)
         )
     End Sub
 

@@ -18,14 +18,14 @@ Public Class OrcAnalogo
 
     End Sub
 
-    Private Sub SimpleBarChart(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+    Private Sub SimpleBarChart(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
 
         Dim ID_Grafico As String = Guid.NewGuid.ToString() 'Gerando ID da session para o gráfico
         ' A new key on every call; SID1 keeps only the latest, so export follows the chart drawn
         ' last.
         SID1 = ID_Grafico
 
-        SessionH.GrafSession(ID_Grafico) = New GraphCashe()
+        SessionH.GrafSession(ID_Grafico) = New GraphCache()
         SessionH.GrafSession(ID_Grafico).DataSource = dtSource
         SessionH.GrafSession(ID_Grafico).Titutlo = titulo
         SessionH.GrafSession(ID_Grafico).Cor = cor

@@ -21,14 +21,14 @@ Public Class OrcDisponivel
 
     End Sub
 
-    Private Sub SimpleBarChartCabimento(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+    Private Sub SimpleBarChartCabimento(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
 
         Dim ID_Grafico As String = Guid.NewGuid.ToString() 'Gerando ID da session para o gráfico
         ' A new key on every call; earlier session entries are left in place and only the latest
         ' is exported.
         SID1 = ID_Grafico
 
-        SessionH.GrafSession(ID_Grafico) = New GraphCashe()
+        SessionH.GrafSession(ID_Grafico) = New GraphCache()
         SessionH.GrafSession(ID_Grafico).DataSource = dtSource
         SessionH.GrafSession(ID_Grafico).Titutlo = titulo
         SessionH.GrafSession(ID_Grafico).Cor = cor
@@ -42,12 +42,12 @@ Public Class OrcDisponivel
     End Sub
 
 
-    Private Sub SimpleBarChartLiquidacao(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+    Private Sub SimpleBarChartLiquidacao(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
 
         Dim ID_Grafico As String = Guid.NewGuid.ToString() 'Gerando ID da session para o gráfico
         SID2 = ID_Grafico
 
-        SessionH.GrafSession(ID_Grafico) = New GraphCashe()
+        SessionH.GrafSession(ID_Grafico) = New GraphCache()
         SessionH.GrafSession(ID_Grafico).DataSource = dtSource
         SessionH.GrafSession(ID_Grafico).Titutlo = titulo
         SessionH.GrafSession(ID_Grafico).Cor = cor

@@ -14,10 +14,10 @@ Public Class OrcFonteFinanciamento
     ''' Each call stores its data under a new GUID and keeps only that key in SID1, so GetImagensPNG
     ''' reads the latest chart.
     ''' </summary>
-    Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cor As String)
+    Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         Dim Gid As String = Guid.NewGuid().ToString()
         SID1 = Gid
-        SessionH.GrafSession(Gid) = New GraphCashe()
+        SessionH.GrafSession(Gid) = New GraphCache()
         SessionH.GrafSession(Gid).DataSource = dtSource
         SessionH.GrafSession(Gid).Titutlo = titulo
         SessionH.GrafSession(Gid).Cor = cor

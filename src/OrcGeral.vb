@@ -24,10 +24,10 @@ Public Class OrcGeral
     ''' A new GUID on every call means each Populate writes a new session entry. SID2 keeps only the
     ''' latest key.
     ''' </summary>
-    Private Sub SimplePieChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cor As String)
+    Private Sub SimplePieChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         Dim Gid As String = Guid.NewGuid().ToString()
         SID2 = Gid
-        SessionH.GrafSession(Gid) = New GraphCashe()
+        SessionH.GrafSession(Gid) = New GraphCache()
         SessionH.GrafSession(Gid).DataSource = dtSource
         SessionH.GrafSession(Gid).Titutlo = titulo
         SessionH.GrafSession(Gid).Cor = cor
@@ -40,10 +40,10 @@ Public Class OrcGeral
     End Sub
 
 
-    Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cor As String)
+    Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         Dim Gid As String = Guid.NewGuid().ToString()
         SID1 = Gid
-        SessionH.GrafSession(Gid) = New GraphCashe()
+        SessionH.GrafSession(Gid) = New GraphCache()
         SessionH.GrafSession(Gid).DataSource = dtSource
         SessionH.GrafSession(Gid).Titutlo = titulo
         SessionH.GrafSession(Gid).Cor = cor

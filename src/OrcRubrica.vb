@@ -23,12 +23,12 @@ Public Class OrcRubrica
         SimpleBarChart(graficoBarrasRubrica, source.dataSourceOrcamentoRubrica, "Orçamento da receita e despesa por rubrica (€)", Cor)
     End Sub
 
-    Private Sub SimpleBarChart(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cor As String)
+    Private Sub SimpleBarChart(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         ' A new GUID per call gives each render its own session cache slot, and SID1 keeps only
         ' the latest.
         Dim G = Guid.NewGuid.ToString
         SID1 = G
-        SessionH.GrafSession(G) = New GraphCashe
+        SessionH.GrafSession(G) = New GraphCache
         SessionH.GrafSession(G).DataSource = dtSource
         SessionH.GrafSession(G).Titutlo = titulo
         SessionH.GrafSession(G).Cor = cor

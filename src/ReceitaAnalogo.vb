@@ -19,12 +19,12 @@ Public Class ReceitaAnalogo
         SimpleBarChart(graficoBarrasAnalogo, source.dataSourceReceitaAnalogo, "Receita análogo (€)", Cor)
     End Sub
 
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
         ' Each call stores a new session entry under a fresh GUID, and SID1 keeps only the latest,
         ' so export reads the most recent chart.
         Dim SID As String = Guid.NewGuid.ToString()
         SID1 = SID
-        SessionH.GrafSession(SID) = New GraphCashe
+        SessionH.GrafSession(SID) = New GraphCache
         SessionH.GrafSession(SID).DataSource = dtSource
         SessionH.GrafSession(SID).Titutlo = titulo
         SessionH.GrafSession(SID).Cor = cor

@@ -18,12 +18,12 @@ Public Class ReceitaDisponivel
         SimpleBarChart(graficoBarrasReceitaDisponivel, source.dataSourceReceitaDisponibilidade, "Disponibilidade do orçamento da receita (€)", Cor)
     End Sub
 
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
         ' Each call stores a new session entry under a fresh GUID, and SID1 remembers only the
         ' last one.
         Dim SID As String = Guid.NewGuid.ToString()
         SID1 = SID
-        SessionH.GrafSession(SID) = New GraphCashe
+        SessionH.GrafSession(SID) = New GraphCache
         SessionH.GrafSession(SID).DataSource = dtSource
         SessionH.GrafSession(SID).Titutlo = titulo
         SessionH.GrafSession(SID).Cor = cor

@@ -19,12 +19,12 @@ Public Class ReceitaFonteFinanciamento
         MultipleBarWithAverageLine(graficoBarrasFonteFinanciamento, source.dataSourceReceitaFonteFinanciamento, "Orçamento da receita e despesa por fonte de financiamento (€)", Cor)
     End Sub
 
-    Private Sub MultipleBarWithAverageLine(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+    Private Sub MultipleBarWithAverageLine(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
         ' A fresh GUID per call keeps each render's entry apart, and SID1 holds only the latest
         ' key.
         Dim SID As String = Guid.NewGuid.ToString()
         SID1 = SID
-        SessionH.GrafSession(SID) = New GraphCashe
+        SessionH.GrafSession(SID) = New GraphCache
         SessionH.GrafSession(SID).DataSource = dtSource
         SessionH.GrafSession(SID).Titutlo = titulo
         SessionH.GrafSession(SID).Cor = cor

@@ -25,12 +25,12 @@ Public Class ReceitaGeral
                        "Comparação entre receita liquidada e recebida (€)", CorCircular)
     End Sub
 
-    Private Sub SimplePieChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+    Private Sub SimplePieChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
         ' A new key on every call, so each render gets its own cache entry.
         Dim id_session As String = Guid.NewGuid.ToString
 
         SID2 = id_session
-        SessionH.GrafSession(id_session) = New GraphCashe
+        SessionH.GrafSession(id_session) = New GraphCache
         SessionH.GrafSession(id_session).DataSource = dtSource
         SessionH.GrafSession(id_session).Titutlo = titulo
         SessionH.GrafSession(id_session).Cor = cor
@@ -43,11 +43,11 @@ Public Class ReceitaGeral
         container.Update()
     End Sub
 
-    Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, dtSource As List(Of GraphCashe.Info), titulo As String, cor As String)
+    Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
         Dim id_session As String = Guid.NewGuid.ToString
 
         SID1 = id_session
-        SessionH.GrafSession(id_session) = New GraphCashe
+        SessionH.GrafSession(id_session) = New GraphCache
         SessionH.GrafSession(id_session).DataSource = dtSource
         SessionH.GrafSession(id_session).Titutlo = titulo
         SessionH.GrafSession(id_session).Cor = cor

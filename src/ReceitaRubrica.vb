@@ -14,12 +14,12 @@ Public Class ReceitaRubrica
     Public Sub Populate(ByVal source As Estatistica)
         SimpleBarChart(graficoBarrasRubrica, source.dataSourceReceitaRubrica, "Receita liquidada e cobrada (€)", Cor)
     End Sub
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cor As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         ' Each call keys a new session entry by a fresh GUID, so earlier entries are left
         ' untouched.
         Dim SID As String = Guid.NewGuid().ToString
         SID1 = SID
-        SessionH.GrafSession(SID) = New GraphCashe()
+        SessionH.GrafSession(SID) = New GraphCache()
         SessionH.GrafSession(SID).DataSource = dtSource
         SessionH.GrafSession(SID).Titutlo = titulo
         SessionH.GrafSession(SID).Cor = cor

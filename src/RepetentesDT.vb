@@ -6,6 +6,7 @@ Public Class RepetentesDT
     Public Sub Populate(lContagem As Dictionary(Of Integer, Integer), lRetencoes As Dictionary(Of String, Integer))
 
         Dim l As New List(Of GraphCache.Info)
+        flowBox.Controls.Clear()
         ' Sorting by key puts the boxes in ascending order whatever the dictionary order is. For
         ' example, key 2 is labelled "2 x".
         For Each item In lContagem.OrderBy(Function(x) x.Key)

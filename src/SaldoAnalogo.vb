@@ -14,11 +14,11 @@ Public Class SaldoAnalogo
     Public Sub Populate(ByVal source As Estatistica)
         SimpleBarChart(graficoBarrasAnalogo, source.dataSourceSaldoAnalogo, "Saldo (€)", Cor)
     End Sub
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cor As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         Dim SID As String = Guid.NewGuid().ToString
         ' Only the latest chart's ID is kept; GetImagensPNG exports this single image.
         SID1 = SID
-        SessionH.GrafSession(SID) = New GraphCashe()
+        SessionH.GrafSession(SID) = New GraphCache()
         SessionH.GrafSession(SID).DataSource = dtSource
         SessionH.GrafSession(SID).Titutlo = titulo
         SessionH.GrafSession(SID).Cor = cor

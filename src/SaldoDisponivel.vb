@@ -18,11 +18,11 @@ Public Class SaldoDisponivel
     Public Sub Populate(ByVal source As Estatistica)
         SimpleBarChart(graficoBarrasReceitaDisponivel, source.dataSourceSaldoDisponibilidade, "Saldo disponivel para pagamento (€)", Cor)
     End Sub
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cor As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         ' A fresh GUID per call gives each chart its own session entry; SID1 keeps the latest.
         Dim SID As String = Guid.NewGuid().ToString
         SID1 = SID
-        SessionH.GrafSession(SID) = New GraphCashe()
+        SessionH.GrafSession(SID) = New GraphCache()
         SessionH.GrafSession(SID).DataSource = dtSource
         SessionH.GrafSession(SID).Titutlo = titulo
         SessionH.GrafSession(SID).Cor = cor

@@ -12,20 +12,20 @@ Public Class SaldoFonteFinanciamento
         MultipleBarWithAverageLine(graficoBarrasFonteFinanciamento, source.dataSourceSaldoFonteFinanciamento, "Saldo disponível para pagamento (€)", Cor)
     End Sub
 
-    Private Sub MultipleBarWithAverageLine(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cores As String)
+    Private Sub MultipleBarWithAverageLine(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cores As String)
 
 
         Dim keyT As String = Guid.NewGuid().ToString()
 
         Me.SID1 = keyT
 
-        GrafSession(keyT) = New GraphCashe()
-        GrafSession(keyT).DataSource = dtSource
-        GrafSession(keyT).Titutlo = titulo
-        GrafSession(keyT).Cor = cores
+        SessionH.GrafSession(keyT) = New GraphCache()
+        SessionH.GrafSession(keyT).DataSource = dtSource
+        SessionH.GrafSession(keyT).Titutlo = titulo
+        SessionH.GrafSession(keyT).Cor = cores
         ' Size is copied once, so resizing the container later does not reach the chart.
-        GrafSession(keyT).GWidth = container.Width
-        GrafSession(keyT).GHeight = container.Height
+        SessionH.GrafSession(keyT).GWidth = container.Width
+        SessionH.GrafSession(keyT).GHeight = container.Height
 
 
         ' ID_Graf must carry the same key the entry was stored under above.
@@ -45,11 +45,11 @@ Public Class SaldoFonteFinanciamento
 
     Private Function GetImagemPng(ByVal ID As String) As Byte()
 
-        If (GrafSession(ID) Is Nothing) Then
+        If (SessionH.GrafSession(ID) Is Nothing) Then
             Return Nothing
         End If
 
-        Dim temp As String = GrafSession(ID).ImagemBase64Url
+        Dim temp As String = SessionH.GrafSession(ID).ImagemBase64Url
 
         If (temp Is Nothing) Then
             Return Nothing

@@ -19,32 +19,32 @@ Public Class SaldoGeral
     End Sub
 
 
-    Private Sub SimplePieChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cores As String)
+    Private Sub SimplePieChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cores As String)
 
         ' A new key on every call, so SID2 always names the latest entry.
         Dim keyT As String = Guid.NewGuid().ToString()
 
         Me.SID2 = keyT
-        GrafSession(keyT) = New GraphCashe()
-        GrafSession(keyT).DataSource = dtSource
-        GrafSession(keyT).Titutlo = titulo
-        GrafSession(keyT).Cor = cores
-        GrafSession(keyT).GWidth = container.Width
-        GrafSession(keyT).GHeight = container.Height
+        SessionH.GrafSession(keyT) = New GraphCache()
+        SessionH.GrafSession(keyT).DataSource = dtSource
+        SessionH.GrafSession(keyT).Titutlo = titulo
+        SessionH.GrafSession(keyT).Cor = cores
+        SessionH.GrafSession(keyT).GWidth = container.Width
+        SessionH.GrafSession(keyT).GHeight = container.Height
         container.Path = "WebComponent/Graph/Saldo/DonutGraphSaldoGeral.aspx?ID_Graf=" + keyT
         container.Update()
 
     End Sub
 
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cores As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cores As String)
         Dim keytT As String = Guid.NewGuid().ToString()
         Me.SID1 = keytT
-        GrafSession(keytT) = New GraphCashe()
-        GrafSession(keytT).DataSource = dtSource
-        GrafSession(keytT).Titutlo = titulo
-        GrafSession(keytT).Cor = cores
-        GrafSession(keytT).GWidth = container.Width
-        GrafSession(keytT).GHeight = container.Height
+        SessionH.GrafSession(keytT) = New GraphCache()
+        SessionH.GrafSession(keytT).DataSource = dtSource
+        SessionH.GrafSession(keytT).Titutlo = titulo
+        SessionH.GrafSession(keytT).Cor = cores
+        SessionH.GrafSession(keytT).GWidth = container.Width
+        SessionH.GrafSession(keytT).GHeight = container.Height
         ' The page reads its data through ID_Graf, so this must be the key just stored.
         container.Path = "WebComponent/Graph/Saldo/SingleBarGraphSaldoGeral.aspx?ID_Graf=" + keytT
         container.Update()
@@ -66,11 +66,11 @@ Public Class SaldoGeral
 
     Private Function GetImagemPng(ByVal ID As String) As Byte()
 
-        If (GrafSession(ID) Is Nothing) Then
+        If (SessionH.GrafSession(ID) Is Nothing) Then
             Return Nothing
         End If
 
-        Dim temp As String = GrafSession(ID).ImagemBase64Url
+        Dim temp As String = SessionH.GrafSession(ID).ImagemBase64Url
 
         If (temp Is Nothing) Then
             Return Nothing

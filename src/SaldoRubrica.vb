@@ -14,16 +14,16 @@ Public Class SaldoRubrica
 
     End Sub
 
-    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCashe.Info), ByVal titulo As String, ByVal cores As String)
+    Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cores As String)
         ' Each call stores a new key, so GetImagensPNG only sees the latest chart.
         Dim keytT As String = Guid.NewGuid().ToString()
         Me.SID1 = keytT
-        GrafSession(keytT) = New GraphCashe()
-        GrafSession(keytT).DataSource = dtSource
-        GrafSession(keytT).Titutlo = titulo
-        GrafSession(keytT).Cor = cores
-        GrafSession(keytT).GWidth = container.Width
-        GrafSession(keytT).GHeight = container.Height
+        SessionH.GrafSession(keytT) = New GraphCache()
+        SessionH.GrafSession(keytT).DataSource = dtSource
+        SessionH.GrafSession(keytT).Titutlo = titulo
+        SessionH.GrafSession(keytT).Cor = cores
+        SessionH.GrafSession(keytT).GWidth = container.Width
+        SessionH.GrafSession(keytT).GHeight = container.Height
         container.Path = "WebComponent/Graph/Saldo/SingleBarGraphSaldoRubrica.aspx?ID_Graf=" + keytT
         container.Update()
 
@@ -41,11 +41,11 @@ Public Class SaldoRubrica
 
     Private Function GetImagemPng(ByVal ID As String) As Byte()
 
-        If (GrafSession(ID) Is Nothing) Then
+        If (SessionH.GrafSession(ID) Is Nothing) Then
             Return Nothing
         End If
 
-        Dim temp As String = GrafSession(ID).ImagemBase64Url
+        Dim temp As String = SessionH.GrafSession(ID).ImagemBase64Url
 
         If (temp Is Nothing) Then
             Return Nothing

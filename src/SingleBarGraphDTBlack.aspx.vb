@@ -5,12 +5,16 @@ Public Class SingleBarGraphDTBlack
     Public Property TheData As String
     Public Property maxValue As String
     Public Property style As String
+    Public Property Cor As String
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim ID_Graf = Request.QueryString("ID_Graf")
         If SessionH.GrafSession.ContainsKey(ID_Graf) = False Then Return
         Dim g = SessionH.GrafSession(ID_Graf)
+        ' The accounting pages post the drawn chart back as a data URL.
+        If Request.HttpMethod = "POST" Then g.ImagemBase64Url = Request.Form("ImagemBase64Url")
         Titutlo = g.Titutlo
+        Cor = g.Cor
         style = "width:" & g.GWidth - 20 & "px; height:" & g.GHeight - 35 & "px;"
         BuildMulti(g)
     End Sub
@@ -24,13 +28,13 @@ Public Class SingleBarGraphDTBlack
         ' DontSort keeps the source order of series; otherwise series are ordered by name.
         For Each Serie In If(g.DontSort = False, g.DataSource.OrderBy(Function(x) x.SerieName), g.DataSource)
             Dim lVal As New List(Of String)
-            For Each val In Serie.DicValues
-                lVal.Add(Math.Round(val.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", "."))
+            For Each v In Serie.DicValues
+                lVal.Add(Math.Round(v.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", "."))
             Next
             l.Add("['" & Serie.SerieName & "'," & String.Join(",", lVal) & "]")
         Next
         TheData = "[" & String.Join(",", l) & "]"
         ' Scans values from every series and is unrounded, unlike the plotted values.
-        maxValue = g.DataSource.SelectMany(Function(x) x.DicValues).Select(Function(x) x.Value).Max.ToString
+        maxValue = g.DataSource.SelectMany(Function(x) x.DicValues).Select(Function(x) x.Value).Max.ToString.Replace(",", ".")
     End Sub
 End Class

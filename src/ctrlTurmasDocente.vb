@@ -102,6 +102,7 @@ Public Class ctrlTurmasDocente
 
 		' Reads dadosTurma, so Populate must have run before the first click.
 		If Not detailAlreadyFilled Then LineChart(aspDetail, dadosTurma.dataSourceAbsentismoPorDisciplina, "")
+		detailAlreadyFilled = True
 
 		' The flip must stay after both visibility checks, or each click would show the wrong
 		' panel.

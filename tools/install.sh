@@ -5,6 +5,8 @@ need=()
 command -v mono >/dev/null || need+=(mono-complete)
 command -v mariadbd >/dev/null || need+=(mariadb-server)
 command -v xvfb-run >/dev/null || need+=(xvfb xauth)
+command -v fastcgi-mono-server4 >/dev/null || need+=(mono-fastcgi-server4)
+command -v nginx >/dev/null || need+=(nginx-light)
 if [ ${#need[@]} -gt 0 ]; then
   apt-get update -q
   DEBIAN_FRONTEND=noninteractive apt-get install -y -q "${need[@]}"

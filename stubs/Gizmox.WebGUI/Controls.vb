@@ -241,9 +241,16 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.FlowLayoutPanel
     End Class
 
-    ''' <summary>The Windows Forms tab control.</summary>
+    ''' <summary>The Windows Forms tab control; the designer brackets its set-up in BeginInit/EndInit, which have nothing to do here.</summary>
     Public Class TabControl
         Inherits SWF.TabControl
+        Implements System.ComponentModel.ISupportInitialize
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
     End Class
 
     ''' <summary>The Windows Forms tab page.</summary>

@@ -30,9 +30,12 @@ Namespace InovarMais.Core.Extensions.Collections
             Return result
         End Function
 
-        ''' <summary>The items joined with "," (1,2,3), for SQL IN lists.</summary>
+        ''' <summary>
+        ''' The items joined with "," (1,2,3), for SQL IN lists. Takes a List so that VB prefers it to
+        ''' ServiceStack's ToCsv(Of T)(T), which the project-wide ServiceStack import also offers.
+        ''' </summary>
         <Extension>
-        Public Function ToCsv(Of T)(list As IEnumerable(Of T)) As String
+        Public Function ToCsv(Of T)(list As List(Of T)) As String
             If list Is Nothing Then Return ""
             Return String.Join(",", list)
         End Function

@@ -20,6 +20,10 @@ Namespace InovarMais.Core
         Private ReadOnly UnionWord As New Regex("\bUNION\b", Opts)
         Private ReadOnly OrderBy As New Regex("\bORDER\s+BY\b", Opts)
         Private ReadOnly Qualifier As New Regex("(?<![\w\]])(?:\[[^\]]+\]|\w+)\.(?=[\[\w])", Opts)
+        ' SQL Server's INFORMATION_SCHEMA.TABLES lists the current database's tables only.
+        Private ReadOnly SchemaTablesWhere As New Regex("\bINFORMATION_SCHEMA\.TABLES\s+WHERE\b", Opts)
+        ' A column of type text in CREATE TABLE: SQL Server's holds 2 GB, MariaDB's TEXT 64 KB.
+        Private ReadOnly TextColumn As New Regex("(?<=\bCREATE\s+TABLE\b[^']*[\w\]]\s+)TEXT(?=\s*[,)])", Opts)
 
         Public Function Translate(sql As String) As String
             If String.IsNullOrEmpty(sql) Then Return sql
@@ -28,6 +32,8 @@ Namespace InovarMais.Core
             sql = GetDateCall.Replace(sql, "NOW()")
             sql = DatePartDw.Replace(sql, "DAYOFWEEK(")
             sql = RewriteConvert(sql)
+            sql = SchemaTablesWhere.Replace(sql, "information_schema.tables where table_schema = database() and")
+            sql = TextColumn.Replace(sql, "LONGTEXT")
             sql = RewriteOrderByAfterUnion(sql)
             sql = RewriteIfExists(sql)
             Return sql

@@ -18,6 +18,10 @@ Public Module Launcher
     ''' A request context for this machine with an empty in-process session.
     ''' </summary>
     Public Function NewHttpContext() As HttpContext
+        ' An ASP.NET host gives its application domain a virtual and a physical root; System.Web
+        ' reads the configuration through them once a request context is current.
+        AppDomain.CurrentDomain.SetData(".appVPath", "/")
+        AppDomain.CurrentDomain.SetData(".appPath", AppDomain.CurrentDomain.BaseDirectory)
         Dim context As New HttpContext(New HttpRequest("", "http://localhost/", ""), New HttpResponse(New StringWriter()))
         SessionStateUtility.AddHttpSessionStateToContext(context, New HttpSessionStateContainer(Guid.NewGuid().ToString(), New SessionStateItemCollection(), New HttpStaticObjectsCollection(), 20, True, HttpCookieMode.UseCookies, SessionStateMode.InProc, False))
         Return context
