@@ -194,79 +194,82 @@ Partial Public Class DataGeneratorDirecao
 
             Dim isLastPeriodo As Boolean = (momentos.Count - 1) = currentPeriodo
 
-            Dim inicio = momento.Fim
+            Dim fim = momento.Fim
             If Not isLastPeriodo Then
-                inicio = momentos(currentPeriodo + 1).Fim
+                fim = momentos(currentPeriodo + 1).Inicio
             End If
 
-            Dim fim = inicio
+            Dim inicio = momento.Inicio
             Dim lFaltasP = lFaltas.FindAll(Function(x) x.DataFalta >= inicio AndAlso x.DataFalta <= fim)
 
-            If lFaltasP.Any = False Then Continue For
+            For Each turmaFaltas In lFaltasP.Select(Function(l) New With {Key l.FK_EscolaAgrupamento, Key l.FK_Ano, Key l.Designacao}).Distinct()
 
-            Dim idEscolaAgrupamento = lFaltasP.FirstOrDefault().FK_EscolaAgrupamento
-            Dim idAno = lFaltasP.FirstOrDefault().FK_Ano
-            Dim designacao = lFaltasP.FirstOrDefault().Designacao
+                Dim idEscolaAgrupamento = turmaFaltas.FK_EscolaAgrupamento
+                Dim idAno = turmaFaltas.FK_Ano
+                Dim designacao = turmaFaltas.Designacao
+                Dim lFaltasT = lFaltasP.FindAll(Function(x) x.FK_EscolaAgrupamento = idEscolaAgrupamento AndAlso x.FK_Ano = idAno AndAlso x.Designacao = designacao)
 
-            Dim nomeTurmaEscola = BuildClassName(idEscolaAgrupamento, idAno, designacao, True)
+                Dim nomeTurmaEscola = BuildClassName(idEscolaAgrupamento, idAno, designacao, True)
 
-            Dim turma = data.lTurmas.Find(Function(f) f.nomeTurmaEscola = nomeTurmaEscola)
-            ''Se a turma não existir criar
-            If turma Is Nothing Then
-                turma = New DashBoardSupervisor.Turma()
-                turma.nomeTurmaEscola = nomeTurmaEscola
-                turma.idAno = idAno
-                turma.idEscola = idEscolaAgrupamento
-                ' Marks the class as vocational, which the grade method never does when it
-                ' creates a class.
-                turma.isProfissional = True
-                data.lTurmas.Add(turma)
-
-            End If
-
-            Dim disciplinas = lFaltasP.Select(Function(x) x.Sigla).Distinct()
-
-            For Each disciplina In disciplinas
-                ' This copy gives the lambdas below their own variable instead of capturing
-                ' the loop variable.
-                Dim zzz = disciplina
-
-                Dim TotalFaltas = lFaltasP.Where(Function(x) x.Sigla = zzz).Sum(Function(x) x.NumFaltas)
-                Dim TotalFaltasProvas = lFaltasP.Where(Function(x) x.Sigla = zzz).Sum(Function(x) x.NumFaltas)
-
-                ''Se existir atualizar o valor
-                Dim dataSource = turma.dataSourceAbsentismoPorDisciplina.Find(Function(f) f.SerieName = zzz)
-                ' The per-subject series is keyed by Sigla and its values are assigned, so a
-                ' later moment replaces what an earlier one wrote for the same subject.
-                If dataSource Is Nothing Then
-                    Dim dic As New Dictionary(Of String, Double)()
-                    dic("F") = TotalFaltas
-                    dic("FP") = TotalFaltasProvas
-                    turma.dataSourceAbsentismoPorDisciplina.Add(New GraphCache.Info() With {.SerieName = zzz, .DicValues = dic})
-                Else
-                    dataSource.DicValues("F") = TotalFaltas
-                    dataSource.DicValues("FP") = TotalFaltasProvas
+                Dim turma = data.lTurmas.Find(Function(f) f.nomeTurmaEscola = nomeTurmaEscola)
+                ''Se a turma não existir criar
+                If turma Is Nothing Then
+                    turma = New DashBoardSupervisor.Turma()
+                    turma.nomeTurmaEscola = nomeTurmaEscola
+                    turma.idAno = idAno
+                    turma.idEscola = idEscolaAgrupamento
+                    ' Marks the class as vocational, which the grade method never does when it
+                    ' creates a class.
+                    turma.isProfissional = True
+                    data.lTurmas.Add(turma)
 
                 End If
 
-                ' The per-period series uses the moment's short name, so moments with the same
-                ' short name share one entry and their totals are added together.
-                Dim nomePeriodoAbreviado = momento.DesignacaoCurta
-                ''Se existir atualizar o valor
-                Dim dataSourceData = turma.dataSourceAbsentismoPorPeriodo.Find(Function(f) f.SerieName = nomePeriodoAbreviado)
-                If dataSourceData Is Nothing Then
-                    Dim dic As New Dictionary(Of String, Double)()
-                    dic("F") = TotalFaltas
-                    dic("FP") = TotalFaltasProvas
-                    turma.dataSourceAbsentismoPorPeriodo.Add(New GraphCache.Info() With {.SerieName = nomePeriodoAbreviado, .DicValues = dic})
-                Else
-                    ' Per-period totals are added across subjects and moments, whereas the
-                    ' per-subject values above are assigned. Both keys exist because they are
-                    ' created together a few lines up.
-                    dataSourceData.DicValues("F") += TotalFaltas
-                    dataSourceData.DicValues("FP") += TotalFaltasProvas
+                Dim disciplinas = lFaltasT.Select(Function(x) x.Sigla).Distinct()
 
-                End If
+                For Each disciplina In disciplinas
+                    ' This copy gives the lambdas below their own variable instead of capturing
+                    ' the loop variable.
+                    Dim zzz = disciplina
+
+                    Dim TotalFaltas = lFaltasT.Where(Function(x) x.Sigla = zzz AndAlso x.Tipo = "F").Sum(Function(x) x.NumFaltas)
+                    Dim TotalFaltasProvas = lFaltasT.Where(Function(x) x.Sigla = zzz AndAlso x.Tipo = "FP").Sum(Function(x) x.NumFaltas)
+
+                    ''Se existir atualizar o valor
+                    Dim dataSource = turma.dataSourceAbsentismoPorDisciplina.Find(Function(f) f.SerieName = zzz)
+                    ' The per-subject series is keyed by Sigla and its values are assigned, so a
+                    ' later moment replaces what an earlier one wrote for the same subject.
+                    If dataSource Is Nothing Then
+                        Dim dic As New Dictionary(Of String, Double)()
+                        dic("F") = TotalFaltas
+                        dic("FP") = TotalFaltasProvas
+                        turma.dataSourceAbsentismoPorDisciplina.Add(New GraphCache.Info() With {.SerieName = zzz, .DicValues = dic})
+                    Else
+                        dataSource.DicValues("F") = TotalFaltas
+                        dataSource.DicValues("FP") = TotalFaltasProvas
+
+                    End If
+
+                    ' The per-period series uses the moment's short name, so moments with the same
+                    ' short name share one entry and their totals are added together.
+                    Dim nomePeriodoAbreviado = momento.DesignacaoCurta
+                    ''Se existir atualizar o valor
+                    Dim dataSourceData = turma.dataSourceAbsentismoPorPeriodo.Find(Function(f) f.SerieName = nomePeriodoAbreviado)
+                    If dataSourceData Is Nothing Then
+                        Dim dic As New Dictionary(Of String, Double)()
+                        dic("F") = TotalFaltas
+                        dic("FP") = TotalFaltasProvas
+                        turma.dataSourceAbsentismoPorPeriodo.Add(New GraphCache.Info() With {.SerieName = nomePeriodoAbreviado, .DicValues = dic})
+                    Else
+                        ' Per-period totals are added across subjects and moments, whereas the
+                        ' per-subject values above are assigned. Both keys exist because they are
+                        ' created together a few lines up.
+                        dataSourceData.DicValues("F") += TotalFaltas
+                        dataSourceData.DicValues("FP") += TotalFaltasProvas
+
+                    End If
+                Next
+
             Next
 
             currentPeriodo += 1

@@ -42,27 +42,27 @@ Partial Public Class DataGeneratorDirecao
 
 
             If diaSemana = 2 Then
-                faltasPorDiaTeorico = row.Try("FaltasPorDia", 0)
+                faltasPorDiaTeorico += row.Try("FaltasPorDia", 0)
             End If
 
             If diaSemana = 3 Then
-                faltasPorDiaPratico = row.Try("FaltasPorDia", 0)
+                faltasPorDiaPratico += row.Try("FaltasPorDia", 0)
             End If
 
             If diaSemana = 4 Then
-                faltasPorDiaDoisTurnos = row.Try("FaltasPorDia", 0)
+                faltasPorDiaDoisTurnos += row.Try("FaltasPorDia", 0)
             End If
 
             If diaSemana = 5 Then
-                faltasPorDiaSobTerra = row.Try("FaltasPorDia", 0)
+                faltasPorDiaSobTerra += row.Try("FaltasPorDia", 0)
             End If
 
             If diaSemana = 6 Then
-                faltasPorDiaEstagio = row.Try("FaltasPorDia", 0)
+                faltasPorDiaEstagio += row.Try("FaltasPorDia", 0)
             End If
 
             If diaSemana = 7 Then
-                faltasPorDiaSabados = row.Try("FaltasPorDia", 0)
+                faltasPorDiaSabados += row.Try("FaltasPorDia", 0)
             End If
 
         Next

@@ -121,7 +121,7 @@ Partial Public Class DataGeneratorDirecao
 
         'Profissional
         If temProfissional Then
-            qApoio = "select distinct c.Sigla, m.fk_aluno, t.fk_ano from M_Turma t join M_Matricula m on t.PK_Turma = m.FK_Aluno join M_LinhaMatricula on m.PK_Matricula = FK_Matricula join A_FichaAlunoApoio fa on t.AnoLectivo = fa.AnoLectivo and m.FK_Aluno = fa.FK_Aluno join C_Disciplina c on fa.fk_disciplina = pk_disciplina" &
+            qApoio = "select distinct c.Sigla, m.fk_aluno, t.fk_ano from M_Turma t join M_OfertaCurricular on t.PK_Turma = FK_Turma join M_OfertaTurno on PK_OfertaCurricular = FK_OfertaCurricular join M_LinhaMatricula on PK_OfertaTurno = FK_OfertaTurno join M_Matricula m on m.PK_Matricula = FK_Matricula join A_FichaAlunoApoio fa on t.AnoLectivo = fa.AnoLectivo and m.FK_Aluno = fa.FK_Aluno join C_Disciplina c on fa.fk_disciplina = pk_disciplina" &
                               " where t.AnoLectivo = @anoLetivo and FK_SituacaoMatricula = 1  and (DataSituacao is null or DataSituacao > @Data)"
 
             dApoio = SQL.Q(BdItem.Profissional, qApoio, SQL.Parameter(Of Int32)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", dataSituacao))

@@ -74,8 +74,8 @@ Partial Public Class DataGeneratorDirecao
                         valores("FP") = numFP
                         turma.dataSourceAbsentismoPorPeriodo.Add(New GraphCache.Info With {.SerieName = periodo, .DicValues = valores})
                     Else
-                        infoPeriodo.DicValues("F") = numF
-                        infoPeriodo.DicValues("FP") = numFP
+                        infoPeriodo.DicValues("F") += numF
+                        infoPeriodo.DicValues("FP") += numFP
                     End If
                 Next
             Next
