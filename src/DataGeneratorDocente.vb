@@ -186,7 +186,7 @@ Partial Public Class DataGeneratorDocente
                 Return
             End If
 
-            Dim idProfessorPAA As Integer = New LigacaoUtilizadorProfessor(LigacaoUtilizadorProfessor.Columns.Fk_Professor, idProfessor).Fk_Utilizador
+            Dim idProfessorPAA As Integer = New LigacaoUtilizadorProfessor(LigacaoUtilizadorProfessor.Columns.Fk_Professor, idProfessor).Fk_Professor
 
             Dim client2 As New RestClient(pp)
             Dim request2 As New RestRequest("/api/userPerformedActivities/" & anoLetivo & "/" & idProfessorPAA, Method.GET)

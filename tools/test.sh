@@ -6,6 +6,7 @@ ROOT="$(cd "$(dirname "$0")/.." && pwd)"
 "$ROOT/tools/mariadb.sh"
 dotnet build "$ROOT/stubs/Launcher/Launcher.vbproj" -nologo -v q -clp:ErrorsOnly
 dotnet build "$ROOT/stubs/Paa/Paa.vbproj" -nologo -v q -clp:ErrorsOnly
+dotnet build "$ROOT/stubs/EstatisticaHost/EstatisticaHost.vbproj" -nologo -v q -clp:ErrorsOnly
 dotnet build "$ROOT/tests/galnevexDashboard.Tests/galnevexDashboard.Tests.vbproj" -nologo -v q -clp:ErrorsOnly
 RUNNER="$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)"
 OUT="$ROOT/tests/galnevexDashboard.Tests/bin/results.xml"

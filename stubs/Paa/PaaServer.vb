@@ -4,7 +4,7 @@
 '   GET /api/performedActivities/{year}                {"value": % performed of the year's activities, "redLine": N}
 '   GET /api/userPerformedActivities/{year}/{teacher}  the same over the teacher's activities of the year
 '   GET /api/userActivities/{year}/{teacher}           the number of the teacher's activities of the year
-' {teacher} is the teacher's PAA id, the Fk_Utilizador that LigacaoUtilizadorProfessor links to the teacher.
+' {teacher} is the teacher's PAA id, which the Docente view reads through LigacaoUtilizadorProfessor.
 ' Start: galnevex.Dashboard.Paa.exe port [--redline N] [--file F] [year teacher planned|performed]...
 ' The file holds the same triples, one activity a line; "#" starts a comment. The red line defaults to 50.
 Imports System.IO

@@ -17,7 +17,7 @@ Public Class PaaTests
 
     Public Sub New()
         Db.Exec(BdItem.Identificacao, Cleanup)
-        ' Teacher 78500 is user 78001 in the PAA.
+        ' Teacher 78500 has a link row, whose teacher id the Docente view sends to the PAA.
         Db.Exec(BdItem.Identificacao, "insert into LigacaoUtilizadorProfessor (PK_LigacaoUtilizadorProfessor, Fk_Utilizador, Fk_Professor) values (78000, 78001, 78500)")
     End Sub
 
@@ -39,8 +39,8 @@ Public Class PaaTests
 
     <Fact>
     Public Sub DirecaoAndDocenteShowTheServersFigures()
-        ' 2078: user 78001 performed 2 of 3, user 78002 1 of 2; user 78001's 2077 activities do not count.
-        StartServer("--redline 65", "2078 78001 performed", "2078 78001 performed", "2078 78001 planned", "2078 78002 performed", "2078 78002 planned", "2077 78001 planned", "2077 78001 planned")
+        ' 2078: teacher 78500 performed 2 of 3, teacher 78501 1 of 2; 78500's 2077 activities do not count.
+        StartServer("--redline 65", "2078 78500 performed", "2078 78500 performed", "2078 78500 planned", "2078 78501 performed", "2078 78501 planned", "2077 78500 planned", "2077 78500 planned")
 
         Dim direcao = New DataGeneratorDirecao(2078, False, False, "key").data.dataSourceAtividadesRealizadas.Single()
         Assert.Equal({60.0, 65.0}, {direcao.DicValues(" "), direcao.RedLine})
@@ -52,7 +52,7 @@ Public Class PaaTests
 
     <Fact>
     Public Sub AYearWithoutActivitiesShowsZeroAndARequestWithoutKeyIsRefused()
-        StartServer("--redline 65", "2077 78001 performed")
+        StartServer("--redline 65", "2077 78500 performed")
 
         Dim direcao = New DataGeneratorDirecao(2078, False, False, "key").data.dataSourceAtividadesRealizadas.Single()
         Assert.Equal({0.0, 65.0}, {direcao.DicValues(" "), direcao.RedLine})
