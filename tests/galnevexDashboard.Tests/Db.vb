@@ -1,16 +1,13 @@
 Imports System.Configuration
 Imports InovarMais.Core
 Imports InovarMais.Core.Shared
-Imports System.Web
-Imports System.Web.SessionState
 
 ' The tests share one database and the UI thread's session, so they run one at a time.
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Points the SQL helper at the test MariaDB (App.config) as Form1 does, and gives the test
-''' thread an HttpContext with a session, as the launcher gives the UI thread (without the
-''' launcher's application root, so System.Web keeps reading the test domain's configuration).
+''' thread an HttpContext with a session, as the launcher gives the UI thread.
 ''' </summary>
 Public Module Db
 
@@ -31,14 +28,7 @@ Public Module Db
                  "replace into NomeAnoEscolar (Pk_NomeAnoEscolar, NomeAbreviadoParaTurma, Fk_NivelEnsino) values (1, 'Pré', 1), (5, '1.º', 2), (6, '2.º', 2), (7, '3.º', 2), (8, '4.º', 2)," &
                  " (9, '5.º', 3), (10, '6.º', 3), (11, '7.º', 4), (12, '8.º', 4), (13, '9.º', 4), (14, '10.º', 5), (15, '11.º', 5), (16, '12.º', 5)")
         End If
-        If System.Web.HttpContext.Current Is Nothing Then
-            ' ServiceStack.Text reads its settings once; it does so before a request context is
-            ' current, as System.Web then reads the configuration of an ASP.NET host.
-            ServiceStack.Text.JsConfig.Reset()
-            Dim context As New HttpContext(New HttpRequest("", "http://localhost/", ""), New HttpResponse(New IO.StringWriter()))
-            SessionStateUtility.AddHttpSessionStateToContext(context, New HttpSessionStateContainer("test", New SessionStateItemCollection(), New HttpStaticObjectsCollection(), 20, True, HttpCookieMode.UseCookies, SessionStateMode.InProc, False))
-            HttpContext.Current = context
-        End If
+        If System.Web.HttpContext.Current Is Nothing Then System.Web.HttpContext.Current = Launcher.NewHttpContext()
     End Sub
 
     ''' <summary>
