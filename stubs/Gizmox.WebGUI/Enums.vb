@@ -5,7 +5,6 @@
 Namespace Gizmox.WebGUI.Forms
 
     Public Enum DockStyle
-        None = 0
         Top = 1
         Bottom = 2
         Left = 3
@@ -15,7 +14,6 @@ Namespace Gizmox.WebGUI.Forms
 
     <Flags>
     Public Enum AnchorStyles
-        None = 0
         Top = 1
         Bottom = 2
         Left = 4
@@ -23,15 +21,12 @@ Namespace Gizmox.WebGUI.Forms
     End Enum
 
     Public Enum ImageLayout
-        None = 0
-        Tile = 1
         Center = 2
         Stretch = 3
         Zoom = 4
     End Enum
 
     Public Enum SizeType
-        AutoSize = 0
         Absolute = 1
         Percent = 2
     End Enum
@@ -45,7 +40,6 @@ Namespace Gizmox.WebGUI.Forms
     End Enum
 
     Public Enum AutoValidate
-        Disable = 0
         EnablePreventFocusChange = 1
     End Enum
 
@@ -54,7 +48,6 @@ Namespace Gizmox.WebGUI.Forms
     End Enum
 
     Public Enum FlowDirection
-        LeftToRight = 0
         RightToLeft = 2
     End Enum
 
@@ -63,7 +56,6 @@ Namespace Gizmox.WebGUI.Forms
     End Enum
 
     Public Enum TableLayoutPanelCellBorderStyle
-        None = 0
         [Single] = 1
     End Enum
 

@@ -11,10 +11,6 @@ Namespace Gizmox.WebGUI.Forms
         Public Right As Integer
         Public Bottom As Integer
 
-        Public Sub New(all As Integer)
-            Me.New(all, all, all, all)
-        End Sub
-
         Public Sub New(left As Integer, top As Integer, right As Integer, bottom As Integer)
             Me.Left = left : Me.Top = top : Me.Right = right : Me.Bottom = bottom
         End Sub

@@ -94,13 +94,11 @@ Namespace InovarDal.DALENSINOBASICO
             "PK_OfertaCurricular", "FK_Turma", "FK_MatrizCurricular")
 
         Public Shared ReadOnly Property Pk_OfertaCurricularColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Pk_OfertaCurricular)
-        Public Shared ReadOnly Property Fk_TurmaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Turma)
         Public Shared ReadOnly Property Fk_MatrizCurricularColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_MatrizCurricular)
 
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
             Public Const Pk_OfertaCurricular As String = "PK_OfertaCurricular"
-            Public Const Fk_Turma As String = "FK_Turma"
             Public Const Fk_MatrizCurricular As String = "FK_MatrizCurricular"
             Private Sub New()
             End Sub
@@ -115,17 +113,11 @@ Namespace InovarDal.DALENSINOBASICO
             "PK_MatrizCurricular", "FK_Curso", "FK_Disciplina", "Ordem", "Fk_GrupoOpcaoDisciplinar")
 
         Public Shared ReadOnly Property Pk_MatrizCurricularColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Pk_MatrizCurricular)
-        Public Shared ReadOnly Property Fk_CursoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Curso)
-        Public Shared ReadOnly Property Fk_DisciplinaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Disciplina)
-        Public Shared ReadOnly Property OrdemColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Ordem)
         Public Shared ReadOnly Property Fk_GrupoOpcaoDisciplinarColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_GrupoOpcaoDisciplinar)
 
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
             Public Const Pk_MatrizCurricular As String = "PK_MatrizCurricular"
-            Public Const Fk_Curso As String = "FK_Curso"
-            Public Const Fk_Disciplina As String = "FK_Disciplina"
-            Public Const Ordem As String = "Ordem"
             Public Const Fk_GrupoOpcaoDisciplinar As String = "Fk_GrupoOpcaoDisciplinar"
             Private Sub New()
             End Sub

@@ -26,16 +26,8 @@ Namespace InovarDal.DALIDENT
         Public Shared ReadOnly Property Schema As New TableSchema.Table("AnoLectivo", [Shared].BdItem.Identificacao, "PK_AnoLectivo",
             "PK_AnoLectivo", "Ano", "P1DataInicio", "P2DataInicio", "P3DataInicio", "P3DataFim")
 
-        Public Shared ReadOnly Property PK_AnoLectivoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.PK_AnoLectivo)
-        Public Shared ReadOnly Property AnoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Ano)
-        Public Shared ReadOnly Property P1DataInicioColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.P1DataInicio)
-        Public Shared ReadOnly Property P2DataInicioColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.P2DataInicio)
-        Public Shared ReadOnly Property P3DataInicioColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.P3DataInicio)
-        Public Shared ReadOnly Property P3DataFimColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.P3DataFim)
-
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
-            Public Const PK_AnoLectivo As String = "PK_AnoLectivo"
             Public Const Ano As String = "Ano"
             Public Const P1DataInicio As String = "P1DataInicio"
             Public Const P2DataInicio As String = "P2DataInicio"
@@ -45,21 +37,11 @@ Namespace InovarDal.DALIDENT
             End Sub
         End Class
 
-        Public Sub New()
-        End Sub
-
-        ''' <summary>Loads the row with this primary key.</summary>
-        Public Sub New(keyId As Object)
-            LoadByKey(keyId)
-        End Sub
-
         ''' <summary>Loads the first row whose column has this value.</summary>
         Public Sub New(columnName As String, columnValue As Object)
             LoadByParam(columnName, columnValue)
         End Sub
 
-        Public Property PK_AnoLectivo As Integer
-        Public Property Ano As Integer
         Public Property P1DataInicio As Date
         Public Property P2DataInicio As Date
         Public Property P3DataInicio As Date
@@ -70,8 +52,6 @@ Namespace InovarDal.DALIDENT
         End Function
 
         Protected Friend Overrides Sub Fill(row As DataRow)
-            PK_AnoLectivo = RowValues.ToInt(row, Columns.PK_AnoLectivo)
-            Ano = RowValues.ToInt(row, Columns.Ano)
             P1DataInicio = RowValues.ToDate(row, Columns.P1DataInicio)
             P2DataInicio = RowValues.ToDate(row, Columns.P2DataInicio)
             P3DataInicio = RowValues.ToDate(row, Columns.P3DataInicio)
@@ -87,33 +67,19 @@ Namespace InovarDal.DALIDENT
         Public Shared ReadOnly Property Schema As New TableSchema.Table("Escola", [Shared].BdItem.Identificacao, "PK_Escola",
             "PK_Escola", "UsaSemestres", "AnoInicialSemestres")
 
-        Public Shared ReadOnly Property PK_EscolaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.PK_Escola)
-        Public Shared ReadOnly Property UsaSemestresColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.UsaSemestres)
-        Public Shared ReadOnly Property AnoInicialSemestresColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.AnoInicialSemestres)
-
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
-            Public Const PK_Escola As String = "PK_Escola"
             Public Const UsaSemestres As String = "UsaSemestres"
             Public Const AnoInicialSemestres As String = "AnoInicialSemestres"
             Private Sub New()
             End Sub
         End Class
 
-        Public Sub New()
-        End Sub
-
         ''' <summary>Loads the row with this primary key.</summary>
         Public Sub New(keyId As Object)
             LoadByKey(keyId)
         End Sub
 
-        ''' <summary>Loads the first row whose column has this value.</summary>
-        Public Sub New(columnName As String, columnValue As Object)
-            LoadByParam(columnName, columnValue)
-        End Sub
-
-        Public Property PK_Escola As Integer
         Public Property UsaSemestres As Boolean
         Public Property AnoInicialSemestres As Integer
 
@@ -122,7 +88,6 @@ Namespace InovarDal.DALIDENT
         End Function
 
         Protected Friend Overrides Sub Fill(row As DataRow)
-            PK_Escola = RowValues.ToInt(row, Columns.PK_Escola)
             UsaSemestres = RowValues.ToBool(row, Columns.UsaSemestres)
             AnoInicialSemestres = RowValues.ToInt(row, Columns.AnoInicialSemestres)
         End Sub
@@ -135,10 +100,6 @@ Namespace InovarDal.DALIDENT
 
         Public Shared ReadOnly Property Schema As New TableSchema.Table("EscolasAgrupamento", [Shared].BdItem.Identificacao, "PK_EscolasAgrupamento",
             "PK_EscolasAgrupamento", "Sigla", "NomeEscola")
-
-        Public Shared ReadOnly Property PK_EscolasAgrupamentoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.PK_EscolasAgrupamento)
-        Public Shared ReadOnly Property SiglaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Sigla)
-        Public Shared ReadOnly Property NomeEscolaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.NomeEscola)
 
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
@@ -155,11 +116,6 @@ Namespace InovarDal.DALIDENT
         ''' <summary>Loads the row with this primary key.</summary>
         Public Sub New(keyId As Object)
             LoadByKey(keyId)
-        End Sub
-
-        ''' <summary>Loads the first row whose column has this value.</summary>
-        Public Sub New(columnName As String, columnValue As Object)
-            LoadByParam(columnName, columnValue)
         End Sub
 
         Public Property PK_EscolasAgrupamento As Integer
@@ -199,10 +155,6 @@ Namespace InovarDal.DALIDENT
         Public Shared ReadOnly Property Schema As New TableSchema.Table("NomeAnoEscolar", [Shared].BdItem.Identificacao, "Pk_NomeAnoEscolar",
             "Pk_NomeAnoEscolar", "NomeAbreviadoParaTurma", "Fk_NivelEnsino")
 
-        Public Shared ReadOnly Property Pk_NomeAnoEscolarColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Pk_NomeAnoEscolar)
-        Public Shared ReadOnly Property NomeAbreviadoParaTurmaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.NomeAbreviadoParaTurma)
-        Public Shared ReadOnly Property Fk_NivelEnsinoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_NivelEnsino)
-
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
             Public Const Pk_NomeAnoEscolar As String = "Pk_NomeAnoEscolar"
@@ -218,11 +170,6 @@ Namespace InovarDal.DALIDENT
         ''' <summary>Loads the row with this primary key.</summary>
         Public Sub New(keyId As Object)
             LoadByKey(keyId)
-        End Sub
-
-        ''' <summary>Loads the first row whose column has this value.</summary>
-        Public Sub New(columnName As String, columnValue As Object)
-            LoadByParam(columnName, columnValue)
         End Sub
 
         Public Property Pk_NomeAnoEscolar As Integer
@@ -282,34 +229,18 @@ Namespace InovarDal.DALIDENT
         Public Shared ReadOnly Property Schema As New TableSchema.Table("LigacaoUtilizadorProfessor", [Shared].BdItem.Identificacao, "PK_LigacaoUtilizadorProfessor",
             "PK_LigacaoUtilizadorProfessor", "Fk_Utilizador", "Fk_Professor")
 
-        Public Shared ReadOnly Property PK_LigacaoUtilizadorProfessorColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.PK_LigacaoUtilizadorProfessor)
-        Public Shared ReadOnly Property Fk_UtilizadorColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Utilizador)
-        Public Shared ReadOnly Property Fk_ProfessorColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Professor)
-
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
-            Public Const PK_LigacaoUtilizadorProfessor As String = "PK_LigacaoUtilizadorProfessor"
-            Public Const Fk_Utilizador As String = "Fk_Utilizador"
             Public Const Fk_Professor As String = "Fk_Professor"
             Private Sub New()
             End Sub
         End Class
-
-        Public Sub New()
-        End Sub
-
-        ''' <summary>Loads the row with this primary key.</summary>
-        Public Sub New(keyId As Object)
-            LoadByKey(keyId)
-        End Sub
 
         ''' <summary>Loads the first row whose column has this value.</summary>
         Public Sub New(columnName As String, columnValue As Object)
             LoadByParam(columnName, columnValue)
         End Sub
 
-        Public Property PK_LigacaoUtilizadorProfessor As Integer
-        Public Property Fk_Utilizador As Integer
         Public Property Fk_Professor As Integer
 
         Protected Friend Overrides Function GetSchema() As TableSchema.Table
@@ -317,8 +248,6 @@ Namespace InovarDal.DALIDENT
         End Function
 
         Protected Friend Overrides Sub Fill(row As DataRow)
-            PK_LigacaoUtilizadorProfessor = RowValues.ToInt(row, Columns.PK_LigacaoUtilizadorProfessor)
-            Fk_Utilizador = RowValues.ToInt(row, Columns.Fk_Utilizador)
             Fk_Professor = RowValues.ToInt(row, Columns.Fk_Professor)
         End Sub
 
@@ -330,22 +259,8 @@ Namespace InovarDal.DALIDENT
         Public Shared ReadOnly Property Schema As New TableSchema.Table("Horario", [Shared].BdItem.Identificacao, "PK_Horario",
             "PK_Horario", "Dia", "HoraInicio", "HoraTermo", "Fk_Turma", "Fk_Disciplina", "Fk_GrupoOpcaoDisciplinar", "Fk_Professor", "NumeroTurno", "Fk_TipoDisciplina", "Fk_ActividadeNaoLectiva", "GrupoApoio")
 
-        Public Shared ReadOnly Property PK_HorarioColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.PK_Horario)
-        Public Shared ReadOnly Property DiaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Dia)
-        Public Shared ReadOnly Property HoraInicioColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.HoraInicio)
-        Public Shared ReadOnly Property HoraTermoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.HoraTermo)
-        Public Shared ReadOnly Property Fk_TurmaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Turma)
-        Public Shared ReadOnly Property Fk_DisciplinaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Disciplina)
-        Public Shared ReadOnly Property Fk_GrupoOpcaoDisciplinarColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_GrupoOpcaoDisciplinar)
-        Public Shared ReadOnly Property Fk_ProfessorColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Professor)
-        Public Shared ReadOnly Property NumeroTurnoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.NumeroTurno)
-        Public Shared ReadOnly Property Fk_TipoDisciplinaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_TipoDisciplina)
-        Public Shared ReadOnly Property Fk_ActividadeNaoLectivaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_ActividadeNaoLectiva)
-        Public Shared ReadOnly Property GrupoApoioColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.GrupoApoio)
-
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
-            Public Const PK_Horario As String = "PK_Horario"
             Public Const Dia As String = "Dia"
             Public Const HoraInicio As String = "HoraInicio"
             Public Const HoraTermo As String = "HoraTermo"
@@ -369,7 +284,6 @@ Namespace InovarDal.DALIDENT
         Public Shared ReadOnly Property Schema As New TableSchema.Table("P_ProfessorFalta", [Shared].BdItem.Identificacao, "PK_ProfessorFalta",
             "PK_ProfessorFalta", "Dia", "HoraInicio", "HoraTermo", "FK_Professor", "DeletedOn", "EFalta", "Fk_Turma", "Fk_Disciplina", "Fk_GrupoOpcaoDisciplinar", "NumeroTurno", "Fk_TipoDisciplina", "Fk_ActividadeNaoLectiva", "GrupoApoio")
 
-        Public Shared ReadOnly Property PK_ProfessorFaltaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.PK_ProfessorFalta)
         Public Shared ReadOnly Property DiaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Dia)
         Public Shared ReadOnly Property HoraInicioColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.HoraInicio)
         Public Shared ReadOnly Property HoraTermoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.HoraTermo)
@@ -381,12 +295,9 @@ Namespace InovarDal.DALIDENT
         Public Shared ReadOnly Property Fk_GrupoOpcaoDisciplinarColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_GrupoOpcaoDisciplinar)
         Public Shared ReadOnly Property NumeroTurnoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.NumeroTurno)
         Public Shared ReadOnly Property Fk_TipoDisciplinaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_TipoDisciplina)
-        Public Shared ReadOnly Property Fk_ActividadeNaoLectivaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_ActividadeNaoLectiva)
-        Public Shared ReadOnly Property GrupoApoioColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.GrupoApoio)
 
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
-            Public Const PK_ProfessorFalta As String = "PK_ProfessorFalta"
             Public Const Dia As String = "Dia"
             Public Const HoraInicio As String = "HoraInicio"
             Public Const HoraTermo As String = "HoraTermo"

@@ -16,9 +16,6 @@ Namespace InovarDal.DALMISI
         Public Shared ReadOnly Property Schema As New TableSchema.Table("NivelEnsino", [Shared].BdItem.Identificacao, "IdNivelEnsino",
             "IdNivelEnsino", "Abreviatura")
 
-        Public Shared ReadOnly Property IdNivelEnsinoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.IdNivelEnsino)
-        Public Shared ReadOnly Property AbreviaturaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Abreviatura)
-
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
             Public Const IdNivelEnsino As String = "IdNivelEnsino"
@@ -33,11 +30,6 @@ Namespace InovarDal.DALMISI
         ''' <summary>Loads the row with this primary key.</summary>
         Public Sub New(keyId As Object)
             LoadByKey(keyId)
-        End Sub
-
-        ''' <summary>Loads the first row whose column has this value.</summary>
-        Public Sub New(columnName As String, columnValue As Object)
-            LoadByParam(columnName, columnValue)
         End Sub
 
         Public Property IdNivelEnsino As Integer
@@ -65,31 +57,18 @@ Namespace InovarDal.DALMISI
         Public Shared ReadOnly Property Schema As New TableSchema.Table("Nacionalidade_Misi", [Shared].BdItem.Identificacao, "IdNacionalidade",
             "IdNacionalidade", "Nacionalidade")
 
-        Public Shared ReadOnly Property IdNacionalidadeColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.IdNacionalidade)
-        Public Shared ReadOnly Property NacionalidadeColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Nacionalidade)
-
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
-            Public Const IdNacionalidade As String = "IdNacionalidade"
             Public Const Nacionalidade As String = "Nacionalidade"
             Private Sub New()
             End Sub
         End Class
-
-        Public Sub New()
-        End Sub
 
         ''' <summary>Loads the row with this primary key.</summary>
         Public Sub New(keyId As Object)
             LoadByKey(keyId)
         End Sub
 
-        ''' <summary>Loads the first row whose column has this value.</summary>
-        Public Sub New(columnName As String, columnValue As Object)
-            LoadByParam(columnName, columnValue)
-        End Sub
-
-        Public Property IdNacionalidade As Integer
         Public Property Nacionalidade As String
 
         Protected Friend Overrides Function GetSchema() As TableSchema.Table
@@ -97,7 +76,6 @@ Namespace InovarDal.DALMISI
         End Function
 
         Protected Friend Overrides Sub Fill(row As DataRow)
-            IdNacionalidade = RowValues.ToInt(row, Columns.IdNacionalidade)
             Nacionalidade = RowValues.ToStr(row, Columns.Nacionalidade)
         End Sub
 

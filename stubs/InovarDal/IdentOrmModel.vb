@@ -15,7 +15,6 @@ Namespace InovarDal.IdentOrmModel
     ''' <summary>An evaluation period of a school year (semester, term or intercalary moment).</summary>
     Public Class OrganizacaoPeriodo
         Public Property Id As Integer
-        Public Property AnoLetivo As Integer
         Public Property Inicio As Date
         Public Property Fim As Date
         ''' <summary>The same dates as Inicio and Fim, under the names part of the code reads.</summary>
@@ -82,7 +81,6 @@ Namespace InovarDal.DataAcessFactorys
             For Each row As DataRow In dt.Rows
                 result.Add(New OrganizacaoPeriodo With {
                     .Id = RowValues.ToInt(row, "Id"),
-                    .AnoLetivo = RowValues.ToInt(row, "AnoLetivo"),
                     .Inicio = RowValues.ToDate(row, "Inicio"),
                     .Fim = RowValues.ToDate(row, "Fim"),
                     .DesignacaoCurta = RowValues.ToStr(row, "DesignacaoCurta"),

@@ -92,14 +92,12 @@ Namespace InovarProfissionalDAL.DAL
         Public Shared ReadOnly Property Pk_OfertaCurricularColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Pk_OfertaCurricular)
         Public Shared ReadOnly Property Fk_TurmaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Turma)
         Public Shared ReadOnly Property Fk_DistribuicaoCurricularColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_DistribuicaoCurricular)
-        Public Shared ReadOnly Property CargahorariaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Cargahoraria)
 
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
             Public Const Pk_OfertaCurricular As String = "PK_OfertaCurricular"
             Public Const Fk_Turma As String = "FK_Turma"
             Public Const Fk_DistribuicaoCurricular As String = "FK_DistribuicaoCurricular"
-            Public Const Cargahoraria As String = "cargahoraria"
             Private Sub New()
             End Sub
         End Class
@@ -132,17 +130,13 @@ Namespace InovarProfissionalDAL.DAL
             "PK_MatrizCurricular", "FK_Curso", "FK_Disciplina", "Ordem", "Fk_GrupoOpcaoDisciplinar")
 
         Public Shared ReadOnly Property Pk_MatrizCurricularColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Pk_MatrizCurricular)
-        Public Shared ReadOnly Property Fk_CursoColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Curso)
         Public Shared ReadOnly Property Fk_DisciplinaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Disciplina)
-        Public Shared ReadOnly Property OrdemColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Ordem)
         Public Shared ReadOnly Property Fk_GrupoOpcaoDisciplinarColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_GrupoOpcaoDisciplinar)
 
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
             Public Const Pk_MatrizCurricular As String = "PK_MatrizCurricular"
-            Public Const Fk_Curso As String = "FK_Curso"
             Public Const Fk_Disciplina As String = "FK_Disciplina"
-            Public Const Ordem As String = "Ordem"
             Public Const Fk_GrupoOpcaoDisciplinar As String = "Fk_GrupoOpcaoDisciplinar"
             Private Sub New()
             End Sub
@@ -156,7 +150,6 @@ Namespace InovarProfissionalDAL.DAL
         Public Shared ReadOnly Property Schema As New TableSchema.Table("P_ProfessorSumario", [Shared].BdItem.Profissional, "PK_ProfessorSumario",
             "PK_ProfessorSumario", "Fk_Turma", "Fk_Disciplina", "DataSumario", "HoraInicio", "HoraFim", "Fk_Professor", "Fk_OfertaTurno")
 
-        Public Shared ReadOnly Property Pk_ProfessorSumarioColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Pk_ProfessorSumario)
         Public Shared ReadOnly Property Fk_TurmaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Turma)
         Public Shared ReadOnly Property Fk_DisciplinaColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.Fk_Disciplina)
         Public Shared ReadOnly Property DataSumarioColumn As TableSchema.TableColumn = Schema.GetColumn(Columns.DataSumario)
@@ -167,7 +160,6 @@ Namespace InovarProfissionalDAL.DAL
 
         ''' <summary>The column names.</summary>
         Public NotInheritable Class Columns
-            Public Const Pk_ProfessorSumario As String = "PK_ProfessorSumario"
             Public Const Fk_Turma As String = "Fk_Turma"
             Public Const Fk_Disciplina As String = "Fk_Disciplina"
             Public Const DataSumario As String = "DataSumario"

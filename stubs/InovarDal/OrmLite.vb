@@ -6,7 +6,6 @@ Namespace ServiceStack.OrmLite
 
     ''' <summary>The SQL dialect a factory speaks.</summary>
     Public Interface IOrmLiteDialectProvider
-        ReadOnly Property Name As String
     End Interface
 
     Public NotInheritable Class SqlServerDialect
@@ -22,12 +21,9 @@ Namespace ServiceStack.OrmLite
 
         Public Sub New(connectionString As String, dialectProvider As IOrmLiteDialectProvider)
             Me.ConnectionString = connectionString
-            Me.DialectProvider = dialectProvider
         End Sub
 
         Public ReadOnly Property ConnectionString As String
-
-        Public ReadOnly Property DialectProvider As IOrmLiteDialectProvider
 
     End Class
 
@@ -37,13 +33,6 @@ Namespace ServiceStack.OrmLite.SqlServer
 
     Public Class SqlServerOrmLiteDialectProvider
         Implements IOrmLiteDialectProvider
-
-        Public ReadOnly Property Name As String Implements IOrmLiteDialectProvider.Name
-            Get
-                Return "SqlServer"
-            End Get
-        End Property
-
     End Class
 
 End Namespace

@@ -49,12 +49,6 @@ Namespace InovarDal.Internal
             Return Convert.ToString(value, CultureInfo.InvariantCulture)
         End Function
 
-        Public Function ToDec(row As DataRow, column As String) As Decimal
-            Dim value = Raw(row, column)
-            If value Is Nothing Then Return 0D
-            Return Convert.ToDecimal(value, CultureInfo.InvariantCulture)
-        End Function
-
     End Module
 
 End Namespace

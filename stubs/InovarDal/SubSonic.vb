@@ -34,7 +34,7 @@ Namespace SubSonic
                 SyncLock byName
                     Dim provider As DataProvider = Nothing
                     If Not byName.TryGetValue(name, provider) Then
-                        provider = New DataProvider(name)
+                        provider = New DataProvider()
                         byName(name) = provider
                     End If
                     Return provider
@@ -46,11 +46,8 @@ Namespace SubSonic
 
     Public Class DataProvider
 
-        Friend Sub New(name As String)
-            Me.Name = name
+        Friend Sub New()
         End Sub
-
-        Public ReadOnly Property Name As String
 
         Public Property DefaultConnectionString As String
 

@@ -1,5 +1,5 @@
 ' Stands in for the maker's InovarMais.Core.Extensions modules for strings, dates, enums and integers:
-' FormatWith, EscapeToSql, IsBetween, ToSqlDate, GetDescription, IsIn, and Dictionary Try.
+' FormatWith, IsBetween, ToSqlDate, GetDescription, IsIn, and Dictionary Try.
 
 Imports System.ComponentModel
 Imports System.Globalization
@@ -30,13 +30,6 @@ Namespace InovarMais.Core.Extensions
         <Extension>
         Public Function FormatWith(text As String, arg0 As Object, arg1 As Object, arg2 As Object) As String
             Return String.Format(text, arg0, arg1, arg2)
-        End Function
-
-        ''' <summary>Single quotes doubled, for text put inside a SQL literal.</summary>
-        <Extension>
-        Public Function EscapeToSql(text As String) As String
-            If text Is Nothing Then Return ""
-            Return text.Replace("'", "''")
         End Function
 
     End Module
