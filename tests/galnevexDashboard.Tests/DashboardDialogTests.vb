@@ -170,7 +170,7 @@ Public Class DashboardDialogTests
             End While
             Assert.NotNull(notice())
             ' A click on the notice takes it away.
-            Invoke(notice(), "OnClick", EventArgs.Empty)
+            Ui.Click(notice())
             Assert.Null(notice())
         End Using
     End Sub

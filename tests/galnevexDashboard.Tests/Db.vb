@@ -42,3 +42,15 @@ Public Module Db
     End Sub
 
 End Module
+
+''' <summary>
+''' What the tests do to the program's controls as a user would.
+''' </summary>
+Public Module Ui
+
+    ''' <summary>Clicks a control the way Windows Forms does, through its protected OnClick.</summary>
+    Public Sub Click(c As System.Windows.Forms.Control)
+        GetType(System.Windows.Forms.Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+End Module

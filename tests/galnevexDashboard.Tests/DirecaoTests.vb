@@ -123,13 +123,8 @@ Public Class DirecaoTests
         Return names.Select(Function(n) Find(owner, n).Text).ToArray()
     End Function
 
-    ''' <summary>Clicks a control the way Windows Forms does, through its protected OnClick.</summary>
-    Private Shared Sub Click(c As Windows.Forms.Control)
-        GetType(Windows.Forms.Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-    End Sub
-
     Private Shared Sub Click(owner As Windows.Forms.Control, name As String)
-        Click(Find(owner, name))
+        Ui.Click(Find(owner, name))
     End Sub
 
     ''' <summary>The session entry a chart box points at, after checking the page it shows.</summary>

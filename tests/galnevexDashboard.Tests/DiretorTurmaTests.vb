@@ -224,10 +224,6 @@ Public Class DiretorTurmaTests
         Return DirectCast(parent.Controls.Find(name, True).First(), T)
     End Function
 
-    Private Shared Sub Clica(c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-    End Sub
-
     ''' <summary>Shows the view as JShowDash does: populated, then hosted in the dialog.</summary>
     Private Function Mostra(gen As DataGeneratorDT) As DashBoardDiretorTurma
         Dim view As New DashBoardDiretorTurma
@@ -281,7 +277,7 @@ Public Class DiretorTurmaTests
         Dim groups = Ctl(Of Control)(view, "PAGroups")
         Dim altura = groups.Height
         Dim abre = Function(marker As String, altura2 As Integer) As Control
-                       Clica(Ctl(Of Control)(view, marker))
+                       Ui.Click(Ctl(Of Control)(view, marker))
                        Assert.True(caract.Visible)
                        Assert.Equal({altura2, altura + altura2}, {caract.Height, groups.Height})
                        Return caract.Controls.Cast(Of Control).Single()
@@ -313,13 +309,13 @@ Public Class DiretorTurmaTests
         Assert.Equal("Universais:Universais=1|Seletivas:Seletivas=0|Adicionais:Adicionais=1", Flat(Grafico(Ctl(Of Gizmox.WebGUI.Forms.Hosts.AspPageBox)(dl54, "AspPageBox1"), "DonutGraphDTBlack").DataSource))
 
         ' The table icon opens the detail window, which stays until its "X".
-        Clica(Ctl(Of Control)(dl54, "pnlDetalhe1"))
+        Ui.Click(Ctl(Of Control)(dl54, "pnlDetalhe1"))
         Dim sh = Application.OpenForms.OfType(Of ShowDetails).Single()
         Assert.Equal({"Universais 1", "Seletivas 0", "Adicionais 1"}, Ctl(Of Control)(sh, "pnlLinhas").Controls.Cast(Of Control).Reverse().
                          Select(Function(l) Ctl(Of Control)(l, "lblDesc").Text & " " & Ctl(Of Control)(l, "lblVal").Text))
         Application.DoEvents()
         Assert.True(sh.Visible AndAlso Not sh.IsDisposed)
-        Clica(Ctl(Of Control)(sh, "lblClose"))
+        Ui.Click(Ctl(Of Control)(sh, "lblClose"))
         Assert.True(sh.IsDisposed)
     End Sub
 

@@ -111,10 +111,6 @@ Public Class DocenteTests
         Return tooltip.GetToolTip(Find(Of System.Windows.Forms.Control)(view, name))
     End Function
 
-    Private Shared Sub Click(control As System.Windows.Forms.Control)
-        GetType(System.Windows.Forms.Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
-    End Sub
-
     <Fact>
     Public Sub TermModeGivesTheTeachersFiguresArrowsAndView()
         Seed(2061, True)
