@@ -4,7 +4,6 @@
 set -e
 ROOT="$(cd "$(dirname "$0")/.." && pwd)"
 "$ROOT/tools/mariadb.sh"
-dotnet build "$ROOT/stubs/Launcher/Launcher.vbproj" -nologo -v q -clp:ErrorsOnly
 dotnet build "$ROOT/stubs/Paa/Paa.vbproj" -nologo -v q -clp:ErrorsOnly
 dotnet build "$ROOT/stubs/EstatisticaHost/EstatisticaHost.vbproj" -nologo -v q -clp:ErrorsOnly
 dotnet build "$ROOT/tests/galnevexDashboard.Tests/galnevexDashboard.Tests.vbproj" -nologo -v q -clp:ErrorsOnly
