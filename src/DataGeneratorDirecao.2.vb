@@ -237,16 +237,15 @@ Partial Public Class DataGeneratorDirecao
 
                     ''Se existir atualizar o valor
                     Dim dataSource = turma.dataSourceAbsentismoPorDisciplina.Find(Function(f) f.SerieName = zzz)
-                    ' The per-subject series is keyed by Sigla and its values are assigned, so a
-                    ' later moment replaces what an earlier one wrote for the same subject.
+                    ' The per-subject series is keyed by Sigla and every moment adds to it.
                     If dataSource Is Nothing Then
                         Dim dic As New Dictionary(Of String, Double)()
                         dic("F") = TotalFaltas
                         dic("FP") = TotalFaltasProvas
                         turma.dataSourceAbsentismoPorDisciplina.Add(New GraphCache.Info() With {.SerieName = zzz, .DicValues = dic})
                     Else
-                        dataSource.DicValues("F") = TotalFaltas
-                        dataSource.DicValues("FP") = TotalFaltasProvas
+                        dataSource.DicValues("F") += TotalFaltas
+                        dataSource.DicValues("FP") += TotalFaltasProvas
 
                     End If
 
@@ -261,9 +260,8 @@ Partial Public Class DataGeneratorDirecao
                         dic("FP") = TotalFaltasProvas
                         turma.dataSourceAbsentismoPorPeriodo.Add(New GraphCache.Info() With {.SerieName = nomePeriodoAbreviado, .DicValues = dic})
                     Else
-                        ' Per-period totals are added across subjects and moments, whereas the
-                        ' per-subject values above are assigned. Both keys exist because they are
-                        ' created together a few lines up.
+                        ' Per-period totals are added across subjects and moments. Both keys
+                        ' exist because they are created together a few lines up.
                         dataSourceData.DicValues("F") += TotalFaltas
                         dataSourceData.DicValues("FP") += TotalFaltasProvas
 
@@ -411,7 +409,7 @@ Partial Public Class DataGeneratorDirecao
             ''Se existir atualizar o valor
             Dim dataSource = turma.dataSourceAbsentismoPorDisciplina.Find(Function(f) f.SerieName = nomeDisciplina)
             If dataSource Is Nothing Then
-                ' Both keys are seeded with 0 so the other type can be written or added to
+                ' Both keys are seeded with 0 so the other type can be added to
                 ' later without a missing key, and the chart always gets both values.
                 Dim dic As New Dictionary(Of String, Double)()
                 dic("F") = 0
@@ -419,7 +417,7 @@ Partial Public Class DataGeneratorDirecao
                 dic(dr.Try("Tipo")) = dr.Try("NumFaltas", 0)
                 turma.dataSourceAbsentismoPorDisciplina.Add(New GraphCache.Info() With {.SerieName = nomeDisciplina, .DicValues = dic})
             Else
-                dataSource.DicValues(dr.Try("Tipo")) = dr.Try("NumFaltas", 0)
+                dataSource.DicValues(dr.Try("Tipo")) += dr.Try("NumFaltas", 0)
             End If
 
             ''Se existir atualizar o valor

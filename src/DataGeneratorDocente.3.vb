@@ -169,7 +169,7 @@ Partial Public Class DataGeneratorDocente
         currTurma.dataSourceAbsentismoPorDisciplina.Add(
           New GraphCache.Info With {.SerieName = sName, .DicValues = infoNew})
       Else
-        cInfo1Disciplina.DicValues.Item(r.Try("Tipo")) = CDbl(r.Try("NumFaltas", CInt(0)))
+        cInfo1Disciplina.DicValues.Item(r.Try("Tipo")) += CDbl(r.Try("NumFaltas", CInt(0)))
       End If
 
       'abs por periodo
@@ -303,7 +303,7 @@ Partial Public Class DataGeneratorDocente
         currTurma.dataSourceAbsentismoPorDisciplina.Add(
           New GraphCache.Info With {.SerieName = sName, .DicValues = infoNew})
       Else
-        cInfo1Disciplina.DicValues.Item(r.Try("Tipo")) = CDbl(r.Try("NumFaltas", CInt(0)))
+        cInfo1Disciplina.DicValues.Item(r.Try("Tipo")) += CDbl(r.Try("NumFaltas", CInt(0)))
       End If
 
       'abs por periodo

@@ -123,7 +123,7 @@ Partial Public Class DataGeneratorDocente
                                                                 .DicValues = val
                                                                 })
             Else
-                serie.DicValues(row.Try("Tipo")) = row.Try("NumFaltas", 0)
+                serie.DicValues(row.Try("Tipo")) += row.Try("NumFaltas", 0)
             End If
 
             'Por Periodo
@@ -219,7 +219,7 @@ Partial Public Class DataGeneratorDocente
                                                                 .DicValues = val
                                                                 })
             Else
-                serie.DicValues(row.Try("Tipo")) = row.Try("NumFaltas", 0)
+                serie.DicValues(row.Try("Tipo")) += row.Try("NumFaltas", 0)
             End If
 
             'Por Periodo

@@ -64,8 +64,8 @@ Partial Public Class DataGeneratorDirecao
                         valores("FP") = numFP
                         turma.dataSourceAbsentismoPorDisciplina.Add(New GraphCache.Info With {.SerieName = sigla, .DicValues = valores})
                     Else
-                        infoDisciplina.DicValues("F") = numF
-                        infoDisciplina.DicValues("FP") = numFP
+                        infoDisciplina.DicValues("F") += numF
+                        infoDisciplina.DicValues("FP") += numFP
                     End If
                     infoPeriodo = turma.dataSourceAbsentismoPorPeriodo.Find(Function(x) x.SerieName = periodo)
                     If infoPeriodo Is Nothing Then
@@ -109,12 +109,12 @@ Partial Public Class DataGeneratorDirecao
             If infoDisciplina Is Nothing Then
                 Dim valores As New Dictionary(Of String, Double)
                 ' A new entry gets both keys, with 0 for the type this row lacks. The indexer
-                ' reads below (assignment and +=) then never hit a missing key.
+                ' reads below (+=) then never hit a missing key.
                 valores("F") = If(tipo = "F", row.Try("NumFaltas", 0), 0)
                 valores("FP") = If(tipo = "FP", row.Try("NumFaltas", 0), 0)
                 turma.dataSourceAbsentismoPorDisciplina.Add(New GraphCache.Info With {.SerieName = sigla, .DicValues = valores})
             Else
-                infoDisciplina.DicValues(tipo) = row.Try("NumFaltas", 0)
+                infoDisciplina.DicValues(tipo) += row.Try("NumFaltas", 0)
             End If
             infoPeriodo = turma.dataSourceAbsentismoPorPeriodo.Find(Function(x) x.SerieName = periodo)
             If infoPeriodo Is Nothing Then

@@ -31,12 +31,13 @@ Namespace InovarMais.Core.Extensions.Collections
         End Function
 
         ''' <summary>
-        ''' The items joined with "," (1,2,3), for SQL IN lists. Takes a List so that VB prefers it to
-        ''' ServiceStack's ToCsv(Of T)(T), which the project-wide ServiceStack import also offers.
+        ''' The items joined with "," (1,2,3), for SQL IN lists; NULL when there are none, so that the
+        ''' list matches nothing. Takes a List so that VB prefers it to ServiceStack's ToCsv(Of T)(T),
+        ''' which the project-wide ServiceStack import also offers.
         ''' </summary>
         <Extension>
         Public Function ToCsv(Of T)(list As List(Of T)) As String
-            If list Is Nothing Then Return ""
+            If list Is Nothing OrElse list.Count = 0 Then Return "NULL"
             Return String.Join(",", list)
         End Function
 

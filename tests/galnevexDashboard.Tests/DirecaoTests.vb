@@ -181,12 +181,18 @@ Public Class DirecaoTests
         Dim t1 = Turma(data, 7, False)
         Assert.Equal("3.º A" & Environment.NewLine & "ESA", t1.nomeTurmaEscola)
         Assert.Equal("1 P F=2 FP=1; 2 P F=2 FP=0", Series(t1.dataSourceAbsentismoPorPeriodo.OrderBy(Function(i) i.SerieName).ToList()))
+        ' By subject, the year's total: MAT and PT each have an F in terms 1 and 2.
+        Assert.Equal("MAT F=2 FP=1; PT F=2 FP=0", Series(t1.dataSourceAbsentismoPorDisciplina))
         Assert.Equal("1 P S=50 QS=50", Series(t1.dataSourceMergedSucesso))
         Assert.Equal({1, 1, 1, 1}, {t1.numRegistosComportamento_negativo, t1.numRegistosComportamento_positivo, t1.numFaltasDisciplinares, t1.numAcoesDisciplinares})
         Dim tp = Turma(data, 15, True)
         Assert.Equal("Pro - 11.º P" & Environment.NewLine & "ESB", tp.nomeTurmaEscola)
         Assert.Equal("1 P F=1 FP=0", Series(tp.dataSourceAbsentismoPorPeriodo))
         Assert.Equal("2 P F=1 FP=1", Series(Turma(data, 14, True).dataSourceAbsentismoPorPeriodo))
+
+        ' A year with no enrolments loads with no pupils (an empty IN list matches nothing).
+        Db.Exec(BdItem.Identificacao, "insert into AnoLectivo (PK_AnoLectivo, Ano, P1DataInicio, P2DataInicio, P3DataInicio, P3DataFim) values (40002, 2044, '2044-09-10', '2045-01-01', '2045-04-01', '2045-06-30')")
+        Assert.Equal(0, New DataGeneratorDirecao(2044, True, True, "key").data.numAlunos)
     End Sub
 
     <Fact>
@@ -195,6 +201,9 @@ Public Class DirecaoTests
         Db.Exec(BdItem.Identificacao, "insert into OrganizacaoPeriodo (Id, AnoLetivo, Inicio, Fim, DesignacaoCurta, Intercalar) values" &
                 " (40001, 2081, '2081-09-10', '2082-01-31', '1.º S', 0), (40002, 2081, '2081-11-01', '2081-11-15', 'Int', 1), (40003, 2081, '2082-02-01', '2082-06-30', '2.º S', 0)")
         Seed(2081)
+        ' A second TIC absence of 10.º Q, in the other semester and of the other type.
+        Db.Exec(BdItem.Profissional, "insert into M_LinhaMatriculaFalta (PK_LinhaMatriculaFalta, FK_LinhaMatricula, DataFalta) values (40005, 40003, '2082-03-02');" &
+                "insert into M_TempoTipoFalta (FK_LinhaMatriculaFalta, FK_TipoFalta, HoraInicio) values (40005, 1, '09:00')")
 
         Dim data = New DataGeneratorDirecao(2081, True, True, "key").data
 
@@ -203,12 +212,13 @@ Public Class DirecaoTests
         Assert.Equal("1.º S (-)=1; 1.º S (+)=2; 2.º S (-)=1; 2.º S (+)=0", Pairs(data.lRegistosComp_Periodo))
         Dim t1 = Turma(data, 7, False)
         Assert.Equal("1.º S F=3 FP=1; 2.º S F=1 FP=0", Series(t1.dataSourceAbsentismoPorPeriodo))
+        Assert.Equal("MAT F=2 FP=1; PT F=2 FP=0", Series(t1.dataSourceAbsentismoPorDisciplina))
         Assert.Equal("1.º S S=50 QS=50", Series(t1.dataSourceMergedSucesso))
         ' Vocational: each class keeps its own absences, F and FP apart.
         Assert.Equal("1.º S F=1 FP=0", Series(Turma(data, 15, True).dataSourceAbsentismoPorPeriodo))
         Dim tq = Turma(data, 14, True)
-        Assert.Equal("1.º S F=0 FP=1; 2.º S F=1 FP=0", Series(tq.dataSourceAbsentismoPorPeriodo))
-        Assert.Equal("TIC F=0 FP=1; EF F=1 FP=0", Series(tq.dataSourceAbsentismoPorDisciplina))
+        Assert.Equal("1.º S F=0 FP=1; 2.º S F=2 FP=0", Series(tq.dataSourceAbsentismoPorPeriodo))
+        Assert.Equal("TIC F=1 FP=1; EF F=1 FP=0", Series(tq.dataSourceAbsentismoPorDisciplina))
     End Sub
 
     <Fact>

@@ -31,7 +31,7 @@ Public Class DiretorTurmaTests
         "insert into OrganizacaoPeriodo (Id, AnoLetivo, Inicio, Fim, DesignacaoCurta, Designacao, Intercalar, Nivel) values (@@01,{Y},'{Y}-09-15','{Y+1}-01-31','1.º S','1.º semestre',0,1),(@@02,{Y},'{Y+1}-02-01','{Y+1}-06-30','2.º S','2.º semestre',0,1),(@@03,{Y},'{Y}-11-01','{Y}-11-05','Int','Intercalar',1,2)"
 
     Private Const Regular As String =
-        "insert into M_Turma (PK_Turma, FK_Escola, FK_Ano, Designacao, AnoLectivo) values (@@01,1,11,'DT',{Y}),(@@02,1,11,'X',{Y-1}),(@@03,1,11,'SO',{Y});" &
+        "insert into M_Turma (PK_Turma, FK_Escola, FK_Ano, Designacao, AnoLectivo) values (@@01,1,11,'DT',{Y}),(@@02,1,11,'X',{Y-1}),(@@03,1,11,'SO',{Y}),(@@04,1,11,'NP',{Y});" &
         "insert into M_Matricula (PK_Matricula, FK_Turma, FK_Aluno, FK_Nivel, Fk_SituacaoDaMatricula, DataSituacaoDaMatricula, AlunoComNEE, CEI, EscalaoAse, ReduzTurma) values (@@01,@@01,@@01,11,1,null,1,0,'A',1),(@@02,@@01,@@02,11,8,null,1,1,'B',0),(@@03,@@01,@@03,11,6,'2020-01-01',1,0,'C',null),(@@04,@@01,@@04,11,2,'2020-01-01',1,1,'A',1),(@@05,@@02,@@01,11,1,null,0,0,null,null),(@@06,@@03,@@05,11,1,null,0,0,null,null);" &
         "insert into M_OfertaTurno (PK_OfertaTurno, FK_OfertaCurricular) values (@@01,@@01),(@@02,@@02),(@@03,@@03);" &
         "insert into M_OfertaCurricular (PK_OfertaCurricular, FK_Turma, FK_MatrizCurricular) values (@@01,@@01,@@01),(@@02,@@01,@@02),(@@03,@@01,@@03);" &
@@ -328,6 +328,8 @@ Public Class DiretorTurmaTests
                    Sub(n) Assert.False(Ctl(Of Control)(view, n).Visible, n))
         Assert.Equal(1430 - 350, Ctl(Of Control)(view, "PAGroups").Height)
         Assert.Equal("1", Ctl(Of Control)(view, "lblNAlunos").Text)
+        ' A class with no pupils yet opens with zeros.
+        Assert.Equal("0", Ctl(Of Control)(Mostra(Gerar(Termos, False, "NP")), "lblNAlunos").Text)
     End Sub
 
 End Class

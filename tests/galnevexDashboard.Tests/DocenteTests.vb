@@ -155,7 +155,8 @@ Public Class DocenteTests
         Assert.Equal({1, 0, 1, 1, 1, 1, 1, 1}, {voc.numMulheres, voc.numHomens, voc.numEstrangeiros, voc.numNEE, voc.numASEA, voc.numRegistosComportamento, voc.numFaltasDisciplinares, voc.numAcoesDisciplinares})
         Assert.Equal({2.0, 0, 1, 0, 0, 1}, {"1 P", "2 P", "3 P"}.SelectMany(Function(p) {V(reg.dataSourceAbsentismoPorPeriodo, p, "F"), V(reg.dataSourceAbsentismoPorPeriodo, p, "FP")}))
         Assert.Equal({1.0, 0, 0, 1}, {"1 P", "2 P"}.SelectMany(Function(p) {V(voc.dataSourceAbsentismoPorPeriodo, p, "F"), V(voc.dataSourceAbsentismoPorPeriodo, p, "FP")}))
-        Assert.Equal(1.0, V(reg.dataSourceAbsentismoPorDisciplina, "MAT", "FP"))
+        ' By subject, the year's total: MAT has two F in term 1 and one in term 2.
+        Assert.Equal({3.0, 1}, {V(reg.dataSourceAbsentismoPorDisciplina, "MAT", "F"), V(reg.dataSourceAbsentismoPorDisciplina, "MAT", "FP")})
         Assert.Equal({50.0, 50, 100, 100}, {V(reg.dataSourceMergedSucesso, "1 P", "S"), V(reg.dataSourceMergedSucesso, "1 P", "QS"), V(reg.dataSourceMergedSucesso, "3 P", "S"), V(reg.dataSourceMergedSucesso, "3 P", "QS")})
 
         ' The view: counters, gauge, charts and arrows.
@@ -206,6 +207,7 @@ Public Class DocenteTests
         Dim voc = d.lTurmas.Single(Function(t) t.nomeTurmaEscola = Vocational)
         Assert.Equal({50.0, 50, 100, 50}, {V(reg.dataSourceMergedSucesso, "1.º S", "S"), V(reg.dataSourceMergedSucesso, "1.º S", "QS"), V(reg.dataSourceMergedSucesso, "2.º S", "S"), V(reg.dataSourceMergedSucesso, "2.º S", "QS")})
         Assert.Equal({2.0, 0, 1, 1}, {"1.º S", "2.º S"}.SelectMany(Function(p) {V(reg.dataSourceAbsentismoPorPeriodo, p, "F"), V(reg.dataSourceAbsentismoPorPeriodo, p, "FP")}))
+        Assert.Equal(3.0, V(reg.dataSourceAbsentismoPorDisciplina, "MAT", "F"))
         Assert.Equal({1.0, 0, 0, 1}, {"1.º S", "2.º S"}.SelectMany(Function(p) {V(voc.dataSourceAbsentismoPorPeriodo, p, "F"), V(voc.dataSourceAbsentismoPorPeriodo, p, "FP")}))
 
         ' The view keeps two columns, named after the semesters, each with its arrow.
