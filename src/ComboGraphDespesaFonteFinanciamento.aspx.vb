@@ -1,3 +1,4 @@
+Imports System.Web
 Imports System.Web.UI
 Public Class ComboGraphDespesaFonteFinanciamento
     Inherits System.Web.UI.Page
@@ -25,7 +26,7 @@ Public Class ComboGraphDespesaFonteFinanciamento
         If g.DataSource.First.DicValues.Count = 0 Then Exit Sub
         ' The column names come only from the first series' keys, so every series must hold the
         ' same keys in the same order.
-        data.Add(String.Concat("['", g.Titutlo, "',", String.Join(",", g.DataSource.First.DicValues.Keys.Select(Function(x) "'" & x & "'")), "]"))
+        data.Add(String.Concat("['", HttpUtility.JavaScriptStringEncode(g.Titutlo), "',", String.Join(",", g.DataSource.First.DicValues.Keys.Select(Function(x) "'" & HttpUtility.JavaScriptStringEncode(x) & "'")), "]"))
 
         For Each Item In g.DataSource.OrderBy(Function(x) x.SerieName)
             Dim ArrEach As New List(Of String)
@@ -34,7 +35,7 @@ Public Class ComboGraphDespesaFonteFinanciamento
                 ' "1234.57".
                 ArrEach.Add(Math.Round(Sub_Item.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", "."))
             Next
-            data.Add(String.Concat("['", Item.SerieName, "',", String.Join(",", ArrEach), "]"))
+            data.Add(String.Concat("['", HttpUtility.JavaScriptStringEncode(Item.SerieName), "',", String.Join(",", ArrEach), "]"))
         Next
         TheData = "[" & String.Join(",", data) & "]"
     End Sub
