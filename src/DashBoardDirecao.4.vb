@@ -61,7 +61,7 @@ Partial Public Class DashBoardDirecao
                 tmp.Add(CStr(ckb.Tag))
             End If
         Next
-        dtSource.SaveVisibilidade(escolhaTurma, userName)
+        If dtSource IsNot Nothing Then dtSource.SaveVisibilidade(escolhaTurma, userName)
 
 
 
