@@ -300,7 +300,7 @@ Public Partial Class DashBoardDiretorTurma
         End If
         pnlDetailsCaract.Controls.Add(ctrlRepetentes)
 
-        pnlDetailsCaract.BorderColor = pnlDetalheEmApoio.BackColor
+        pnlDetailsCaract.BorderColor = pnlDetalheRep.BackColor
 
         ctrlRepetentes.Populate(dtSource.GetClassData.lRepetentes, dtSource.GetClassData.lRepetentesAno)
 
