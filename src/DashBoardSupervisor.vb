@@ -204,7 +204,7 @@ Public Class DashBoardSupervisor
         'CEI
         Public Property numCEI As Integer
         Public Function percCEI() As Integer
-            If (numCEI = 0) Then Return 0
+            If (numAlunos() = 0) Then Return 0
             Return CInt(Math.Round(numCEI * 100 / numAlunos(), 0, MidpointRounding.AwayFromZero))
         End Function
 
