@@ -22,7 +22,8 @@ Partial Public Class DataGeneratorDT
             ' count(distinct) counts each absence once even when the joins, such as
             ' M_TempoTipoFalta, return several rows for it. Because these are inner joins, an
             ' absence with no M_TempoTipoFalta row is not counted. Each term runs from its own
-            ' start to the next term's start, and BETWEEN includes both ends. UNION drops
+            ' start up to, but not including, the next term's start; the last term's BETWEEN
+            ' includes both ends. UNION drops
             ' identical rows, but each branch carries its own Periodo literal and groups by
             ' FK_TipoFalta, so no row is lost and at most six rows come back.
             Dim query = "select count(distinct PK_LinhaMatriculaFalta) NumFaltas, FK_TipoFalta, 1 Periodo from M_Matricula " &
@@ -35,7 +36,7 @@ Partial Public Class DataGeneratorDT
                 " join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular" &
                 " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular" &
                 " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta between @inicio1p and @inicio2p " &
+                " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta >= @inicio1p and DataFalta < @inicio2p " &
                 " and M_Turma.FK_EscolaAgrupamento = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
                 " group by FK_TipoFalta" &
                 " union" &
@@ -49,7 +50,7 @@ Partial Public Class DataGeneratorDT
                 " join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular" &
                 " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular" &
                 " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta between @inicio2p and @inicio3p " &
+                " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta >= @inicio2p and DataFalta < @inicio3p " &
                 " and M_Turma.FK_EscolaAgrupamento = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
                 " group by FK_TipoFalta" &
                 " union" &
