@@ -52,7 +52,7 @@ Partial Public Class DataGeneratorDT
                    " join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular" &
                    " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular" &
                    " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                   " where AnoLectivo = @anoLetivo and FK_TipoFalta in (3) and DataFalta between @inicio1p and @inicio2p " &
+                   " where AnoLectivo = @anoLetivo and FK_TipoFalta in (3) and DataFalta >= @inicio1p and DataFalta < @inicio2p " &
                    " and M_Turma.FK_EscolaAgrupamento = @idEscola and FK_Ano = @idAno and Designacao = @designacao" &
                    " union" &
                    " select count(distinct PK_LinhaMatriculaFalta) NumFaltas, 'FI' Tipo, 2 Periodo from M_Matricula " &
@@ -63,7 +63,7 @@ Partial Public Class DataGeneratorDT
                            " join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular" &
                            " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular" &
                            " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                           " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (3) and DataFalta between @inicio2p and @inicio3p " &
+                           " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (3) and DataFalta >= @inicio2p and DataFalta < @inicio3p " &
                            " and M_Turma.FK_EscolaAgrupamento = @idEscola and FK_Ano = @idAno and Designacao = @designacao" &
                    " union" &
                    " select count(distinct PK_LinhaMatriculaFalta) NumFaltas, 'FI' Tipo, 3 Periodo from M_Matricula " &
@@ -87,7 +87,7 @@ Partial Public Class DataGeneratorDT
                         " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                         " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                         " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                        " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (3) and DataFalta between @inicio1p and @inicio2p " &
+                        " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (3) and DataFalta >= @inicio1p and DataFalta < @inicio2p " &
                         " and M_Turma.FK_Escola = @idEscola and FK_Ano = @idAno and Designacao = @designacao" &
                         " union" &
                         " select count(distinct PK_MatriculaFalta) NumFaltas, 'FI' Tipo, 2 Periodo from M_Turma " &
@@ -98,7 +98,7 @@ Partial Public Class DataGeneratorDT
                         " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                         " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                         " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                        " where AnoLectivo = @anoLetivo and FK_TipoFalta in (3) and DataFalta between @inicio2p and @inicio3p " &
+                        " where AnoLectivo = @anoLetivo and FK_TipoFalta in (3) and DataFalta >= @inicio2p and DataFalta < @inicio3p " &
                         " and M_Turma.FK_Escola = @idEscola and FK_Ano = @idAno and Designacao = @designacao" &
                         " union" &
                         " select count(distinct PK_MatriculaFalta) NumFaltas, 'FI' Tipo, 3 Periodo from M_Turma " &
@@ -149,16 +149,16 @@ Partial Public Class DataGeneratorDT
 
             For Each mm In momentos
                 Dim m = mm
-                ' A moment's range is stretched to the start of the next later moment, so absences
+                ' A moment's range is stretched to the day before the next later moment, so absences
                 ' in the gap between moments are counted in the earlier one. For example, Fim 15
-                ' Dec with a next Inicio of 3 Jan gives a range ending 3 Jan. The last moment
+                ' Dec with a next Inicio of 3 Jan gives a range ending 2 Jan. The last moment
                 ' keeps its own Fim.
                 Dim isBreak = momentos.Any(Function(x) x.Inicio > m.Fim)
                 Dim bigDate As DateTime = m.Fim
                 If (isBreak) Then
                     ' This is the first match in list order, which is the nearest later moment
                     ' only when momentos is ordered by Inicio.
-                    bigDate = momentos.FirstOrDefault(Function(x) x.Inicio > m.Fim).Inicio
+                    bigDate = momentos.FirstOrDefault(Function(x) x.Inicio > m.Fim).Inicio.AddDays(-1)
                 End If
 
                 ' The moment Id is written into the SELECT as a literal column. This is how each
@@ -194,7 +194,7 @@ Partial Public Class DataGeneratorDT
                 Dim isBreak = momentos.Any(Function(x) x.Inicio > m.Fim)
                 Dim bigDate As DateTime = m.Fim
                 If (isBreak) Then
-                    bigDate = momentos.FirstOrDefault(Function(x) x.Inicio > m.Fim).Inicio
+                    bigDate = momentos.FirstOrDefault(Function(x) x.Inicio > m.Fim).Inicio.AddDays(-1)
                 End If
 
                 Dim query = "select count(distinct PK_MatriculaFalta) NumFaltas, 'FI' Tipo, " & m.Id & " Momento from M_Turma " &
