@@ -152,7 +152,7 @@ Partial Public Class DataGeneratorDocente
         ' Each branch returns its term number in Periodo, so UNION never merges rows from
         ' different terms. A nonzero flag counts as positive.
         Dim sql1 =
-            "select FK_Escola, FK_Ano, Designacao, count(Nota1PPositiva) Positivas, 1 Periodo " &
+            "select FK_Escola, FK_Ano, Designacao, max(T2.PK_Turma) PK_Turma, count(Nota1PPositiva) Positivas, 1 Periodo " &
             "from M_Turma AS T2 join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
             "join M_LinhaMatricula AS LM on PK_Matricula = FK_Matricula " &
             "join M_LinhaMatriculaNotas on PK_LinhaMatricula = FK_LinhaMatricula " &
@@ -161,7 +161,7 @@ Partial Public Class DataGeneratorDocente
                 "and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data) " & _
             "group by FK_Escola, FK_Ano, Designacao " & _
             "union " & _
-            "select FK_Escola, FK_Ano, Designacao, count(Nota2PPositiva) Positivas, 2 Periodo " &
+            "select FK_Escola, FK_Ano, Designacao, max(T2.PK_Turma) PK_Turma, count(Nota2PPositiva) Positivas, 2 Periodo " &
             "from M_Turma AS T2 join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
             "join M_LinhaMatricula AS LM on PK_Matricula = FK_Matricula " &
             "join M_LinhaMatriculaNotas on PK_LinhaMatricula = FK_LinhaMatricula " &
@@ -170,7 +170,7 @@ Partial Public Class DataGeneratorDocente
                 "and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data) " & _
             "group by FK_Escola, FK_Ano, Designacao " & _
             "union " & _
-            "select FK_Escola, FK_Ano, Designacao, count(Nota3PPositiva) Positivas, 3 Periodo " &
+            "select FK_Escola, FK_Ano, Designacao, max(T2.PK_Turma) PK_Turma, count(Nota3PPositiva) Positivas, 3 Periodo " &
             "from M_Turma AS T2 join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
             "join M_LinhaMatricula AS LM on PK_Matricula = FK_Matricula " &
             "join M_LinhaMatriculaNotas on PK_LinhaMatricula = FK_LinhaMatricula " &
@@ -269,7 +269,7 @@ Partial Public Class DataGeneratorDocente
         If turmas.Count = 0 Then Exit Sub
 
         Dim sqlBase1 =
-            "select FK_Escola, FK_Ano, Designacao, count(n.Id) Positivas, {0} Momento " &
+            "select FK_Escola, FK_Ano, Designacao, max(T2.PK_Turma) PK_Turma, count(n.Id) Positivas, {0} Momento " &
             "from M_Turma AS T2 join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
             "join Avaliacao a on pk_matricula = a.matricula and t2.anolectivo = a.anolectivo " &
             "join AvaliacaoNotas n on a.NotaId = n.Id " &
