@@ -26,7 +26,7 @@ Partial Public Class DataGeneratorDocente
             lsql.Add(strSql.FormatWith("Nota" & I & "PPositiva", I, anoLetivo, "Nota" & I & "P", "'17', '18', '19', '20'", " in "))
             lsql.Add(strSql.FormatWith("Nota" & I & "PPositiva", I, anoLetivo, "Nota" & I & "P", "'4', '5'", " not in "))
         Next
-        Dim dtPosAnoLetivo = SQL.Q([Shared].BdItem.Aplicacao, String.Join(" union ", lsql), SQL.Parameter(Of Integer)("idProfessor", idProfessor), SQL.Parameter(Of Date)("Data", Now.Date))
+        Dim dtPosAnoLetivo = SQL.Q([Shared].BdItem.Aplicacao, String.Join(" union all ", lsql), SQL.Parameter(Of Integer)("idProfessor", idProfessor), SQL.Parameter(Of Date)("Data", Now.Date))
 
         lsql.Clear()
 
@@ -34,7 +34,7 @@ Partial Public Class DataGeneratorDocente
             lsql.Add(strSql.FormatWith("Nota" & I & "PPositiva", I, anoLetivoAnoAnterior, "Nota" & I & "P", "'17', '18', '19', '20'", " in "))
             lsql.Add(strSql.FormatWith("Nota" & I & "PPositiva", I, anoLetivoAnoAnterior, "Nota" & I & "P", "'4', '5'", " not in "))
         Next
-        Dim dtPosAnoLetivoAnterior = SQL.Q([Shared].BdItem.Aplicacao, String.Join(" union ", lsql), SQL.Parameter(Of Integer)("idProfessor", idProfessor), SQL.Parameter(Of Date)("Data", Now.Date))
+        Dim dtPosAnoLetivoAnterior = SQL.Q([Shared].BdItem.Aplicacao, String.Join(" union all ", lsql), SQL.Parameter(Of Integer)("idProfessor", idProfessor), SQL.Parameter(Of Date)("Data", Now.Date))
 
         ' Negatives use NOT IN on the same value lists, so each counted grade falls in exactly
         ' one of the two queries. A NULL grade fails both IN and NOT IN, so it is in neither.
@@ -46,7 +46,7 @@ Partial Public Class DataGeneratorDocente
             lsql.Add(strSql.FormatWith("Nota" & I & "PPositiva", I, anoLetivo, "Nota" & I & "P", "'17', '18', '19', '20'", " in "))
             lsql.Add(strSql.FormatWith("Nota" & I & "PPositiva", I, anoLetivo, "Nota" & I & "P", "'4', '5'", " not in "))
         Next
-        Dim dtNegAnoLetivo = SQL.Q([Shared].BdItem.Aplicacao, String.Join(" union ", lsql), SQL.Parameter(Of Integer)("idProfessor", idProfessor), SQL.Parameter(Of Date)("Data", Now.Date))
+        Dim dtNegAnoLetivo = SQL.Q([Shared].BdItem.Aplicacao, String.Join(" union all ", lsql), SQL.Parameter(Of Integer)("idProfessor", idProfessor), SQL.Parameter(Of Date)("Data", Now.Date))
 
         lsql.Clear()
 
@@ -54,7 +54,7 @@ Partial Public Class DataGeneratorDocente
             lsql.Add(strSql.FormatWith("Nota" & I & "PPositiva", I, anoLetivoAnoAnterior, "Nota" & I & "P", "'17', '18', '19', '20'", " in "))
             lsql.Add(strSql.FormatWith("Nota" & I & "PPositiva", I, anoLetivoAnoAnterior, "Nota" & I & "P", "'4', '5'", " not in "))
         Next
-        Dim dtNegAnoLetivoAnterior = SQL.Q([Shared].BdItem.Aplicacao, String.Join(" union ", lsql), SQL.Parameter(Of Integer)("idProfessor", idProfessor), SQL.Parameter(Of Date)("Data", Now.Date))
+        Dim dtNegAnoLetivoAnterior = SQL.Q([Shared].BdItem.Aplicacao, String.Join(" union all ", lsql), SQL.Parameter(Of Integer)("idProfessor", idProfessor), SQL.Parameter(Of Date)("Data", Now.Date))
 
         'Take care, these types force to class variable do not replace
         For retA = 1 To 3
