@@ -23,8 +23,8 @@ Partial Public Class DataGeneratorDocente
 
         ' {0} becomes a literal term number so rows from the three unioned queries stay apart.
         ' {1} and {2} receive parameter names, not values, so the dates still travel as
-        ' parameters. BETWEEN includes both ends, so each term runs from its own start through
-        ' the next term's start.
+        ' parameters. Each term runs from its own start up to, but not including, the next
+        ' term's start; the last term's end bound is the day after fim3p.
         Dim query As String = "select count(PK_MatriculaFalta) NumFaltas, FK_TipoFalta, {0} Periodo from M_Turma " &
          " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
          " join M_LinhaMatricula on PK_Matricula = FK_Matricula " &
@@ -34,7 +34,7 @@ Partial Public Class DataGeneratorDocente
          " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
          " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
          " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-         " where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta between {1} and {2} " &
+         " where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta >= {1} and DataFalta < {2} " &
          " and fk_professor = @idProfessor group by FK_TipoFalta "
 
         Dim aSql As New List(Of String)
@@ -49,7 +49,7 @@ Partial Public Class DataGeneratorDocente
                                     SQL.Parameter(Of DateTime)("inicio1p", inicio1p.Date),
                                     SQL.Parameter(Of DateTime)("inicio2p", inicio2p.Date),
                                     SQL.Parameter(Of DateTime)("inicio3p", inicio3p.Date),
-                                    SQL.Parameter(Of DateTime)("fim3p", fim3p.Date))
+                                    SQL.Parameter(Of DateTime)("fim3p", fim3p.Date.AddDays(1)))
 
         aSql.Clear()
         aSql.Add(query.FormatWith(1, "@inicio1p", "@inicio2p"))
@@ -62,7 +62,7 @@ Partial Public Class DataGeneratorDocente
                                     SQL.Parameter(Of DateTime)("inicio1p", inicio1pAnoAnterior.Date),
                                     SQL.Parameter(Of DateTime)("inicio2p", inicio2pAnoAnterior.Date),
                                     SQL.Parameter(Of DateTime)("inicio3p", inicio3pAnoAnterior.Date),
-                                    SQL.Parameter(Of DateTime)("fim3p", fim3pAnoAnterior.Date))
+                                    SQL.Parameter(Of DateTime)("fim3p", fim3pAnoAnterior.Date.AddDays(1)))
 
         If temProfissional Then
 
@@ -81,7 +81,7 @@ Partial Public Class DataGeneratorDocente
             " join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular" &
             " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular" &
             " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-            " where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta between {1} and {2} " &
+            " where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta >= {1} and DataFalta < {2} " &
             " and fk_professor = @idProfessor group by FK_TipoFalta "
 
 
@@ -97,7 +97,7 @@ Partial Public Class DataGeneratorDocente
                                         SQL.Parameter(Of DateTime)("inicio1p", inicio1p.Date),
                                         SQL.Parameter(Of DateTime)("inicio2p", inicio2p.Date),
                                         SQL.Parameter(Of DateTime)("inicio3p", inicio3p.Date),
-                                        SQL.Parameter(Of DateTime)("fim3p", fim3p.Date)))
+                                        SQL.Parameter(Of DateTime)("fim3p", fim3p.Date.AddDays(1))))
 
             aSql.Clear()
             aSql.Add(query.FormatWith(1, "@inicio1p", "@inicio2p"))
@@ -109,13 +109,13 @@ Partial Public Class DataGeneratorDocente
                                         SQL.Parameter(Of DateTime)("inicio1p", inicio1pAnoAnterior.Date),
                                         SQL.Parameter(Of DateTime)("inicio2p", inicio2pAnoAnterior.Date),
                                         SQL.Parameter(Of DateTime)("inicio3p", inicio3pAnoAnterior.Date),
-                                        SQL.Parameter(Of DateTime)("fim3p", fim3pAnoAnterior.Date)))
+                                        SQL.Parameter(Of DateTime)("fim3p", fim3pAnoAnterior.Date.AddDays(1))))
         End If
 
-        ' Types come from the current year only. A type with absences last year but none this
-        ' year adds nothing to totalAnterior. An empty current table gives no types, so every
-        ' flag is False and every series is empty.
-        Dim lTipos As List(Of Integer) = dt.Distinct("FK_TipoFalta")
+        ' Types come from both years, so a type with absences last year but none this year
+        ' still adds to totalAnterior. Two empty tables give no types, so every flag is False
+        ' and every series is empty.
+        Dim lTipos As List(Of Integer) = dt.Distinct("FK_TipoFalta").Union(dtAnoAnterior.Distinct("FK_TipoFalta")).ToList()
 
         ' 1 to 3 matches the Periodo numbers written into the three unioned queries.
         For i As Integer = 1 To 3
@@ -219,12 +219,12 @@ Partial Public Class DataGeneratorDocente
 
             If momentoAnterior Is Nothing Then Continue For
 
-            ' A moment ends where the moment with the next ID starts, so consecutive ranges
-            ' touch without a gap. The last moment, or one with no ID + 1, uses its own Fim.
+            ' A moment ends the day before the moment with the next ID starts, so consecutive
+            ' ranges neither overlap nor leave a gap. The last moment, or one with no ID + 1, uses its own Fim.
             ' This relies on moment IDs being consecutive within the year.
             Dim comparaSeguinte As Boolean = momentos.Any(Function(x) x.ID = m.ID + 1)
             Dim fimLimite = m.Fim
-            If comparaSeguinte Then fimLimite = momentos.FirstOrDefault(Function(x) x.ID = m.ID + 1).Inicio
+            If comparaSeguinte Then fimLimite = momentos.FirstOrDefault(Function(x) x.ID = m.ID + 1).Inicio.AddDays(-1)
 
             'ANO
             If dataMomento Is Nothing Then
@@ -292,9 +292,10 @@ Partial Public Class DataGeneratorDocente
 
         Next
 
-        ' Types come from the current year only, as in the fixed-term version, so
-        ' last-year-only types are not counted.
-        Dim lTipos As List(Of Integer) = dataMomento.Distinct("FK_TipoFalta")
+        ' Types come from both years, as in the fixed-term version, so last-year-only types
+        ' are counted. With no matched moment both tables stay unset and no types are used.
+        Dim lTipos As New List(Of Integer)
+        If dataMomento IsNot Nothing Then lTipos = dataMomento.Distinct("FK_TipoFalta").Union(dataMomentoAnterior.Distinct("FK_TipoFalta")).ToList()
 
         For Each m In momentos
 
