@@ -14,8 +14,8 @@ Partial Public Class DataGeneratorDocente
     Private Sub GetAbsentismoOutras(inicio1p As Date, inicio2p As Date, inicio3p As Date, fim3p As Date,
                                     inicio1pAnoAnterior As Date, inicio2pAnoAnterior As Date, inicio3pAnoAnterior As Date, fim3pAnoAnterior As Date)
         ' {0} becomes a literal term number, and {1} and {2} become parameter names, not values,
-        ' so the dates stay bound parameters. Each term runs from its own start to the next term's
-        ' start, and the third runs to fim3p.
+        ' so the dates stay bound parameters. Each term runs from its own start up to, but not
+        ' including, the next term's start, and the third runs through fim3p.
         Dim query As String = "select count(PK_MatriculaFalta) NumFaltas, FK_TipoFalta, {0} Periodo " +
                 "from M_Turma " +
                 " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " +
@@ -23,7 +23,7 @@ Partial Public Class DataGeneratorDocente
                 " join M_MatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " +
                 " join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno " +
                 " join M_OfertaProfessor on PK_OfertaTurno = M_OfertaProfessor.FK_OfertaTurno" +
-                " where AnoLectivo = @anoLetivo and FK_TipoFalta in (2, 5, 6) and DataFalta between {1} and {2} " +
+                " where AnoLectivo = @anoLetivo and FK_TipoFalta in (2, 5, 6) and DataFalta >= {1} and DataFalta < {2} " +
                 " and fk_professor = @idProfessor" +
                 " group by FK_TipoFalta "
         ' The three terms are joined with union all, so one round trip returns every term, told
@@ -38,7 +38,7 @@ Partial Public Class DataGeneratorDocente
                                                 SQL.Parameter(Of Date)("inicio1p", inicio1p.Date),
                                                 SQL.Parameter(Of Date)("inicio2p", inicio2p.Date),
                                                 SQL.Parameter(Of Date)("inicio3p", inicio3p.Date),
-                                                SQL.Parameter(Of Date)("fim3p", fim3p.Date))
+                                                SQL.Parameter(Of Date)("fim3p", fim3p.Date.AddDays(1)))
 
         ' The same SQL text runs for the previous school year; only the bound values change.
         listaQueries.Clear()
@@ -51,7 +51,7 @@ Partial Public Class DataGeneratorDocente
                                                 SQL.Parameter(Of Date)("inicio1p", inicio1pAnoAnterior.Date),
                                                 SQL.Parameter(Of Date)("inicio2p", inicio2pAnoAnterior.Date),
                                                 SQL.Parameter(Of Date)("inicio3p", inicio3pAnoAnterior.Date),
-                                                SQL.Parameter(Of Date)("fim3p", fim3pAnoAnterior.Date))
+                                                SQL.Parameter(Of Date)("fim3p", fim3pAnoAnterior.Date.AddDays(1)))
 
         ' Professional courses live in a separate database with their own tables. Their counts are
         ' merged into the same tables under the same Periodo values, so one term and type may have
@@ -66,7 +66,7 @@ Partial Public Class DataGeneratorDocente
                   " join M_ProfessorTurno on PK_OfertaTurno = M_ProfessorTurno.FK_OfertaTurno" +
                   " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " +
                   " join M_Turma on FK_Turma = PK_Turma" +
-                  " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (2, 5, 6) and DataFalta between {1} and {2} " +
+                  " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (2, 5, 6) and DataFalta >= {1} and DataFalta < {2} " +
                   " and fk_professor = @idProfessor group by FK_TipoFalta "
             listaQueries.Clear()
             listaQueries.Add(query.FormatWith(1, "@inicio1p", "@inicio2p"))
@@ -78,7 +78,7 @@ Partial Public Class DataGeneratorDocente
                                             SQL.Parameter(Of Date)("inicio1p", inicio1p.Date),
                                             SQL.Parameter(Of Date)("inicio2p", inicio2p.Date),
                                             SQL.Parameter(Of Date)("inicio3p", inicio3p.Date),
-                                            SQL.Parameter(Of Date)("fim3p", fim3p.Date)))
+                                            SQL.Parameter(Of Date)("fim3p", fim3p.Date.AddDays(1))))
 
             listaQueries.Clear()
             listaQueries.Add(query.FormatWith(1, "@inicio1p", "@inicio2p"))
@@ -89,7 +89,7 @@ Partial Public Class DataGeneratorDocente
                                             SQL.Parameter(Of Date)("inicio1p", inicio1pAnoAnterior.Date),
                                             SQL.Parameter(Of Date)("inicio2p", inicio2pAnoAnterior.Date),
                                             SQL.Parameter(Of Date)("inicio3p", inicio3pAnoAnterior.Date),
-                                            SQL.Parameter(Of Date)("fim3p", fim3pAnoAnterior.Date)))
+                                            SQL.Parameter(Of Date)("fim3p", fim3pAnoAnterior.Date.AddDays(1))))
         End If
 
         ' Types are taken from the current year only, so a type with rows only in the previous
@@ -198,14 +198,14 @@ Partial Public Class DataGeneratorDocente
             If periodoAnterior Is Nothing Then Continue For
 
 
-            ' A moment's range runs past its own end, up to the start of the first moment in list
-            ' order that begins after it. Days between moments therefore count toward the earlier
-            ' one. For example, a moment ending on day 100 whose successor starts on day 110 is
-            ' queried from its start to day 110.
+            ' A moment's range runs past its own end, up to the day before the start of the first
+            ' moment in list order that begins after it. Days between moments therefore count toward
+            ' the earlier one. For example, a moment ending on day 100 whose successor starts on day
+            ' 110 is queried from its start to day 109.
             Dim fimPeriodoAno = periodo.Fim
 
             If momentos.Any(Function(p) p.Inicio > periodo.Fim) Then
-                fimPeriodoAno = momentos.FirstOrDefault(Function(p) p.Inicio > periodo.Fim).Inicio
+                fimPeriodoAno = momentos.FirstOrDefault(Function(p) p.Inicio > periodo.Fim).Inicio.AddDays(-1)
             End If
 
             ' The first query creates the table and later ones merge into it, so one table holds
