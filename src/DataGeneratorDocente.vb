@@ -72,7 +72,7 @@ Partial Public Class DataGeneratorDocente
             ' Intercalar periods are dropped, so only full periods reach the charts for both
             ' years.
             organizacoes.RemoveAll(Function(x) x.Intercalar)
-            Dim organizacoesanoAnterior As List(Of OrganizacaoPeriodo) = DataAcessFactorys.OrganizacaoFactory.GetAllPeriodosOrganizacoesDisponiveis(anoLetivo - 1)
+            Dim organizacoesanoAnterior As List(Of OrganizacaoPeriodo) = DataAcessFactorys.OrganizacaoFactory.GetAllPeriodosOrganizacoesDisponiveis(anoLetivoAnoAnterior)
             organizacoesanoAnterior.RemoveAll(Function(x) x.Intercalar)
             data.Semestres = True
             GetSucesso(organizacoes, organizacoesanoAnterior)
