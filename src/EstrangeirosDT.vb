@@ -29,7 +29,8 @@ Public Class EstrangeirosDT
         For Each nac In dataSource
             ' Keyed by name, so ids sharing a name collapse into one entry and the label count can
             ' exceed the list rows.
-            DicGraph(New InovarDal.DALMISI.Nacionalidade_Misi(nac.Key).Nacionalidade) = CDbl(nac.Value)
+            Dim nome As String = New InovarDal.DALMISI.Nacionalidade_Misi(nac.Key).Nacionalidade
+            If DicGraph.ContainsKey(nome) Then DicGraph(nome) += CDbl(nac.Value) Else DicGraph(nome) = CDbl(nac.Value)
         Next
 
         Dim info As New GraphCache.Info
