@@ -6,6 +6,7 @@ Imports System.Math
 Public Class Form1
     Dim dash As JShowDash
     Dim lblwarning As Label
+    Dim tmrWarning As Gizmox.WebGUI.Forms.Timer
 
 #Region "Botões"
     Private Sub btShowDash_Click(sender As Object, e As EventArgs) Handles btShowDash.Click
@@ -44,6 +45,8 @@ Public Class Form1
 
     Private Sub Warning()
 
+        If lblwarning IsNot Nothing Then esconde()
+
         Dim y As Double
         Dim z As Integer
 
@@ -72,16 +75,23 @@ Public Class Form1
         AddHandler lblwarning.Click, Sub() esconde()
 
         ' The interval is 5000 ms, which is 5 seconds.
-        Dim tmr As New Timers.Timer(5000)
-        tmr.Start()
-        AddHandler tmr.Elapsed, Sub() esconde()
+        tmrWarning = New Gizmox.WebGUI.Forms.Timer With {.Interval = 5000}
+        AddHandler tmrWarning.Tick, Sub() esconde()
+        tmrWarning.Start()
 
     End Sub
 
     Private Sub esconde()
+        If tmrWarning IsNot Nothing Then
+            tmrWarning.Stop()
+            tmrWarning.Dispose()
+            tmrWarning = Nothing
+        End If
+        If lblwarning Is Nothing Then Return
         MyBase.Controls.Remove(Me.lblwarning)
         lblwarning.Visible = False
         lblwarning.Dispose()
+        lblwarning = Nothing
     End Sub
 
     ''' <summary>
@@ -97,6 +107,7 @@ Public Class Form1
 
         ' Warning is hooked only here, so the notice shows only if loading finishes after the
         ' dashboard was minimized. Close, unlike FechaDash, keeps dash so it can be shown again.
+        RemoveHandler dash.FinishedPopulating, AddressOf Warning
         AddHandler dash.FinishedPopulating, AddressOf Warning
         dash.Close()
     End Sub
