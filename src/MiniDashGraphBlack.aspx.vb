@@ -5,6 +5,7 @@ Partial Public Class MiniDashGraphBlack
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim id As String = Request.QueryString("ID_Graf")
+        If id Is Nothing OrElse Not SessionH.GrafSession.ContainsKey(id) Then Exit Sub
         Dim g = SessionH.GrafSession(id)
 
         Dim Lista As New List(Of String)
