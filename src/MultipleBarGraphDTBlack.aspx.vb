@@ -20,7 +20,7 @@ Public Class MultipleBarGraphDTBlack
         If g.DataSource(0).DicValues.Count = 0 Then Return
         ' Column headers come only from the first series' keys, so each series must hold the same
         ' keys in the same order.
-        l.Add("['" & g.Titutlo & "'," & String.Join(",", g.DataSource(0).DicValues.Keys.Select(Function(x) "'" & x & "'")) & "]")
+        l.Add("['" & System.Web.HttpUtility.JavaScriptStringEncode(g.Titutlo) & "'," & String.Join(",", g.DataSource(0).DicValues.Keys.Select(Function(x) "'" & System.Web.HttpUtility.JavaScriptStringEncode(x) & "'")) & "]")
 
         For Each Serie In g.DataSource.OrderBy(Function(x) x.SerieName)
             Dim lVal As New List(Of String)
@@ -29,7 +29,7 @@ Public Class MultipleBarGraphDTBlack
                 ' into a dot for script.
                 lVal.Add(Math.Round(v.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", "."))
             Next
-            l.Add("['" & Serie.SerieName & "'," & String.Join(",", lVal) & "]")
+            l.Add("['" & System.Web.HttpUtility.JavaScriptStringEncode(Serie.SerieName) & "'," & String.Join(",", lVal) & "]")
         Next
 
         TheData = "[" & String.Join(",", l) & "]"
