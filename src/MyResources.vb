@@ -28,13 +28,19 @@ Class MyResources
     ''' </summary>
     Public Shared Function GetTempPath([file]() As Byte) As String
 
-        Dim filePath As String
+        Dim filePath As String = ""
 
         Try
             filePath = System.IO.Path.GetTempFileName()
             System.IO.File.WriteAllBytes(filePath, [file])
             Return filePath
         Catch
+            If filePath <> "" Then
+                Try
+                    System.IO.File.Delete(filePath)
+                Catch
+                End Try
+            End If
             Return ""
         End Try
 
