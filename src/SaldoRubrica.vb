@@ -16,6 +16,9 @@ Public Class SaldoRubrica
 
     Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cores As String)
         ' Each call stores a new key, so GetImagensPNG only sees the latest chart.
+        If Me.SID1 IsNot Nothing Then
+            SessionH.GrafSession.Remove(Me.SID1)
+        End If
         Dim keytT As String = Guid.NewGuid().ToString()
         Me.SID1 = keytT
         SessionH.GrafSession(keytT) = New GraphCache()
