@@ -23,7 +23,7 @@ Public Class SingleBarGraphDTBlack
         If g.DataSource.Count = 0 Then Return
         If g.DataSource(0).DicValues.Count = 0 Then Return
 
-        l.Add("['" & g.Titutlo & "'," & String.Join(",", g.DataSource(0).DicValues.Keys.Select(Function(x) "'" & x & "'")) & "]")
+        l.Add("['" & System.Web.HttpUtility.JavaScriptStringEncode(g.Titutlo) & "'," & String.Join(",", g.DataSource(0).DicValues.Keys.Select(Function(x) "'" & System.Web.HttpUtility.JavaScriptStringEncode(x) & "'")) & "]")
 
         ' DontSort keeps the source order of series; otherwise series are ordered by name.
         For Each Serie In If(g.DontSort = False, g.DataSource.OrderBy(Function(x) x.SerieName), g.DataSource)
@@ -31,7 +31,7 @@ Public Class SingleBarGraphDTBlack
             For Each v In Serie.DicValues
                 lVal.Add(Math.Round(v.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", "."))
             Next
-            l.Add("['" & Serie.SerieName & "'," & String.Join(",", lVal) & "]")
+            l.Add("['" & System.Web.HttpUtility.JavaScriptStringEncode(Serie.SerieName) & "'," & String.Join(",", lVal) & "]")
         Next
         TheData = "[" & String.Join(",", l) & "]"
         ' Scans values from every series and is unrounded, unlike the plotted values.
