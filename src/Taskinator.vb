@@ -9,6 +9,7 @@ Public Class Taskinator
     Private taskFinished As Boolean
     Private result As Object
     Private followUp As Action(Of Object)
+    Private failure As Exception
 
     ''' <summary>
     ''' One instance holds one pending result; calling Run again on it replaces the result and
@@ -17,6 +18,7 @@ Public Class Taskinator
     Public Sub Run(longRunningTask As Funct, args As Object, followUpAction As Action(Of Object))
         taskFinished = False
         result = Nothing
+        failure = Nothing
         followUp = followUpAction
 
         Dim t As New Threading.Thread(
@@ -35,7 +37,11 @@ Public Class Taskinator
     End Sub
 
     Private Sub RunLongTask(args As Args)
-        result = args.LongRunnigTask(args.Params)
+        Try
+            result = args.LongRunnigTask(args.Params)
+        Catch ex As Exception
+            failure = ex
+        End Try
         taskFinished = True
     End Sub
 
@@ -48,6 +54,7 @@ Public Class Taskinator
     Public Sub Run(longRunningTask As FunctNoParams, followUpAction As Action(Of Object))
         taskFinished = False
         result = Nothing
+        failure = Nothing
         followUp = followUpAction
 
         Dim t As New Threading.Thread(
@@ -64,7 +71,11 @@ Public Class Taskinator
     End Sub
 
     Private Sub RunLongTaskWithouParams(task As FunctNoParams)
-        result = task()
+        Try
+            result = task()
+        Catch ex As Exception
+            failure = ex
+        End Try
         taskFinished = True
     End Sub
 
@@ -77,6 +88,8 @@ Public Class Taskinator
         ' follow-up runs once.
         RemoveHandler thisTimer.Tick, AddressOf RunAfter
         thisTimer.Dispose()
+        ' A failure of the task is raised here, on the timer's thread, instead of on the worker.
+        If failure IsNot Nothing Then Throw New Reflection.TargetInvocationException(failure)
         ' A missing follow-up is allowed; the timer is still stopped.
         If followUp Is Nothing Then Return
         followUp(result)
