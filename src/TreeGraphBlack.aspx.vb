@@ -20,7 +20,7 @@ Public Class TreeGraphBlack
             For Each dic In g.DataSource(0).DicValues
                 ' Only the first series is used; value 12 gives label "key (12)", size 12 and
                 ' color 12.
-                l.Add("['" & dic.Key & " (" & dic.Value.ToString & ")', 'Nacionalidades', " & dic.Value.ToString & ", " & dic.Value.ToString & "]")
+                l.Add("['" & System.Web.HttpUtility.JavaScriptStringEncode(dic.Key) & " (" & dic.Value.ToString & ")', 'Nacionalidades', " & dic.Value.ToString & ", " & dic.Value.ToString & "]")
             Next
             TheData = "[" & String.Join(", ", l) & "]"
         End If
