@@ -85,7 +85,7 @@ Partial Public Class DataGeneratorDT
                 " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                 " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                 " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta between @inicio1p and @inicio2p " &
+                " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta >= @inicio1p and DataFalta < @inicio2p " &
                 " and M_Turma.FK_Escola = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
                 " group by FK_TipoFalta" &
                 " union" &
@@ -97,7 +97,7 @@ Partial Public Class DataGeneratorDT
                 " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                 " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                 " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta between @inicio2p and @inicio3p " &
+                " where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta >= @inicio2p and DataFalta < @inicio3p " &
                 " and M_Turma.FK_Escola = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
                 " group by FK_TipoFalta" &
                 " union" &
@@ -170,11 +170,11 @@ Partial Public Class DataGeneratorDT
                 Dim temProxPeriodo = momentos.Any(Function(x) x.Inicio > periodo.Inicio)
                 Dim fim = periodo.Fim
                 ' FirstOrDefault takes the first later-starting period in list order, so
-                ' momentos must be sorted by Inicio. Each period then ends where the next one
-                ' begins. For example, with A on days 1–80 and B on days 90–170, A is queried
-                ' from day 1 to day 90, and B, having no successor, keeps its own end at day
+                ' momentos must be sorted by Inicio. Each period then ends the day before the next
+                ' one begins. For example, with A on days 1–80 and B on days 90–170, A is queried
+                ' from day 1 to day 89, and B, having no successor, keeps its own end at day
                 ' 170.
-                If temProxPeriodo Then fim = momentos.FirstOrDefault(Function(x) x.Inicio > periodo.Inicio).Inicio
+                If temProxPeriodo Then fim = momentos.FirstOrDefault(Function(x) x.Inicio > periodo.Inicio).Inicio.AddDays(-1)
 
                 ' The period Id is written into the select list as Momento so each row stays
                 ' tied to its period after the results are merged. The loop below maps it back
@@ -208,7 +208,7 @@ Partial Public Class DataGeneratorDT
             For Each periodo In momentos
                 Dim temProxPeriodo = momentos.Any(Function(x) x.Inicio > periodo.Inicio)
                 Dim fim = periodo.Fim
-                If temProxPeriodo Then fim = momentos.FirstOrDefault(Function(x) x.Inicio > periodo.Inicio).Inicio
+                If temProxPeriodo Then fim = momentos.FirstOrDefault(Function(x) x.Inicio > periodo.Inicio).Inicio.AddDays(-1)
 
                 Dim query = "select count(distinct PK_MatriculaFalta) NumFaltas, FK_TipoFalta, " & periodo.Id & " Momento from M_Turma " &
                 " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
@@ -276,7 +276,7 @@ Partial Public Class DataGeneratorDT
             " join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular" &
             " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular" &
             " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-            " where AnoLectivo =  @anoLetivo and FK_TipoFalta not in (1, 4, 3) and DataFalta between @inicio1p and @inicio2p " &
+            " where AnoLectivo =  @anoLetivo and FK_TipoFalta not in (1, 4, 3) and DataFalta >= @inicio1p and DataFalta < @inicio2p " &
             " and M_Turma.FK_EscolaAgrupamento = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
             " group by FK_TipoFalta" &
             " union" &
@@ -290,7 +290,7 @@ Partial Public Class DataGeneratorDT
             " join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular" &
             " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular" &
             " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-            " where AnoLectivo =  @anoLetivo and FK_TipoFalta not in (1, 4, 3) and DataFalta between @inicio2p and @inicio3p " &
+            " where AnoLectivo =  @anoLetivo and FK_TipoFalta not in (1, 4, 3) and DataFalta >= @inicio2p and DataFalta < @inicio3p " &
             " and M_Turma.FK_EscolaAgrupamento = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
             " group by FK_TipoFalta" &
             " union" &
@@ -321,7 +321,7 @@ Partial Public Class DataGeneratorDT
                 " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                 " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                 " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                " where AnoLectivo =  @anoLetivo and FK_TipoFalta not in (1, 4, 3) and DataFalta between @inicio1p and @inicio2p " &
+                " where AnoLectivo =  @anoLetivo and FK_TipoFalta not in (1, 4, 3) and DataFalta >= @inicio1p and DataFalta < @inicio2p " &
                 " and M_Turma.FK_Escola = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
                 " group by FK_TipoFalta" &
                 " union" &
@@ -333,7 +333,7 @@ Partial Public Class DataGeneratorDT
                 " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                 " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                 " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                " where AnoLectivo =  @anoLetivo and FK_TipoFalta not in (1, 4, 3) and DataFalta between @inicio2p and @inicio3p " &
+                " where AnoLectivo =  @anoLetivo and FK_TipoFalta not in (1, 4, 3) and DataFalta >= @inicio2p and DataFalta < @inicio3p " &
                 " and M_Turma.FK_Escola = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
                 " group by FK_TipoFalta" &
                 " union" &

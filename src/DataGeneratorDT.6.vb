@@ -28,14 +28,13 @@ Partial Public Class DataGeneratorDT
         ' FK_EscolaAgrupamento. Regular classes come from SGE and are matched by FK_Escola.
         If t.eProfissional Then
             For Each item As OrganizacaoPeriodo In momentos
-                ' A period ends where the momento one Nivel below it starts. Only a momento with
-                ' no such neighbour keeps its own Fim. The Any check means FirstOrDefault always
-                ' finds a match. Because BETWEEN is inclusive, that start day is counted in both
-                ' periods.
+                ' A period ends the day before the momento one Nivel below it starts. Only a
+                ' momento with no such neighbour keeps its own Fim. The Any check means
+                ' FirstOrDefault always finds a match.
                 Dim possuiProxOP = momentos.Any(Function(f) f.Nivel = item.Nivel - 1)
                 Dim fim = item.Fim
                 If possuiProxOP Then
-                    fim = momentos.FirstOrDefault(Function(f) f.Nivel = item.Nivel - 1).Inicio
+                    fim = momentos.FirstOrDefault(Function(f) f.Nivel = item.Nivel - 1).Inicio.AddDays(-1)
                 End If
 
                 ' item.Id is written into each row as Momento, so results merged from different
@@ -82,7 +81,7 @@ Partial Public Class DataGeneratorDT
                 Dim possuiProxOP = momentos.Any(Function(f) f.Nivel = item.Nivel - 1)
                 Dim fim = item.Fim
                 If possuiProxOP Then
-                    fim = momentos.FirstOrDefault(Function(f) f.Nivel = item.Nivel - 1).Inicio
+                    fim = momentos.FirstOrDefault(Function(f) f.Nivel = item.Nivel - 1).Inicio.AddDays(-1)
                 End If
 
                 ' Same shape as the vocational query, but it counts PK_MatriculaFalta and has no
@@ -164,8 +163,8 @@ Partial Public Class DataGeneratorDT
 
     ''' <summary>
     ''' Fills dataSourceIndisciplina with behaviour record counts for three terms, named "1 P", "2
-    ''' P" and "3 P". Each term runs from its start to the next term's start. With inclusive
-    ''' BETWEEN, each boundary day counts in both neighbouring terms.
+    ''' P" and "3 P". Each term runs from its start up to, but not including, the next term's
+    ''' start, and the third through fim3p.
     ''' </summary>
     Private Sub GetIndisciplinaRegistosComportamento(dto As DashBoardDT, t As Turma, inicio1p As Date, inicio2p As Date, inicio3p As Date, fim3p As Date)
         Dim dt As DataTable
@@ -183,7 +182,7 @@ Partial Public Class DataGeneratorDT
                                      " and FK_Ano = @idAno" &
                                      " and Designacao = @designacao " &
                                      " and r.aplicacaoorigem = 1" &
-                                     " and r.Data between @inicio1p and @inicio2p" &
+                                     " and r.Data >= @inicio1p and r.Data < @inicio2p" &
                                      " union " &
                                      "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, 2 Periodo from M_Turma " &
                                      "join " & Sql.GetBdName(BdItem.Identificacao) & ".dbo.M_MatriculaComportamentoAluno r on Pk_turma = fk_turma " &
@@ -192,7 +191,7 @@ Partial Public Class DataGeneratorDT
                                      " and FK_Ano = @idAno" &
                                      " and Designacao = @designacao " &
                                      " and r.aplicacaoorigem = 1" &
-                                     " and r.Data between @inicio2p and @inicio3p" &
+                                     " and r.Data >= @inicio2p and r.Data < @inicio3p" &
                                      " union " &
                                      "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, 3 Periodo from M_Turma " &
                                      "join " & Sql.GetBdName(BdItem.Identificacao) & ".dbo.M_MatriculaComportamentoAluno r on Pk_turma = fk_turma " &
@@ -228,7 +227,7 @@ Partial Public Class DataGeneratorDT
                            " and FK_Ano = @idAno" &
                            " and Designacao = @designacao " &
                            " and r.aplicacaoorigem = 2" &
-                                     " and r.Data between @inicio1p and @inicio2p" &
+                                     " and r.Data >= @inicio1p and r.Data < @inicio2p" &
                            " union " &
                                      "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, 2 Periodo from M_Turma " &
                                      "join M_Matricula on PK_Turma = FK_Turma " &
@@ -240,7 +239,7 @@ Partial Public Class DataGeneratorDT
                            " and FK_Ano = @idAno" &
                            " and Designacao = @designacao " &
                            " and r.aplicacaoorigem = 2" &
-                                     " and r.Data between @inicio2p and @inicio3p" &
+                                     " and r.Data >= @inicio2p and r.Data < @inicio3p" &
                            " union " &
                                      "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, 3 Periodo from M_Turma " &
                                      "join M_Matricula on PK_Turma = FK_Turma " &
@@ -309,12 +308,12 @@ Partial Public Class DataGeneratorDT
 
         If t.eProfissional Then
             For Each item As OrganizacaoPeriodo In momentos
-                ' Same end rule as in GetAbsentismoOutras: the next-lower Nivel's start closes
-                ' this period, and that day is included in both periods.
+                ' Same end rule as in GetAbsentismoOutras: the day before the next-lower Nivel's
+                ' start closes this period.
                 Dim possuiProxOP = momentos.Any(Function(f) f.Nivel = item.Nivel - 1)
                 Dim fim = item.Fim
                 If possuiProxOP Then
-                    fim = momentos.FirstOrDefault(Function(f) f.Nivel = item.Nivel - 1).Inicio
+                    fim = momentos.FirstOrDefault(Function(f) f.Nivel = item.Nivel - 1).Inicio.AddDays(-1)
                 End If
 
                 ' Ungrouped COUNT, so every momento returns exactly one row. Unlike the
@@ -347,7 +346,7 @@ Partial Public Class DataGeneratorDT
                 Dim possuiProxOP = momentos.Any(Function(f) f.Nivel = item.Nivel - 1)
                 Dim fim = item.Fim
                 If possuiProxOP Then
-                    fim = momentos.FirstOrDefault(Function(f) f.Nivel = item.Nivel - 1).Inicio
+                    fim = momentos.FirstOrDefault(Function(f) f.Nivel = item.Nivel - 1).Inicio.AddDays(-1)
                 End If
 
                 Dim sqlAluno As String = "select count(distinct PK_MatriculaComportamentoAluno) FaltasComportamento, " & item.Id & " Momento from M_Turma " &

@@ -196,7 +196,7 @@ Partial Public Class DataGeneratorDirecao
 
             Dim fim = momento.Fim
             If Not isLastPeriodo Then
-                fim = momentos(currentPeriodo + 1).Inicio
+                fim = momentos(currentPeriodo + 1).Inicio.AddDays(-1)
             End If
 
             Dim inicio = momento.Inicio
@@ -298,7 +298,7 @@ Partial Public Class DataGeneratorDirecao
                         join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular
                         join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular
                         join C_Disciplina on FK_Disciplina = PK_Disciplina 
-                        where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta between @inicio1p and @inicio2p
+                        where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta >= @inicio1p and DataFalta < @inicio2p
                         group by M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla , C_MatrizCurricular.Ordem
                         union
                         select M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_LinhaMatriculaFalta) NumFaltas, 'F' Tipo, 2 Periodo, C_MatrizCurricular.Ordem
@@ -312,7 +312,7 @@ Partial Public Class DataGeneratorDirecao
                         join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular
                         join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular
                         join C_Disciplina on FK_Disciplina = PK_Disciplina 
-                        where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta between @inicio2p and @inicio3p
+                        where AnoLectivo =  @anoLetivo and FK_TipoFalta in (1, 4) and DataFalta >= @inicio2p and DataFalta < @inicio3p
                         group by M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem 
                         union
                         select M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_LinhaMatriculaFalta) NumFaltas, 'F' Tipo, 3 Periodo, C_MatrizCurricular.Ordem
@@ -340,7 +340,7 @@ Partial Public Class DataGeneratorDirecao
                         join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular
                         join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular
                         join C_Disciplina on FK_Disciplina = PK_Disciplina 
-                        where AnoLectivo =  @anoLetivo and FK_TipoFalta in (5) and DataFalta between @inicio1p and @inicio2p
+                        where AnoLectivo =  @anoLetivo and FK_TipoFalta in (5) and DataFalta >= @inicio1p and DataFalta < @inicio2p
                         group by M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem 
                         union
                         select M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_LinhaMatriculaFalta) NumFaltas, 'FP' Tipo, 2 Periodo, C_MatrizCurricular.Ordem
@@ -354,7 +354,7 @@ Partial Public Class DataGeneratorDirecao
                         join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular
                         join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular
                         join C_Disciplina on FK_Disciplina = PK_Disciplina 
-                        where AnoLectivo =  @anoLetivo and FK_TipoFalta in (5) and DataFalta between @inicio2p and @inicio3p
+                        where AnoLectivo =  @anoLetivo and FK_TipoFalta in (5) and DataFalta >= @inicio2p and DataFalta < @inicio3p
                         group by M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem 
                         union
                         select M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_LinhaMatriculaFalta) NumFaltas, 'FP' Tipo, 3 Periodo, C_MatrizCurricular.Ordem

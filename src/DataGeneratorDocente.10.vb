@@ -13,12 +13,12 @@ Partial Public Class DataGeneratorDocente
     Private Const queryRegistos As String = "select count(distinct PK_MatriculaComportamentoAluno) Num from M_Turma " &
         " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
         " join {0}.dbo.M_MatriculaComportamentoAluno r on PK_Matricula = r.FK_Matricula " &
-        " where AnoLectivo = @anoLetivo and r.AplicacaoOrigem = 2 and r.Data between @inicio and @fim " &
+        " where AnoLectivo = @anoLetivo and r.AplicacaoOrigem = 2 and r.Data >= @inicio and r.Data < @fim " &
         " and PK_Turma in (select oc.FK_Turma from M_OfertaCurricular oc join M_OfertaTurno ot on oc.PK_OfertaCurricular = ot.FK_OfertaCurricular " &
         " join M_OfertaProfessor op on ot.PK_OfertaTurno = op.FK_OfertaTurno where op.FK_Professor = @idProfessor)"
     Private Const queryRegistosProfissional As String = "select count(distinct PK_MatriculaComportamentoAluno) Num from M_Turma " &
         " join {0}.dbo.M_MatriculaComportamentoAluno r on PK_Turma = r.FK_Turma " &
-        " where AnoLectivo = @anoLetivo and r.AplicacaoOrigem = 1 and r.Data between @inicio and @fim " &
+        " where AnoLectivo = @anoLetivo and r.AplicacaoOrigem = 1 and r.Data >= @inicio and r.Data < @fim " &
         " and PK_Turma in (select oc.FK_Turma from M_OfertaCurricular oc join M_OfertaTurno ot on oc.PK_OfertaCurricular = ot.FK_OfertaCurricular " &
         " join M_ProfessorTurno pt on ot.PK_OfertaTurno = pt.FK_OfertaTurno where pt.FK_Professor = @idProfessor)"
     Private Const queryFDs As String = "select count(distinct PK_MatriculaFalta) Num from M_Turma " &
@@ -27,7 +27,7 @@ Partial Public Class DataGeneratorDocente
         " join M_MatriculaFalta on PK_LinhaMatricula = FK_LinhaMatricula " &
         " join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno " &
         " join M_OfertaProfessor on PK_OfertaTurno = M_OfertaProfessor.FK_OfertaTurno" &
-        " where AnoLectivo = @anoLetivo and FK_TipoFalta in (3) and DataFalta between @inicio and @fim " &
+        " where AnoLectivo = @anoLetivo and FK_TipoFalta in (3) and DataFalta >= @inicio and DataFalta < @fim " &
         " and fk_professor = @idProfessor"
     Private Const queryFDsProfissional As String = "select count(distinct PK_LinhaMatriculaFalta) Num from M_Matricula" &
         " join M_LinhaMatricula on PK_Matricula = FK_Matricula" &
@@ -37,7 +37,7 @@ Partial Public Class DataGeneratorDocente
         " join M_ProfessorTurno on PK_OfertaTurno = M_ProfessorTurno.FK_OfertaTurno" &
         " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
         " join M_Turma on FK_Turma = PK_Turma" &
-        " where AnoLectivo = @anoLetivo and FK_TipoFalta in (3) and DataFalta between @inicio and @fim " &
+        " where AnoLectivo = @anoLetivo and FK_TipoFalta in (3) and DataFalta >= @inicio and DataFalta < @fim " &
         " and fk_professor = @idProfessor"
 
     ''' <summary>
@@ -72,12 +72,13 @@ Partial Public Class DataGeneratorDocente
     End Sub
 
     ''' <summary>
-    ''' Three terms, "1 P" to "3 P", each running from its start to the next term's start.
+    ''' Three terms, "1 P" to "3 P", each running from its start up to, but not including, the next
+    ''' term's start; the third runs through fim3p.
     ''' </summary>
     Private Function PeriodosFixos(inicio1p As Date, inicio2p As Date, inicio3p As Date, fim3p As Date,
                                    inicio1pAnoAnterior As Date, inicio2pAnoAnterior As Date, inicio3pAnoAnterior As Date, fim3pAnoAnterior As Date) As List(Of PeriodoIndisciplina)
-        Dim inicios = {inicio1p, inicio2p, inicio3p, fim3p}
-        Dim iniciosAnteriores = {inicio1pAnoAnterior, inicio2pAnoAnterior, inicio3pAnoAnterior, fim3pAnoAnterior}
+        Dim inicios = {inicio1p, inicio2p, inicio3p, fim3p.AddDays(1)}
+        Dim iniciosAnteriores = {inicio1pAnoAnterior, inicio2pAnoAnterior, inicio3pAnoAnterior, fim3pAnoAnterior.AddDays(1)}
         Dim result As New List(Of PeriodoIndisciplina)
         For periodo As Integer = 1 To 3
             result.Add(New PeriodoIndisciplina With {.SerieName = periodo & " P", .PeriodoClassico = periodo,
@@ -88,14 +89,15 @@ Partial Public Class DataGeneratorDocente
     End Function
 
     ''' <summary>
-    ''' The school's moments, paired with the year before by PeriodoClassico; each runs up to the start
-    ''' of the next moment, and the year before uses the same range shifted back one year.
+    ''' The school's moments, paired with the year before by PeriodoClassico; each runs up to, but not
+    ''' including, the start of the next moment (the last one through its Fim), and the year before
+    ''' uses the same range shifted back one year.
     ''' </summary>
     Private Function PeriodosMomentos(momentos As List(Of IdentOrmModel.OrganizacaoPeriodo), momentosAnteriores As List(Of IdentOrmModel.OrganizacaoPeriodo)) As List(Of PeriodoIndisciplina)
         Dim result As New List(Of PeriodoIndisciplina)
         For Each periodo In momentos
             If Not momentosAnteriores.Any(Function(p) p.PeriodoClassico = periodo.PeriodoClassico) Then Continue For
-            Dim fim = periodo.Fim
+            Dim fim = periodo.Fim.AddDays(1)
             If momentos.Any(Function(p) p.Inicio > periodo.Fim) Then
                 fim = momentos.FirstOrDefault(Function(p) p.Inicio > periodo.Fim).Inicio
             End If

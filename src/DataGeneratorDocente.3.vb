@@ -48,7 +48,7 @@ Partial Public Class DataGeneratorDocente
         " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
         " where AnoLectivo = " & " @anoLetivo" & " and PK_Turma IN (" & String.Join(", ", idTurmas) & ") " &
         " and FK_TipoFalta in (1, 4)" &
-        " and DataFalta between @inicio1p and @inicio2p" &
+        " and DataFalta >= @inicio1p and DataFalta < @inicio2p" &
         " group by M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla , C_MatrizCurricular.Ordem" &
         " union select M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_LinhaMatriculaFalta) NumFaltas, 'F' Tipo, 2 Periodo, C_MatrizCurricular.Ordem" &
         " from M_Matricula" &
@@ -63,7 +63,7 @@ Partial Public Class DataGeneratorDocente
          " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
          " where AnoLectivo = " & " @anoLetivo" & " and PK_Turma IN (" & String.Join(", ", idTurmas) & ")" &
          " and FK_TipoFalta in (1, 4)" &
-         " and DataFalta between @inicio2p and @inicio3p" &
+         " and DataFalta >= @inicio2p and DataFalta < @inicio3p" &
          " group by M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem " &
          " union select M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_LinhaMatriculaFalta) NumFaltas, 'F' Tipo, 3 Periodo, C_MatrizCurricular.Ordem" &
          " from M_Matricula" &
@@ -92,7 +92,7 @@ Partial Public Class DataGeneratorDocente
          " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular" &
          " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
          " where AnoLectivo = " & " @anoLetivo" & " and PK_Turma IN (" & String.Join(", ", idTurmas) & ") and FK_TipoFalta in (5)" &
-         " and DataFalta between @inicio1p and @inicio2p" &
+         " and DataFalta >= @inicio1p and DataFalta < @inicio2p" &
          " group by M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem " &
          " union select M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_LinhaMatriculaFalta) NumFaltas, 'FP' Tipo, 2 Periodo, C_MatrizCurricular.Ordem" &
          " from M_Matricula" &
@@ -106,7 +106,7 @@ Partial Public Class DataGeneratorDocente
          " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular" &
          " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
          " where AnoLectivo = " & " @anoLetivo" & " and PK_Turma IN (" & String.Join(", ", idTurmas) & ") and FK_TipoFalta in (5)" &
-         " and DataFalta between @inicio2p and @inicio3p" &
+         " and DataFalta >= @inicio2p and DataFalta < @inicio3p" &
          " group by M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem " &
          " union select M_Turma.FK_EscolaAgrupamento, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_LinhaMatriculaFalta) NumFaltas, 'FP' Tipo, 3 Periodo, C_MatrizCurricular.Ordem" &
          " from M_Matricula" &
@@ -236,11 +236,11 @@ Partial Public Class DataGeneratorDocente
 
       Dim endDate As Date = m.Fim
 
-      ' The range ends at the Inicio of the first later-starting moment in list order, so momentos
-      ' must be sorted by Inicio for that to be the next moment. The latest moment keeps its own
-      ' Fim. Example: moments A, B, C in start order give A.Inicio to B.Inicio, B.Inicio to
-      ' C.Inicio and C.Inicio to C.Fim.
-      If lastMomento Then endDate = momentos.FirstOrDefault(Function(m2) m2.Inicio > m.Inicio).Inicio
+      ' The range ends the day before the Inicio of the first later-starting moment in list order,
+      ' so momentos must be sorted by Inicio for that to be the next moment. The latest moment
+      ' keeps its own Fim. Example: moments A, B, C in start order give A.Inicio to the day before
+      ' B.Inicio, B.Inicio to the day before C.Inicio and C.Inicio to C.Fim.
+      If lastMomento Then endDate = momentos.FirstOrDefault(Function(m2) m2.Inicio > m.Inicio).Inicio.AddDays(-1)
 
       ' The first result becomes ds.Tables(0). Every later result, F and FP alike, is merged into
       ' it, so the loop below reads one table.

@@ -32,7 +32,7 @@ Partial Public Class DataGeneratorDocente
                                 " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                                 " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                                 " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                                " where AnoLectivo =  @anoLetivo and PK_Turma in (" & String.Join(", ", lTurmas) & ") and FK_TipoFalta in (1, 4) and DataFalta between @inicio1p and @inicio2p group by M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem " &
+                                " where AnoLectivo =  @anoLetivo and PK_Turma in (" & String.Join(", ", lTurmas) & ") and FK_TipoFalta in (1, 4) and DataFalta >= @inicio1p and DataFalta < @inicio2p group by M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem " &
                                 " union " &
                                 "select M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_MatriculaFalta) NumFaltas, 'F' Tipo, 2 Periodo, C_MatrizCurricular.Ordem " &
                                 " from M_Turma " &
@@ -43,7 +43,7 @@ Partial Public Class DataGeneratorDocente
                                 " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                                 " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                                 " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                                " where AnoLectivo =  @anoLetivo and PK_Turma in (" & String.Join(", ", lTurmas) & ") and FK_TipoFalta in (1, 4) and DataFalta between @inicio2p and @inicio3p group by M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem " &
+                                " where AnoLectivo =  @anoLetivo and PK_Turma in (" & String.Join(", ", lTurmas) & ") and FK_TipoFalta in (1, 4) and DataFalta >= @inicio2p and DataFalta < @inicio3p group by M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem " &
                                 " union " &
                                 "select M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_MatriculaFalta) NumFaltas, 'F' Tipo, 3 Periodo, C_MatrizCurricular.Ordem " &
                                 " from M_Turma " &
@@ -67,7 +67,7 @@ Partial Public Class DataGeneratorDocente
                                 " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                                 " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                                 " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                                " where AnoLectivo =  @anoLetivo and PK_Turma in (" & String.Join(", ", lTurmas) & ") and FK_TipoFalta = 5 and DataFalta between @inicio1p and @inicio2p group by M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem union " &
+                                " where AnoLectivo =  @anoLetivo and PK_Turma in (" & String.Join(", ", lTurmas) & ") and FK_TipoFalta = 5 and DataFalta >= @inicio1p and DataFalta < @inicio2p group by M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem union " &
                                 " select M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_MatriculaFalta) NumFaltas, 'FP' Tipo, 2 Periodo, C_MatrizCurricular.Ordem " &
                                 " from M_Turma " &
                                 " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
@@ -77,7 +77,7 @@ Partial Public Class DataGeneratorDocente
                                 " join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                                 " join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                                 " join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                                " where AnoLectivo =  @anoLetivo and PK_Turma in (" & String.Join(", ", lTurmas) & ") and FK_TipoFalta = 5 and DataFalta between @inicio2p and @inicio3p group by M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem union " &
+                                " where AnoLectivo =  @anoLetivo and PK_Turma in (" & String.Join(", ", lTurmas) & ") and FK_TipoFalta = 5 and DataFalta >= @inicio2p and DataFalta < @inicio3p group by M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, C_MatrizCurricular.Ordem union " &
                                 " select M_Turma.FK_Escola, M_Turma.FK_Ano, M_Turma.Designacao, C_Disciplina.Sigla, count(PK_MatriculaFalta) NumFaltas, 'FP' Tipo, 3 Periodo, C_MatrizCurricular.Ordem " &
                                 " from M_Turma " &
                                 " join M_Matricula on PK_Turma = M_Matricula.FK_Turma " &
