@@ -92,10 +92,10 @@ Partial Public Class DataGeneratorDocente
                                             SQL.Parameter(Of Date)("fim3p", fim3pAnoAnterior.Date.AddDays(1))))
         End If
 
-        ' Types are taken from the current year only, so a type with rows only in the previous
-        ' year adds nothing to numFaltasAnoAnterior. A type found in any term is listed for every
-        ' term, and it gets a 0 entry where that term has no rows.
-        Dim listaFaltas = dtFaltasDisciplinaAnoLetivo.Distinct("FK_TipoFalta")
+        ' Types come from both years, so a type with rows only in the previous year still adds to
+        ' numFaltasAnoAnterior. A type found in any term is listed for every term, and it gets a
+        ' 0 entry where that term has no rows.
+        Dim listaFaltas = dtFaltasDisciplinaAnoLetivo.Distinct("FK_TipoFalta").Union(dtFaltasDisciplinaAnoLetivoAnterior.Distinct("FK_TipoFalta")).ToList()
 
         For periodo As Integer = 1 To 3
             Dim numFaltasAtual As Integer = 0, numFaltasAnoAnterior As Integer = 0
@@ -275,9 +275,8 @@ Partial Public Class DataGeneratorDocente
             End If
         Next
 
-        ' Types come from the current year only, so previous-year totals include only types that
-        ' also occur this year.
-        Dim listaFaltas = dtFaltasDisciplinaAnoLetivo.Distinct("FK_TipoFalta")
+        ' Types come from both years, as in the fixed-term version.
+        Dim listaFaltas = dtFaltasDisciplinaAnoLetivo.Distinct("FK_TipoFalta").Union(dtFaltasDisciplinaAnoLetivoAnterior.Distinct("FK_TipoFalta")).ToList()
 
         For Each periodo In momentos
             Dim periodoAnterior = momentosAnteriores.FirstOrDefault(Function(p) p.PeriodoClassico = periodo.PeriodoClassico)
