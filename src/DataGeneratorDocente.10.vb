@@ -102,7 +102,7 @@ Partial Public Class DataGeneratorDocente
                 fim = momentos.FirstOrDefault(Function(p) p.Inicio > periodo.Fim).Inicio
             End If
             result.Add(New PeriodoIndisciplina With {.SerieName = periodo.DesignacaoCurta, .PeriodoClassico = periodo.PeriodoClassico,
-                       .Inicio = periodo.Inicio, .Fim = fim, .AnoAnterior = anoLetivo - 1,
+                       .Inicio = periodo.Inicio, .Fim = fim, .AnoAnterior = anoLetivoAnoAnterior,
                        .InicioAnterior = periodo.Inicio.AddYears(-1), .FimAnterior = fim.AddYears(-1)})
         Next
         Return result

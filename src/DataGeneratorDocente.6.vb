@@ -192,14 +192,14 @@ Partial Public Class DataGeneratorDocente
                                        parameter(Of Date)("Data", Now.Date), parameter(Of Integer)("anoLetivo", anoLetivo), parameter(Of Integer)("momentoId", mnt.Id)))
             End If
 
-            ' This table receives the previous year's positives (anoLetivo - 1 with
+            ' This table receives the previous year's positives (anoLetivoAnoAnterior with
             ' mntant.Id).
             If todosanoatual Is Nothing Then
                 todosanoatual = SQL.Q(BdItem.Novo, qpositivas.FormatWith(mntant.Id), parameter(Of Integer)("idProfessor", idProfessor),
-                       parameter(Of Date)("Data", Now.Date), parameter(Of Integer)("anoLetivo", anoLetivo - 1), parameter(Of Integer)("momentoId", mntant.Id))
+                       parameter(Of Date)("Data", Now.Date), parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior), parameter(Of Integer)("momentoId", mntant.Id))
             Else
                 todosanoatual.Merge(SQL.Q(BdItem.Novo, qpositivas.FormatWith(mntant.Id), parameter(Of Integer)("idProfessor", idProfessor),
-                                       parameter(Of Date)("Data", Now.Date), parameter(Of Integer)("anoLetivo", anoLetivo - 1), parameter(Of Integer)("momentoId", mntant.Id)))
+                                       parameter(Of Date)("Data", Now.Date), parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior), parameter(Of Integer)("momentoId", mntant.Id)))
             End If
 
             ' Complement of the positive query: below 50 counts as negative.
@@ -227,10 +227,10 @@ Partial Public Class DataGeneratorDocente
             ' Previous year's negatives.
             If positivas Is Nothing Then
                 positivas = SQL.Q(BdItem.Novo, qpositivas.FormatWith(mntant.Id), parameter(Of Integer)("idProfessor", idProfessor),
-                             parameter(Of Date)("Data", Now.Date), parameter(Of Integer)("anoLetivo", anoLetivo - 1), parameter(Of Integer)("momentoId", mntant.Id))
+                             parameter(Of Date)("Data", Now.Date), parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior), parameter(Of Integer)("momentoId", mntant.Id))
             Else
                 positivas.Merge(SQL.Q(BdItem.Novo, qpositivas.FormatWith(mntant.Id), parameter(Of Integer)("idProfessor", idProfessor),
-                                  parameter(Of Date)("Data", Now.Date), parameter(Of Integer)("anoLetivo", anoLetivo - 1), parameter(Of Integer)("momentoId", mntant.Id)))
+                                  parameter(Of Date)("Data", Now.Date), parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior), parameter(Of Integer)("momentoId", mntant.Id)))
             End If
 
         Next

@@ -248,14 +248,14 @@ Partial Public Class DataGeneratorDocente
             ' ANO PASSADO
             If dataMomentoAnterior Is Nothing Then
                 ' Rows are tagged with momentoAnterior.ID, which is the ID the totals loop
-                ' filters on. The year is anoLetivo - 1, not the anoLetivoAnoAnterior field.
+                ' filters on.
                 dataMomentoAnterior = SQL.Q(BdItem.i9Core, query.FormatWith(momentoAnterior.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
-                                    SQL.Parameter(Of Integer)("anoLetivo", anoLetivo - 1),
+                                    SQL.Parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior),
                                     SQL.Parameter(Of DateTime)("inicio", inicioPeriodoAnoPassado.Date),
                                     SQL.Parameter(Of DateTime)("fim", fimPeriodoAnoPassado.Date))
             Else
                 dataMomentoAnterior.Merge(SQL.Q(BdItem.i9Core, query.FormatWith(momentoAnterior.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
-                                    SQL.Parameter(Of Integer)("anoLetivo", anoLetivo - 1),
+                                    SQL.Parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior),
                                     SQL.Parameter(Of DateTime)("inicio", inicioPeriodoAnoPassado.Date),
                                     SQL.Parameter(Of DateTime)("fim", fimPeriodoAnoPassado.Date)))
             End If
@@ -278,12 +278,12 @@ Partial Public Class DataGeneratorDocente
 
                 If dataMomentoAnterior Is Nothing Then
                     dataMomentoAnterior = SQL.Q(BdItem.Profissional, sqlProf.FormatWith(momentoAnterior.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
-                                        SQL.Parameter(Of Integer)("anoLetivo", anoLetivo - 1),
+                                        SQL.Parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior),
                                         SQL.Parameter(Of DateTime)("inicio", inicioPeriodoAnoPassado.Date),
                                         SQL.Parameter(Of DateTime)("fim", fimPeriodoAnoPassado.Date))
                 Else
                     dataMomentoAnterior.Merge(SQL.Q(BdItem.Profissional, sqlProf.FormatWith(momentoAnterior.ID), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
-                                       SQL.Parameter(Of Integer)("anoLetivo", anoLetivo - 1),
+                                       SQL.Parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior),
                                        SQL.Parameter(Of DateTime)("inicio", inicioPeriodoAnoPassado.Date),
                                        SQL.Parameter(Of DateTime)("fim", fimPeriodoAnoPassado.Date)))
                 End If

@@ -223,8 +223,7 @@ Partial Public Class DataGeneratorDocente
             End If
 
             ' The previous-year range is this year's range shifted back one calendar year.
-            ' periodoAnterior supplies only the Id that tags the rows, not its own dates. The year
-            ' filter is anoLetivo - 1, not the anoLetivoAnoAnterior field.
+            ' periodoAnterior supplies only the Id that tags the rows, not its own dates.
             Dim inicioAnoAnterior = periodo.Inicio.AddYears(-1)
             Dim fimAnoAnterior = fimPeriodoAno.AddYears(-1)
 
@@ -232,13 +231,13 @@ Partial Public Class DataGeneratorDocente
                 ' Previous-year rows are tagged with periodoAnterior.Id, which is the Momento
                 ' value the previous-year lookup below filters on.
                 dtFaltasDisciplinaAnoLetivoAnterior = SQL.Q(BdItem.Turno, query.FormatWith(periodoAnterior.Id), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
-                                                SQL.Parameter(Of Integer)("anoLetivo", anoLetivo - 1),
+                                                SQL.Parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior),
                                                 SQL.Parameter(Of Date)("Inicio", inicioAnoAnterior.Date),
                                                 SQL.Parameter(Of Date)("fim", fimAnoAnterior.Date))
 
             Else
                 dtFaltasDisciplinaAnoLetivoAnterior.Merge(SQL.Q(BdItem.Turno, query.FormatWith(periodoAnterior.Id), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
-                                                SQL.Parameter(Of Integer)("anoLetivo", anoLetivo - 1),
+                                                SQL.Parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior),
                                                 SQL.Parameter(Of Date)("Inicio", inicioAnoAnterior.Date),
                                                 SQL.Parameter(Of Date)("fim", fimAnoAnterior.Date)))
             End If
@@ -262,13 +261,13 @@ Partial Public Class DataGeneratorDocente
 
                 If dtFaltasDisciplinaAnoLetivoAnterior Is Nothing Then
                     dtFaltasDisciplinaAnoLetivoAnterior = SQL.Q(BdItem.Profissional, sqlProfissional.FormatWith(periodoAnterior.Id), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
-                                                SQL.Parameter(Of Integer)("anoLetivo", anoLetivo - 1),
+                                                SQL.Parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior),
                                                 SQL.Parameter(Of Date)("Inicio", inicioAnoAnterior.Date),
                                                 SQL.Parameter(Of Date)("fim", fimAnoAnterior.Date))
 
                 Else
                     dtFaltasDisciplinaAnoLetivoAnterior.Merge(SQL.Q(BdItem.Profissional, sqlProfissional.FormatWith(periodoAnterior.Id), SQL.Parameter(Of Integer)("idProfessor", idProfessor),
-                                                SQL.Parameter(Of Integer)("anoLetivo", anoLetivo - 1),
+                                                SQL.Parameter(Of Integer)("anoLetivo", anoLetivoAnoAnterior),
                                                 SQL.Parameter(Of Date)("Inicio", inicioAnoAnterior.Date),
                                                 SQL.Parameter(Of Date)("fim", fimAnoAnterior.Date)))
                 End If
