@@ -21,9 +21,9 @@ Public Class Estrangeiros
 
         Dim dic As New Dictionary(Of String, Double)
         For Each i In dataSource
-            ' Two ids whose Nacionalidade names match would make Add throw, since the names become
-            ' the keys.
-            dic.Add(New InovarDal.DALMISI.Nacionalidade_Misi(i.Key).Nacionalidade, i.Value)
+            ' The names become the keys, so ids whose Nacionalidade names match add up in one entry.
+            Dim nome As String = New InovarDal.DALMISI.Nacionalidade_Misi(i.Key).Nacionalidade
+            If dic.ContainsKey(nome) Then dic(nome) += i.Value Else dic(nome) = i.Value
         Next
 
         Dim i_Info As New GraphCache.Info
