@@ -8,7 +8,7 @@ Public Class ComboGraphDespesaFonteFinanciamento
     Property style As String
     Protected Sub Page_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         Dim id = Request.QueryString("ID_Graf")
-        If Not SessionH.GrafSession.ContainsKey(id) Then Exit Sub
+        If id Is Nothing OrElse Not SessionH.GrafSession.ContainsKey(id) Then Exit Sub
         Dim g = SessionH.GrafSession(id)
         ' The page posts the drawn chart back as a data URL.
         If Request.HttpMethod = "POST" Then g.ImagemBase64Url = Request.Form("ImagemBase64Url")

@@ -10,6 +10,7 @@ Partial Public Class DonutGraphBlack
     Public Property style As String
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim id As String = Request.QueryString("ID_Graf")
+        If id Is Nothing OrElse Not SessionH.GrafSession.ContainsKey(id) Then Exit Sub
         ' The ID_Graf key must already be in the session dictionary, or the indexer throws.
         Dim g = SessionH.GrafSession(id)
         ' The accounting pages post the drawn chart back as a data URL.

@@ -7,6 +7,7 @@ Partial Public Class DonutGraphDTBlack
     Public Property style As String
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim id As String = Request.QueryString("ID_Graf")
+        If id Is Nothing OrElse Not SessionH.GrafSession.ContainsKey(id) Then Exit Sub
         Dim g = SessionH.GrafSession(id)
         style = "width:180px; height:150px;"
         Titutlo = g.Titutlo

@@ -8,6 +8,7 @@ Partial Public Class GaugeGraphBlack
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim id As String = Request.QueryString("ID_Graf")
+        If id Is Nothing OrElse Not SessionH.GrafSession.ContainsKey(id) Then Exit Sub
         Dim g = SessionH.GrafSession(id)
 
         ' The chart is drawn 20 px narrower and 35 px shorter than the cached size, e.g. 300x200 →

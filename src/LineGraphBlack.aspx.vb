@@ -6,6 +6,7 @@ Partial Public Class LineGraphBlack
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim id As String = Request.QueryString("ID_Graf")
+        If id Is Nothing OrElse Not SessionH.GrafSession.ContainsKey(id) Then Exit Sub
         Dim g = SessionH.GrafSession(id)
 
         Titutlo = g.Titutlo

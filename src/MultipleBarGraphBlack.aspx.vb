@@ -8,7 +8,7 @@ Partial Public Class MultipleBarGraphBlack
         Dim id As String = Request.QueryString("ID_Graf")
 
         ' An unknown id leaves the page properties unset instead of throwing.
-        If SessionH.GrafSession.ContainsKey(id) Then
+        If id IsNot Nothing AndAlso SessionH.GrafSession.ContainsKey(id) Then
             Dim g = SessionH.GrafSession(id)
             Titutlo = g.Titutlo
 

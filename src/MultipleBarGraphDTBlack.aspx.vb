@@ -6,7 +6,7 @@ Public Class MultipleBarGraphDTBlack
     Public Property style As String
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim ID_Graf = Request.QueryString("ID_Graf")
-        If SessionH.GrafSession.ContainsKey(ID_Graf) = False Then Return
+        If ID_Graf Is Nothing OrElse SessionH.GrafSession.ContainsKey(ID_Graf) = False Then Return
         Dim g = SessionH.GrafSession(ID_Graf)
         Titutlo = g.Titutlo
         ' Width and height trim 20 and 35 px from the cached size, e.g. 400x300 becomes 380x265.

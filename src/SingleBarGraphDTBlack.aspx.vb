@@ -9,7 +9,7 @@ Public Class SingleBarGraphDTBlack
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim ID_Graf = Request.QueryString("ID_Graf")
-        If SessionH.GrafSession.ContainsKey(ID_Graf) = False Then Return
+        If ID_Graf Is Nothing OrElse SessionH.GrafSession.ContainsKey(ID_Graf) = False Then Return
         Dim g = SessionH.GrafSession(ID_Graf)
         ' The accounting pages post the drawn chart back as a data URL.
         If Request.HttpMethod = "POST" Then g.ImagemBase64Url = Request.Form("ImagemBase64Url")

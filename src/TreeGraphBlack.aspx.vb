@@ -5,7 +5,7 @@ Public Class TreeGraphBlack
     Public Property style As String
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim id_graf = Request.QueryString("ID_Graf")
-        If SessionH.GrafSession.ContainsKey(id_graf) = False Then Return
+        If id_graf Is Nothing OrElse SessionH.GrafSession.ContainsKey(id_graf) = False Then Return
         Dim g = SessionH.GrafSession(id_graf)
         style = "width:" & g.GWidth - 20 & "px; height:" & g.GHeight - 35 & "px;"
         If g.DataSource.Count = 0 Then
