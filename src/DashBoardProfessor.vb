@@ -164,27 +164,27 @@ Public Class DashBoardProfessor
             Return CInt(Math.Round(numHomens * 100 / numAlunos(), 0, MidpointRounding.AwayFromZero))
         End Function
         Function percEstrangeiros() As Integer
-            If numEstrangeiros = 0 Then Return 0
+            If numAlunos() = 0 Then Return 0
             Return CInt(Math.Round(numEstrangeiros * 100 / numAlunos(), 0, MidpointRounding.AwayFromZero))
         End Function
         Function percPLNM() As Integer
-            If numPLNM = 0 Then Return 0
+            If numAlunos() = 0 Then Return 0
             Return CInt(Math.Round(numPLNM * 100 / numAlunos(), 0, MidpointRounding.AwayFromZero))
         End Function
         Function percNEE() As Integer
-            If numNEE = 0 Then Return 0
+            If numAlunos() = 0 Then Return 0
             Return CInt(Math.Round(numNEE * 100 / numAlunos(), 0, MidpointRounding.AwayFromZero))
         End Function
         Function percCEI() As Integer
-            If numCEI = 0 Then Return 0
+            If numAlunos() = 0 Then Return 0
             Return CInt(Math.Round(numCEI * 100 / numAlunos(), 0, MidpointRounding.AwayFromZero))
         End Function
         Function percASEA() As Integer
-            If numASEA = 0 Then Return 0
+            If numAlunos() = 0 Then Return 0
             Return CInt(Math.Round(numASEA * 100 / numAlunos(), 0, MidpointRounding.AwayFromZero))
         End Function
         Function percASEB() As Integer
-            If numASEB = 0 Then Return 0
+            If numAlunos() = 0 Then Return 0
             Return CInt(Math.Round(numASEB * 100 / numAlunos(), 0, MidpointRounding.AwayFromZero))
         End Function
 
