@@ -12,6 +12,7 @@ Public Class DespesaAnalogo
 
         Dim ID_Graf As String = System.Guid.NewGuid().ToString()
         ' Only the last chart's ID is kept, and GetImagensPNG reads it.
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = ID_Graf
 
         galnevex.Dashboard.SessionH.GrafSession(ID_Graf) = New GraphCache

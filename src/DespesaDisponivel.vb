@@ -21,6 +21,7 @@ Public Class DespesaDisponivel
     Private Sub SimpleBarChart(ByVal container As Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, cor As String)
 
         Dim Gid As String = System.Guid.NewGuid.ToString
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = Gid
         SessionH.GrafSession(Gid) = New GraphCache
         SessionH.GrafSession(Gid).DataSource = dtSource

@@ -19,6 +19,7 @@ Public Class DespesaFonteFinanciamento
 
         ' A new GUID key per call; SID1 keeps the latest one for export.
         Dim Gid As String = System.Guid.NewGuid.ToString
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = Gid
         SessionH.GrafSession(Gid) = New GraphCache
         SessionH.GrafSession(Gid).DataSource = dtSource

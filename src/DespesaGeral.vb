@@ -25,6 +25,7 @@ Public Class DespesaGeral
     Private Sub SimplePieChart(ByVal container As Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
         ' A new GUID per render keys this chart's cache entry; SID2 keeps it for export.
         Dim Gid As String = System.Guid.NewGuid.ToString
+        If SID2 IsNot Nothing Then SessionH.GrafSession.Remove(SID2)
         SID2 = Gid
         SessionH.GrafSession(Gid) = New GraphCache
         SessionH.GrafSession(Gid).DataSource = dtSource
@@ -42,6 +43,7 @@ Public Class DespesaGeral
     Private Sub SimpleBarChart(ByVal container As Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, cor As String)
 
         Dim Gid As String = System.Guid.NewGuid.ToString
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = Gid
         SessionH.GrafSession(Gid) = New GraphCache
         SessionH.GrafSession(Gid).DataSource = dtSource

@@ -18,6 +18,7 @@ Public Class DespesaRubrica
     'Gráfico de Barras Simples
     Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
         Dim GID = Guid.NewGuid().ToString
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = GID
         ' The chart page finds this entry by the ID_Graf query value, so it must be filled before
         ' Path is set below.

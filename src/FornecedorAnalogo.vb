@@ -25,6 +25,7 @@ Public Class FornecedorAnalogo
 
         ' Only the newest chart ID is kept, so after repeated Populate calls, export returns only
         ' the last chart.
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = ID_Graf
 
         SessionH.GrafSession(ID_Graf) = New GraphCache()

@@ -25,6 +25,7 @@ Public Class FornecedorDisponivel
         Dim ID_Graf = System.Guid.NewGuid().ToString()
 
         ' Each Populate makes a fresh GUID, so export always follows the most recent chart only.
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = ID_Graf
 
         SessionH.GrafSession(ID_Graf) = New GraphCache()

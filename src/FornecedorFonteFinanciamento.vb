@@ -24,6 +24,7 @@ Public Class FornecedorFonteFinanciamento
         Dim ID_Graf = System.Guid.NewGuid().ToString()
 
         ' A new GUID per call means only the latest combo chart can be exported.
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = ID_Graf
 
         SessionH.GrafSession(ID_Graf) = New GraphCache()

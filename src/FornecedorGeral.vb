@@ -15,6 +15,7 @@ Public Class FornecedorGeral
         ' A fresh GUID per call gives each chart its own session cache entry, passed to the page
         ' as ID_Graf.
         Dim SID As String = Guid.NewGuid.ToString()
+        If SID2 IsNot Nothing Then SessionH.GrafSession.Remove(SID2)
         SID2 = SID
         SessionH.GrafSession(SID) = New GraphCache
         SessionH.GrafSession(SID).DataSource = dtSource
@@ -29,6 +30,7 @@ Public Class FornecedorGeral
     End Sub
     Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         Dim SID As String = Guid.NewGuid.ToString()
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = SID
         SessionH.GrafSession(SID) = New GraphCache
         SessionH.GrafSession(SID).DataSource = dtSource

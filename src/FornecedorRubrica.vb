@@ -23,6 +23,7 @@ Public Class FornecedorRubrica
         Dim ID_Grafico As String = Guid.NewGuid.ToString() 'Gerando ID da session para o gráfico
         ' Each call makes a new key and SID1 keeps only the latest, so export returns the chart
         ' drawn last.
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = ID_Grafico
 
         SessionH.GrafSession(ID_Grafico) = New GraphCache()

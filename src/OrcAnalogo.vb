@@ -23,6 +23,7 @@ Public Class OrcAnalogo
         Dim ID_Grafico As String = Guid.NewGuid.ToString() 'Gerando ID da session para o gráfico
         ' A new key on every call; SID1 keeps only the latest, so export follows the chart drawn
         ' last.
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = ID_Grafico
 
         SessionH.GrafSession(ID_Grafico) = New GraphCache()

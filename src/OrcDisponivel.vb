@@ -24,8 +24,8 @@ Public Class OrcDisponivel
     Private Sub SimpleBarChartCabimento(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
 
         Dim ID_Grafico As String = Guid.NewGuid.ToString() 'Gerando ID da session para o gráfico
-        ' A new key on every call; earlier session entries are left in place and only the latest
-        ' is exported.
+        ' A new key on every call; the earlier entry is removed and only the latest is exported.
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = ID_Grafico
 
         SessionH.GrafSession(ID_Grafico) = New GraphCache()
@@ -45,6 +45,7 @@ Public Class OrcDisponivel
     Private Sub SimpleBarChartLiquidacao(ByVal container As AspPageBox, ByVal dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
 
         Dim ID_Grafico As String = Guid.NewGuid.ToString() 'Gerando ID da session para o gráfico
+        If SID2 IsNot Nothing Then SessionH.GrafSession.Remove(SID2)
         SID2 = ID_Grafico
 
         SessionH.GrafSession(ID_Grafico) = New GraphCache()

@@ -26,6 +26,7 @@ Public Class OrcGeral
     ''' </summary>
     Private Sub SimplePieChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         Dim Gid As String = Guid.NewGuid().ToString()
+        If SID2 IsNot Nothing Then SessionH.GrafSession.Remove(SID2)
         SID2 = Gid
         SessionH.GrafSession(Gid) = New GraphCache()
         SessionH.GrafSession(Gid).DataSource = dtSource
@@ -42,6 +43,7 @@ Public Class OrcGeral
 
     Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         Dim Gid As String = Guid.NewGuid().ToString()
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = Gid
         SessionH.GrafSession(Gid) = New GraphCache()
         SessionH.GrafSession(Gid).DataSource = dtSource

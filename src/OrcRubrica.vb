@@ -27,6 +27,7 @@ Public Class OrcRubrica
         ' A new GUID per call gives each render its own session cache slot, and SID1 keeps only
         ' the latest.
         Dim G = Guid.NewGuid.ToString
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = G
         SessionH.GrafSession(G) = New GraphCache
         SessionH.GrafSession(G).DataSource = dtSource

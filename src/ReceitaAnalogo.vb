@@ -23,6 +23,7 @@ Public Class ReceitaAnalogo
         ' Each call stores a new session entry under a fresh GUID, and SID1 keeps only the latest,
         ' so export reads the most recent chart.
         Dim SID As String = Guid.NewGuid.ToString()
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = SID
         SessionH.GrafSession(SID) = New GraphCache
         SessionH.GrafSession(SID).DataSource = dtSource

@@ -22,6 +22,7 @@ Public Class ReceitaDisponivel
         ' Each call stores a new session entry under a fresh GUID, and SID1 remembers only the
         ' last one.
         Dim SID As String = Guid.NewGuid.ToString()
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = SID
         SessionH.GrafSession(SID) = New GraphCache
         SessionH.GrafSession(SID).DataSource = dtSource

@@ -23,6 +23,7 @@ Public Class ReceitaFonteFinanciamento
         ' A fresh GUID per call keeps each render's entry apart, and SID1 holds only the latest
         ' key.
         Dim SID As String = Guid.NewGuid.ToString()
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = SID
         SessionH.GrafSession(SID) = New GraphCache
         SessionH.GrafSession(SID).DataSource = dtSource

@@ -29,6 +29,7 @@ Public Class ReceitaGeral
         ' A new key on every call, so each render gets its own cache entry.
         Dim id_session As String = Guid.NewGuid.ToString
 
+        If SID2 IsNot Nothing Then SessionH.GrafSession.Remove(SID2)
         SID2 = id_session
         SessionH.GrafSession(id_session) = New GraphCache
         SessionH.GrafSession(id_session).DataSource = dtSource
@@ -46,6 +47,7 @@ Public Class ReceitaGeral
     Private Sub SimpleBarChart(container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, dtSource As List(Of GraphCache.Info), titulo As String, cor As String)
         Dim id_session As String = Guid.NewGuid.ToString
 
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = id_session
         SessionH.GrafSession(id_session) = New GraphCache
         SessionH.GrafSession(id_session).DataSource = dtSource

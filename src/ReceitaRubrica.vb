@@ -15,9 +15,9 @@ Public Class ReceitaRubrica
         SimpleBarChart(graficoBarrasRubrica, source.dataSourceReceitaRubrica, "Receita liquidada e cobrada (€)", Cor)
     End Sub
     Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
-        ' Each call keys a new session entry by a fresh GUID, so earlier entries are left
-        ' untouched.
+        ' Each call keys a new session entry by a fresh GUID and removes the earlier one.
         Dim SID As String = Guid.NewGuid().ToString
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = SID
         SessionH.GrafSession(SID) = New GraphCache()
         SessionH.GrafSession(SID).DataSource = dtSource

@@ -17,6 +17,7 @@ Public Class SaldoAnalogo
     Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         Dim SID As String = Guid.NewGuid().ToString
         ' Only the latest chart's ID is kept; GetImagensPNG exports this single image.
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = SID
         SessionH.GrafSession(SID) = New GraphCache()
         SessionH.GrafSession(SID).DataSource = dtSource

@@ -21,6 +21,7 @@ Public Class SaldoDisponivel
     Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cor As String)
         ' A fresh GUID per call gives each chart its own session entry; SID1 keeps the latest.
         Dim SID As String = Guid.NewGuid().ToString
+        If SID1 IsNot Nothing Then SessionH.GrafSession.Remove(SID1)
         SID1 = SID
         SessionH.GrafSession(SID) = New GraphCache()
         SessionH.GrafSession(SID).DataSource = dtSource

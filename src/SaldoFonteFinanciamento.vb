@@ -17,6 +17,7 @@ Public Class SaldoFonteFinanciamento
 
         Dim keyT As String = Guid.NewGuid().ToString()
 
+        If Me.SID1 IsNot Nothing Then SessionH.GrafSession.Remove(Me.SID1)
         Me.SID1 = keyT
 
         SessionH.GrafSession(keyT) = New GraphCache()

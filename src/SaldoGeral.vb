@@ -24,6 +24,7 @@ Public Class SaldoGeral
         ' A new key on every call, so SID2 always names the latest entry.
         Dim keyT As String = Guid.NewGuid().ToString()
 
+        If Me.SID2 IsNot Nothing Then SessionH.GrafSession.Remove(Me.SID2)
         Me.SID2 = keyT
         SessionH.GrafSession(keyT) = New GraphCache()
         SessionH.GrafSession(keyT).DataSource = dtSource
@@ -38,6 +39,7 @@ Public Class SaldoGeral
 
     Private Sub SimpleBarChart(ByVal container As Gizmox.WebGUI.Forms.Hosts.AspPageBox, ByVal dtSource As List(Of GraphCache.Info), ByVal titulo As String, ByVal cores As String)
         Dim keytT As String = Guid.NewGuid().ToString()
+        If Me.SID1 IsNot Nothing Then SessionH.GrafSession.Remove(Me.SID1)
         Me.SID1 = keytT
         SessionH.GrafSession(keytT) = New GraphCache()
         SessionH.GrafSession(keytT).DataSource = dtSource
