@@ -263,7 +263,7 @@ Partial Public Class DashBoardDocente
                 listaturmas.Add(CStr(ckEscola.Tag))
             End If
         Next
-        dtSource.SaveVisibilidade(escolhaTurma, userName)
+        If dtSource IsNot Nothing Then dtSource.SaveVisibilidade(escolhaTurma, userName)
         PACtrlTurmas.Controls.Clear()
         ' The height grows by 132 per selected class; for example, 4 classes give 528.
         PACtrlTurmas.Height = 132 * listaturmas.Count
