@@ -18,7 +18,7 @@ Public Class DiretorTurmaTests
     ' Pupils, enrolments, absences, behaviour records, agenda, accesses, DL54 and grades of one
     ' regular class 'DT' (school 1, year 11) and one vocational class 'PDT' (school 2, year 14).
     ' @@nn is the year's key base + nn; D1, D2, D3 fall in the 1st, 2nd and 3rd term (1st, 2nd
-    ' and 2nd semester). Dates after today count in the "last 7 days" too.
+    ' and 2nd semester); D2 is the day the 2nd term and the 2nd semester start. Dates after today count in the "last 7 days" too.
     Private Const Ident As String =
         "insert into I_IdentAluno (PK_IdentAluno, nome, numeroprocesso, SEXO, ID_Nacionalidade) values (@@01,'Ana Silva','P01','F',620),(@@02,'Bruno Costa','P02','M',76),(@@03,'Carla Dias','P03','F',724),(@@04,'Duarte Melo','P04','M',620),(@@05,'Hugo Reis','P05','M',620),(@@11,'Eva Rocha','P11','F',620),(@@12,'Filipe Sa','P12','M',76),(@@13,'Gil Lopes','P13','M',620);" &
         "insert into M_MatriculaComportamentoAluno (PK_MatriculaComportamentoAluno, FK_Matricula, FK_Turma, AplicacaoOrigem, Grau, Grau_Positivo, Data) values (@@01,@@01,null,2,1,0,'{T0}'),(@@02,@@02,null,2,1,1,'{T0}'),(@@03,@@01,null,1,1,null,'{T0}'),(@@04,@@01,null,2,1,0,'{D1}'),(@@06,null,@@01,1,1,0,'{D2}');" &
@@ -27,8 +27,8 @@ Public Class DiretorTurmaTests
         "insert into DL54_Processo (Id, IdAluno, AnoLetivo, ativo, rtp, pei, pit) values (@@01,@@01,{Y},1,1,1,0),(@@02,@@02,{Y},1,1,0,1),(@@03,@@03,{Y},0,1,1,1),(@@11,@@12,{Y},1,0,0,1);" &
         "insert into DL54_Medida (Id, IdCategoria) values (@@01,1),(@@02,3);" &
         "insert into DL54_ProcessoMedidas (IdProcesso, IdMedida, decidida) values (@@01,@@01,1),(@@01,@@02,1),(@@02,@@01,1),(@@02,@@02,0),(@@11,@@02,1);" &
-        "insert into AnoLectivo (PK_AnoLectivo, Ano, P1DataInicio, P2DataInicio, P3DataInicio, P3DataFim) values (@@01,{Y},'{Y}-09-15','{Y+1}-01-03','{Y+1}-04-10','{Y+1}-06-30');" &
-        "insert into OrganizacaoPeriodo (Id, AnoLetivo, Inicio, Fim, DesignacaoCurta, Designacao, Intercalar, Nivel) values (@@01,{Y},'{Y}-09-15','{Y+1}-01-31','1.º S','1.º semestre',0,1),(@@02,{Y},'{Y+1}-02-01','{Y+1}-06-30','2.º S','2.º semestre',0,1),(@@03,{Y},'{Y}-11-01','{Y}-11-05','Int','Intercalar',1,2)"
+        "insert into AnoLectivo (PK_AnoLectivo, Ano, P1DataInicio, P2DataInicio, P3DataInicio, P3DataFim) values (@@01,{Y},'{Y}-09-15','{Y+1}-02-07','{Y+1}-04-10','{Y+1}-06-30');" &
+        "insert into OrganizacaoPeriodo (Id, AnoLetivo, Inicio, Fim, DesignacaoCurta, Designacao, Intercalar, Nivel) values (@@01,{Y},'{Y}-09-15','{Y+1}-02-06','1.º S','1.º semestre',0,1),(@@02,{Y},'{Y+1}-02-07','{Y+1}-06-30','2.º S','2.º semestre',0,1),(@@03,{Y},'{Y}-11-01','{Y}-11-05','Int','Intercalar',1,2)"
 
     Private Const Regular As String =
         "insert into M_Turma (PK_Turma, FK_Escola, FK_Ano, Designacao, AnoLectivo) values (@@01,1,11,'DT',{Y}),(@@02,1,11,'X',{Y-1}),(@@03,1,11,'SO',{Y}),(@@04,1,11,'NP',{Y});" &
