@@ -39,13 +39,14 @@ Public Class DocenteTests
         Db.Exec(bd, String.Join(";", tables.Split(","c).Select(Function(t) t.Trim.Split(" "c)).Select(Function(t) $"delete from {t(0)} where {t(1)} between 60000 and 69999")))
     End Sub
 
-    ''' <summary>One school year of rows; keys 60000 + (year mod 100) * 100 onwards.</summary>
+    ''' <summary>One school year of rows; keys 60000 + (year mod 100) * 100 onwards. The 2nd term and
+    ''' the 2nd semester start on t2.</summary>
     Private Shared Sub Seed(ano As Integer, atual As Boolean)
         Dim b = 60000 + (ano Mod 100) * 100
         Dim t1 = $"'{ano}-10-10'", t2 = $"'{ano + 1}-02-10'", t3 = $"'{ano + 1}-05-10'"
         Db.Exec(BdItem.Identificacao,
-            $"insert into AnoLectivo values ({b}, {ano}, '{ano}-09-15', '{ano + 1}-01-05', '{ano + 1}-04-10', '{ano + 1}-06-20');" &
-            $"insert into OrganizacaoPeriodo (Id, AnoLetivo, Inicio, Fim, DesignacaoCurta, Designacao, Intercalar, Nivel, PeriodoClassico) values ({b + 1}, {ano}, '{ano}-09-15', '{ano + 1}-01-20', '1.º S', '1.º Semestre', 0, 1, 1), ({b + 2}, {ano}, '{ano + 1}-02-01', '{ano + 1}-06-20', '2.º S', '2.º Semestre', 0, 2, 3), ({b + 3}, {ano}, '{ano}-11-02', '{ano}-11-06', 'Int', 'Intercalar', 1, 3, 0);" &
+            $"insert into AnoLectivo values ({b}, {ano}, '{ano}-09-15', {t2}, '{ano + 1}-04-10', '{ano + 1}-06-20');" &
+            $"insert into OrganizacaoPeriodo (Id, AnoLetivo, Inicio, Fim, DesignacaoCurta, Designacao, Intercalar, Nivel, PeriodoClassico) values ({b + 1}, {ano}, '{ano}-09-15', '{ano + 1}-01-20', '1.º S', '1.º Semestre', 0, 1, 1), ({b + 2}, {ano}, {t2}, '{ano + 1}-06-20', '2.º S', '2.º Semestre', 0, 2, 3), ({b + 3}, {ano}, '{ano}-11-02', '{ano}-11-06', 'Int', 'Intercalar', 1, 3, 0);" &
             $"insert into I_IdentAluno (PK_IdentAluno, SEXO, ID_Nacionalidade) values ({b + 1}, 'F', 620), ({b + 2}, 'M', 76), ({b + 3}, 'M', 620), ({b + 11}, 'F', 724);" &
             $"insert into M_RegistoDisciplinar values ({b + 1}, {b + 1}, 2), ({b + 2}, {b + 1}, 1);" &
             "insert into M_MatriculaComportamentoAluno (PK_MatriculaComportamentoAluno, FK_Matricula, FK_Turma, AplicacaoOrigem, Data) values " &
