@@ -89,8 +89,9 @@ Public Class DirecaoTests
         NewModelPersistence.SerializeModel(New CumprimentoDePrevistas With {.dataSource = New Dictionary(Of String, Double) From {{"ESA", 80}}, .percentagemRedLine = 72.5, .data = New Date(y, 11, 2, 10, 0, 0)}, CumprimentoDePrevistas.GenerateCumprimentosDePrevistasKey(y))
     End Sub
 
+    ''' <summary>Terms whose 2nd one starts on the day of the vocational FP absence.</summary>
     Private Shared Sub SeedTerms()
-        Db.Exec(BdItem.Identificacao, "insert into AnoLectivo (PK_AnoLectivo, Ano, P1DataInicio, P2DataInicio, P3DataInicio, P3DataFim) values (40001, 2041, '2041-09-10', '2042-01-01', '2042-04-01', '2042-06-30')")
+        Db.Exec(BdItem.Identificacao, "insert into AnoLectivo (PK_AnoLectivo, Ano, P1DataInicio, P2DataInicio, P3DataInicio, P3DataFim) values (40001, 2041, '2041-09-10', '2042-01-10', '2042-04-01', '2042-06-30')")
         Seed(2041)
     End Sub
 
