@@ -350,6 +350,10 @@ Public Class DirecaoTests
         Click(row, "btMovePanel")
         Assert.Equal({False, True}, {Find(row, "PAInicial").Visible, Find(row, "PADetail").Visible})
         Assert.Equal("TIC F=1 FP=0", Series(Chart(row, "aspDetail", "LineGraphBlack").DataSource))
+        ' A row whose CEI pupil has no sex recorded shows 0 %.
+        Dim semSexo As New ctrlTurmas()
+        semSexo.Populate(New DashBoardSupervisor.Turma With {.numCEI = 1})
+        Assert.Equal("0%", Find(semSexo, "lblPercCEI").Text)
     End Sub
 
 End Class

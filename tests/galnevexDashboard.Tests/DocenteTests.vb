@@ -262,6 +262,10 @@ Public Class DocenteTests
         Assert.True(Find(Of Panel)(row, "PAInicial").Visible)
         Click(move)
         Assert.Equal(path, detail.Path)
+        ' A row whose CEI pupil has no sex recorded shows 0 %.
+        Dim semSexo As New ctrlTurmasDocente()
+        semSexo.Populate(New DashBoardProfessor.Turma(0, False) With {.numCEI = 1})
+        Assert.Equal("0%", Find(Of Label)(semSexo, "lblPercCEI").Text)
     End Sub
 
 End Class
