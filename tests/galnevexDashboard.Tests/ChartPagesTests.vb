@@ -167,9 +167,11 @@ Public Class ChartPagesTests
     <Fact>
     Public Sub MultipleBarPagesHeadTheKeysAndSortTheSeriesByName()
         Dim id = site.Put(Chart(Serie("Rui", 1.125, 2), Serie("Ana", 3, 4)))
+        Dim escaped = site.Put(Chart(Serie("D'Ana", 1)))
         Assert.Equal(2, Kind("MultipleBar").Count)
         For Each p In Kind("MultipleBar")
             Assert.Contains("arrayToDataTable([['Faltas','P1','P2'],['Ana',3,4],['Rui',1.13,2]]);", Page(p, id))
+            Assert.Contains("arrayToDataTable([['Faltas','P1'],['D\u0027Ana',1]]);", Page(p, escaped))
         Next
     End Sub
 
@@ -178,8 +180,10 @@ Public Class ChartPagesTests
         Dim g = Chart(Serie("Rui", 1.125, 2), Serie("Ana", 3, 4.5))
         g.Cor = "colors:['#2359B8','#7991CF']"
         Dim id = site.Put(g)
+        Dim escaped = site.Put(Chart(Serie("D'Ana", 1)))
         Assert.Equal(23, Kind("SingleBar").Count)
         For Each p In Kind("SingleBar")
+            Assert.Contains("arrayToDataTable([['Faltas','P1'],['D\u0027Ana',1]]);", Page(p, escaped))
             Dim html = Page(p, id)
             Assert.Contains("arrayToDataTable([['Faltas','P1','P2'],['Ana',3,4.5],['Rui',1.13,2]]);", html)
             Assert.Contains("maxValue: 4.5 }", html)
@@ -195,8 +199,10 @@ Public Class ChartPagesTests
         Dim g = Chart(Serie("Rui", 1.125, 2), Serie("Ana", 3, 4))
         g.Cor = "colors:['#2359B8','#7991CF']"
         Dim id = site.Put(g)
+        Dim escaped = site.Put(Chart(Serie("D'Ana", 1)))
         Assert.Equal(5, Kind("Combo").Count)
         For Each p In Kind("Combo")
+            Assert.Contains("arrayToDataTable([['Faltas','P1'],['D\u0027Ana',1]]);", Page(p, escaped))
             Dim html = Page(p, id)
             Assert.Contains("arrayToDataTable([['Faltas','P1','P2'],['Ana',3,4],['Rui',1.13,2]]);", html)
             Assert.Contains("seriesType: 'bars', colors:['#2359B8','#7991CF'] });", html)
@@ -207,6 +213,9 @@ Public Class ChartPagesTests
     Public Sub TreeShowsEachNationalityUnderOneRoot()
         Dim html = Page("TreeGraphBlack.aspx", site.Put(Chart(Serie("", 12, 3))))
         Assert.Contains("['Nacionalidades', null, 0, 0], ['P1 (12)', 'Nacionalidades', 12, 12], ['P2 (3)', 'Nacionalidades', 3, 3]]);", html)
+        Dim costa As New GraphCache.Info
+        costa.DicValues("Costa d'Ouro") = 2
+        Assert.Contains("['Costa d\u0027Ouro (2)', 'Nacionalidades', 2, 2]", Page("TreeGraphBlack.aspx", site.Put(Chart(costa))))
         ' With no series only the header row is sent.
         html = Page("TreeGraphBlack.aspx", site.Put(Chart()))
         Assert.Contains("arrayToDataTable([['Location', 'Parent', 'Market trade volume (size)', 'Market increase/decrease (color)']]);", html)
@@ -218,6 +227,10 @@ Public Class ChartPagesTests
         For Each p In {"MultipleBarGraphBlack.aspx", "MultipleBarGraphDTBlack.aspx", "SingleBarGraphDTBlack.aspx", "TreeGraphBlack.aspx", "Despesa/ComboGraphDespesaFonteFinanciamento.aspx"}
             Assert.DoesNotContain("google.charts.load", Page(p, "unknown"))
             If Not p.StartsWith("Tree") Then Assert.DoesNotContain("google.charts.load", Page(p, empty))
+        Next
+        ' The pages that draw whatever they are given answer an unknown id without an error.
+        For Each p In {"MiniDashGraphBlack.aspx", "DonutGraphBlack.aspx", "DonutGraphDTBlack.aspx", "GaugeGraphBlack.aspx", "LineGraphBlack.aspx"}
+            Assert.Contains("</html>", Page(p, "unknown"))
         Next
     End Sub
 
