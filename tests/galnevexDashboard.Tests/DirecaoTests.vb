@@ -253,6 +253,10 @@ Public Class DirecaoTests
         Assert.Equal("Número de nacionalidades: 2", Find(estrangeiros, "lblNumNacionalides").Text)
         Assert.Equal(" Brasileira=2 Espanhola=1", Series(Chart(estrangeiros, "AspPageBox1", "TreeGraphBlack").DataSource))
         Assert.Equal({"Espanhola 1", "Brasileira 2"}, Find(estrangeiros, "pnlListaNacionalidades").Controls.OfType(Of ctrlLinhaNac).Select(Function(c) Find(c, "lblDesc").Text & " " & Find(c, "lblVal").Text))
+        ' Two ids with one name add up in the chart.
+        Db.Exec(BdItem.Identificacao, "replace into Nacionalidade_Misi (IdNacionalidade, Nacionalidade) values (40076, 'Brasileira')")
+        estrangeiros.Populate(New Dictionary(Of Integer, Integer) From {{76, 2}, {40076, 1}})
+        Assert.Equal(" Brasileira=3", Series(Chart(estrangeiros, "AspPageBox1", "TreeGraphBlack").DataSource))
 
         Click(v, "pnlDetalheRepetentes")
         Dim repetentes = panel.Controls.OfType(Of Repetentes).Single()
