@@ -29,7 +29,7 @@ Public Class Form1
         SubSonic.DataService.Providers("SubSonicProviderIdentificacao").DefaultConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings("dInovarIdent").ConnectionString
         SubSonic.DataService.Providers("SubSonicProviderProfissional").DefaultConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings("dInovarProfissional").ConnectionString
 
-        Dim preferencias As New xXXXXXXXX With {.User = "xxxxx"}
+        Dim preferencias As New PreferenciasUtilizador With {.User = "xxxxx"}
         If dash Is Nothing Then
             dash = New JShowDash("xxxxx", 2023, True, True, preferencias, "9e21d5cf-5321-4f5c-a420-3b6bd8e83155")
         End If
@@ -116,7 +116,7 @@ Public Class Form1
     ''' Keeps the "don't show on entry" flag per user in the model store, as the class choice is
     ''' kept; a user with nothing stored gets False.
     ''' </summary>
-    Public Class xXXXXXXXX
+    Public Class PreferenciasUtilizador
         Implements IPreferences
         Public Property User As String
 

@@ -78,7 +78,7 @@ Public Class DashboardDialogTests
     End Function
 
     Private Shared Function NewDialog(year As Integer) As galnevex.Dashboard.JShowDash
-        Dim dash As New galnevex.Dashboard.JShowDash("dialog-test", year, True, True, New galnevex.Dashboard.Form1.xXXXXXXXX With {.User = "dialog-test"}, "key")
+        Dim dash As New galnevex.Dashboard.JShowDash("dialog-test", year, True, True, New galnevex.Dashboard.Form1.PreferenciasUtilizador With {.User = "dialog-test"}, "key")
         dash.Show()
         Return dash
     End Function
@@ -133,7 +133,7 @@ Public Class DashboardDialogTests
 
     <Fact>
     Public Sub TheDontShowChoiceIsKeptPerUser()
-        Dim preferencias As New galnevex.Dashboard.Form1.xXXXXXXXX With {.User = "dialog-test"}
+        Dim preferencias As New galnevex.Dashboard.Form1.PreferenciasUtilizador With {.User = "dialog-test"}
         Using dash = NewDialog(2031)
             WaitFor(dash, Sub() dash.Populate(True, Professor))
             Dim check = Member(Of CheckBox)(dash, "ckbNaoMostrarMais")
@@ -147,7 +147,7 @@ Public Class DashboardDialogTests
             Dim check = Member(Of CheckBox)(dash, "ckbNaoMostrarMais")
             Assert.True(check.Checked)
             check.Checked = False
-            Assert.False(New galnevex.Dashboard.Form1.xXXXXXXXX With {.User = "dialog-test"}.GetNaoMostrarAoEntrar())
+            Assert.False(New galnevex.Dashboard.Form1.PreferenciasUtilizador With {.User = "dialog-test"}.GetNaoMostrarAoEntrar())
         End Using
     End Sub
 
