@@ -228,21 +228,17 @@ Partial Public Class DataGeneratorDirecao
                 Dim disciplinas = lFaltasT.Select(Function(x) x.Sigla).Distinct()
 
                 For Each disciplina In disciplinas
-                    ' This copy gives the lambdas below their own variable instead of capturing
-                    ' the loop variable.
-                    Dim zzz = disciplina
-
-                    Dim TotalFaltas = lFaltasT.Where(Function(x) x.Sigla = zzz AndAlso x.Tipo = "F").Sum(Function(x) x.NumFaltas)
-                    Dim TotalFaltasProvas = lFaltasT.Where(Function(x) x.Sigla = zzz AndAlso x.Tipo = "FP").Sum(Function(x) x.NumFaltas)
+                    Dim TotalFaltas = lFaltasT.Where(Function(x) x.Sigla = disciplina AndAlso x.Tipo = "F").Sum(Function(x) x.NumFaltas)
+                    Dim TotalFaltasProvas = lFaltasT.Where(Function(x) x.Sigla = disciplina AndAlso x.Tipo = "FP").Sum(Function(x) x.NumFaltas)
 
                     ''Se existir atualizar o valor
-                    Dim dataSource = turma.dataSourceAbsentismoPorDisciplina.Find(Function(f) f.SerieName = zzz)
+                    Dim dataSource = turma.dataSourceAbsentismoPorDisciplina.Find(Function(f) f.SerieName = disciplina)
                     ' The per-subject series is keyed by Sigla and every moment adds to it.
                     If dataSource Is Nothing Then
                         Dim dic As New Dictionary(Of String, Double)()
                         dic("F") = TotalFaltas
                         dic("FP") = TotalFaltasProvas
-                        turma.dataSourceAbsentismoPorDisciplina.Add(New GraphCache.Info() With {.SerieName = zzz, .DicValues = dic})
+                        turma.dataSourceAbsentismoPorDisciplina.Add(New GraphCache.Info() With {.SerieName = disciplina, .DicValues = dic})
                     Else
                         dataSource.DicValues("F") += TotalFaltas
                         dataSource.DicValues("FP") += TotalFaltasProvas
