@@ -133,9 +133,9 @@ Partial Public Class DataGeneratorDocente
             End If
 
             ' The parameter named anoLetivo carries the persistence key, not the year.
-            Dim ppp As DataTable = SQL.Q(SQL.BdItem.Ident, "SELECT [ModifiedOn] FROM [" & SQL.GetBdName(SQL.BdItem.Ident) & "].[dbo].[_NewModelPersistence] where Pk_NewModelPersistence = @anoLetivo", SQL.Parameter(Of String)("anoLetivo", SumariosEmFalta.GenerateSumarioEmFaltaKey(anoLetivo)))
+            Dim dtModificacao As DataTable = SQL.Q(SQL.BdItem.Ident, "SELECT [ModifiedOn] FROM [" & SQL.GetBdName(SQL.BdItem.Ident) & "].[dbo].[_NewModelPersistence] where Pk_NewModelPersistence = @anoLetivo", SQL.Parameter(Of String)("anoLetivo", SumariosEmFalta.GenerateSumarioEmFaltaKey(anoLetivo)))
             ' Falls back to 1 January 1900 when no persisted row is found.
-            data.dataSumariosEmFalta = ppp.FirstCell(Of Date)(New Date(1900, 1, 1))
+            data.dataSumariosEmFalta = dtModificacao.FirstCell(Of Date)(New Date(1900, 1, 1))
         End If
 
     End Sub
@@ -162,16 +162,16 @@ Partial Public Class DataGeneratorDocente
     ''' </summary>
     Private Sub MergeGraficosSucessos(ByVal a As List(Of Info), ByVal b As List(Of Info), ByVal z As List(Of Info))
         For Each y In a
-            Dim yy = b.Find(Function(X) X.SerieName = y.SerieName)
-            Dim xx As New GraphCache.Info
-            xx.FieldName = y.FieldName
-            xx.SerieName = y.SerieName
-            xx.Value = y.Value
+            Dim qualidade = b.Find(Function(X) X.SerieName = y.SerieName)
+            Dim serie As New GraphCache.Info
+            serie.FieldName = y.FieldName
+            serie.SerieName = y.SerieName
+            serie.Value = y.Value
             Dim dic As New Dictionary(Of String, Double)
             dic("S") = y.DicValues.First.Value
-            dic("QS") = If((yy Is Nothing), 0, yy.DicValues.First.Value)
-            xx.DicValues = dic
-            z.Add(xx)
+            dic("QS") = If((qualidade Is Nothing), 0, qualidade.DicValues.First.Value)
+            serie.DicValues = dic
+            z.Add(serie)
         Next
     End Sub
 
@@ -209,7 +209,7 @@ Partial Public Class DataGeneratorDocente
 
     ''' <summary>
     ''' Reads data.lTurmas, so the teacher's classes must already be loaded. Each class found by
-    ''' name must exist there, because lll is used without a null check.
+    ''' name must exist there, because turma is used without a null check.
     ''' </summary>
     Private Sub GetQualidadeSucessoTurmas()
 
@@ -252,7 +252,7 @@ Partial Public Class DataGeneratorDocente
             ' The name must match the format of the names stored in data.lTurmas, or the lookup
             ' below finds nothing.
             Dim nome As String = DataGeneratorDT.BuildClassName(idEscola, idano, Designacao, False)
-            Dim lll As Turma = data.lTurmas.Find(Function(k) k.nomeTurmaEscola = nome)
+            Dim turma As Turma = data.lTurmas.Find(Function(k) k.nomeTurmaEscola = nome)
             Dim periodo As String = l.Try("Periodo")
             Dim P As String = periodo & " P"
             Dim nPositivas As Integer = l.Try("Positivas", 0)
@@ -275,17 +275,17 @@ Partial Public Class DataGeneratorDocente
 
             ' There is one series per period ("1 P", "2 P", "3 P"). A series that already exists
             ' is overwritten rather than duplicated.
-            Dim l3 As Info = lll.dataSourceQualidadeSucesso.Find(Function(k) k.SerieName = P)
-            If l3 Is Nothing Then
+            Dim serie As Info = turma.dataSourceQualidadeSucesso.Find(Function(k) k.SerieName = P)
+            If serie Is Nothing Then
 
                 Dim dic As New Dictionary(Of String, Double)
                 dic("% positivas") = pperc
-                lll.dataSourceQualidadeSucesso.Add(New Info With {
+                turma.dataSourceQualidadeSucesso.Add(New Info With {
                     .SerieName = P,
                     .DicValues = dic
                 })
             Else
-                l3.DicValues("% positivas") = pperc
+                serie.DicValues("% positivas") = pperc
             End If
         Next
 
