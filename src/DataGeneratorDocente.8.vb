@@ -293,9 +293,9 @@ Partial Public Class DataGeneratorDocente
         Next
 
         ' Types come from both years, as in the fixed-term version, so last-year-only types
-        ' are counted. With no matched moment both tables stay unset and no types are used.
-        Dim lTipos As New List(Of Integer)
-        If dataMomento IsNot Nothing Then lTipos = dataMomento.Distinct("FK_TipoFalta").Union(dataMomentoAnterior.Distinct("FK_TipoFalta")).ToList()
+        ' are counted. With no matched moment both tables stay unset, and Distinct of an unset
+        ' table gives no types.
+        Dim lTipos As List(Of Integer) = dataMomento.Distinct("FK_TipoFalta").Union(dataMomentoAnterior.Distinct("FK_TipoFalta")).ToList()
 
         For Each m In momentos
 
