@@ -170,10 +170,12 @@ Partial Public Class DataGeneratorDocente
                                 ""
         Dim dt As DataTable = Nothing
         For Each m As OrganizacaoPeriodo In momentos
-            Dim bPeriodoAtual As Boolean = momentos.Any(Function(p) p.DataAtivacao)
+            ' A moment that starts before the active one ends, at the latest, the day before the
+            ' active one starts; the active moment and later ones keep their own Fim.
+            Dim bPeriodoAtual As Boolean = momentos.Any(Function(p) p.DataAtivacao AndAlso p.Inicio > m.Inicio)
             Dim __FimPeriodoAnalisado As Date = m.Fim
             If bPeriodoAtual Then
-                __FimPeriodoAnalisado = momentos.FirstOrDefault(Function(p) p.DataAtivacao = True).Inicio
+                __FimPeriodoAnalisado = {m.Fim, momentos.FirstOrDefault(Function(p) p.DataAtivacao = True).Inicio.AddDays(-1)}.Min
             End If
             ' momentos must hold at least one entry. dt is created on the first pass and merged
             ' into on later passes, so an empty list leaves it Nothing and the row loop below

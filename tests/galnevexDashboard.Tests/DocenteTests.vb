@@ -210,6 +210,10 @@ Public Class DocenteTests
         Assert.Equal({2.0, 0, 1, 1}, {"1.º S", "2.º S"}.SelectMany(Function(p) {V(reg.dataSourceAbsentismoPorPeriodo, p, "F"), V(reg.dataSourceAbsentismoPorPeriodo, p, "FP")}))
         Assert.Equal(3.0, V(reg.dataSourceAbsentismoPorDisciplina, "MAT", "F"))
         Assert.Equal({1.0, 0, 0, 1}, {"1.º S", "2.º S"}.SelectMany(Function(p) {V(voc.dataSourceAbsentismoPorPeriodo, p, "F"), V(voc.dataSourceAbsentismoPorPeriodo, p, "FP")}))
+        ' With the second semester active, each semester still counts its own days.
+        Db.Exec(BdItem.Identificacao, "update OrganizacaoPeriodo set DataAtivacao = 1 where Id = 68602")
+        reg = New DataGeneratorDocente(2086, True, Prof, "key").GetData().lTurmas.Single(Function(t) t.nomeTurmaEscola = Regular)
+        Assert.Equal({2.0, 0, 1, 1}, {"1.º S", "2.º S"}.SelectMany(Function(p) {V(reg.dataSourceAbsentismoPorPeriodo, p, "F"), V(reg.dataSourceAbsentismoPorPeriodo, p, "FP")}))
 
         ' The view keeps two columns, named after the semesters, each with its arrow.
         Dim view As New DashBoardDocente()
