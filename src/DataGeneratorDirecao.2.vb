@@ -33,11 +33,11 @@ Partial Public Class DataGeneratorDirecao
                         where AnoLectivo = @anoLetivo And Nota3PPositiva <> 0  And (DataSituacaoDaMatricula is null OR DataSituacaoDaMatricula > @Data)
                         group by FK_Escola, FK_Ano, Designacao"
 
-        ' Both queries use today's date as @Data. Enrolments whose situation date is today or
-        ' earlier are left out; a null situation date keeps the enrolment.
+        ' Both queries use the situation date as @Data. Enrolments whose situation date is that
+        ' day or earlier are left out; a null situation date keeps the enrolment.
         Dim dtPositiva = SQL.Q(SQL.Cursos.Inovar, query,
                                 SQL.Parameter(Of Integer)("anoLetivo", Me.anoLetivo),
-                                SQL.Parameter(Of DateTime)("Data", Now.Date))
+                                SQL.Parameter(Of DateTime)("Data", dataSituacao))
 
         ''Pegar no numero de negativas por periodo (total da disciplina)
         query = "select FK_Escola, FK_Ano, Designacao, count(Nota1PPositiva) Negativas, 1 Periodo
@@ -63,7 +63,7 @@ Partial Public Class DataGeneratorDirecao
 
         Dim dtNegativa = SQL.Q(SQL.Cursos.Inovar, query,
                                 SQL.Parameter(Of Integer)("anoLetivo", Me.anoLetivo),
-                                SQL.Parameter(Of DateTime)("Data", Now.Date))
+                                SQL.Parameter(Of DateTime)("Data", dataSituacao))
 
         ' Only rows with at least one positive grade are read here, so a class and period with
         ' only negative grades gets no series at all.

@@ -15,7 +15,7 @@ Partial Public Class DataGeneratorDirecao
         query = "select DATEPART(DW, M_MatriculaFalta.DataFalta) Dia, count(PK_MatriculaFalta) FaltasPorDia from M_MatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and Fk_SituacaoDaMatricula in (1, 8, 6)  and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data)" &
                 "group by DATEPART(DW, M_MatriculaFalta.DataFalta)"
         Dim dtFaltas As DataTable
-        dtFaltas = SQL.Q(BdItem.BdEducar, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
+        dtFaltas = SQL.Q(BdItem.BdEducar, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", dataSituacao))
 
         If temProfissional Then
 
@@ -23,7 +23,7 @@ Partial Public Class DataGeneratorDirecao
                   " where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1, 8) and (DataSituacao is null or DataSituacao > @Data) " &
                   " group by DATEPART(DW, M_LinhaMatriculaFalta.DataFalta)"
 
-            dtFaltas.Merge(SQL.Q(BdItem.BdProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date)))
+            dtFaltas.Merge(SQL.Q(BdItem.BdProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", dataSituacao)))
         End If
 
         Dim faltasPorDiaTeorico = 0
@@ -97,13 +97,13 @@ Partial Public Class DataGeneratorDirecao
     Private Sub GetFaltasPorSexo()
 
         Dim query As String
-        ' Only enrolments still active today are counted: those with no situation date, or one
-        ' after Now.Date.
+        ' Only enrolments still active on the situation date are counted: those with no situation
+        ' date, or one after dataSituacao.
         query = "select SEXO, count(distinct PK_MatriculaFalta) FaltasPorSexo from M_MatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.I_IdentAluno on FK_Aluno = PK_IdentAluno join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and Fk_SituacaoDaMatricula in (1, 8, 6)  and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data)" &
         "group by SEXO "
 
         Dim dtFaltas As DataTable
-        dtFaltas = SQL.Q(BdItem.BdEducar, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
+        dtFaltas = SQL.Q(BdItem.BdEducar, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", dataSituacao))
 
         If temProfissional Then
 
@@ -112,7 +112,7 @@ Partial Public Class DataGeneratorDirecao
             query = "select SEXO, count(distinct PK_LinhaMatriculaFalta) FaltasPorSexo from M_LinhaMatriculaFalta join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.I_IdentAluno on FK_Aluno = PK_IdentAluno join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1) and (DataSituacao is null or DataSituacao > @Data) " &
                     "group by SEXO"
 
-            dtFaltas.Merge(SQL.Q(BdItem.BdProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date)))
+            dtFaltas.Merge(SQL.Q(BdItem.BdProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", dataSituacao)))
 
         End If
 
@@ -161,7 +161,7 @@ Partial Public Class DataGeneratorDirecao
               " and AplicacaoOrigem = 2 group by FK_Ano, FK_Escola, Designacao order by FK_Ano "
 
         Dim dtRegistos As DataTable
-        dtRegistos = SQL.Q(BdItem.BdEducar, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
+        dtRegistos = SQL.Q(BdItem.BdEducar, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", dataSituacao))
 
         ' data.lTurmas is not cleared here. Counts are added onto whatever entries the list
         ' already holds, so running this method twice doubles them.
@@ -194,7 +194,7 @@ Partial Public Class DataGeneratorDirecao
         query = "select count(distinct PK_RegistoDisciplinar) AccaoDisciplinares, FK_Ano, FK_EscolaAgrupamento, Designacao from M_Turma join M_OfertaCurricular on PK_Turma = FK_Turma join M_OfertaTurno on PK_OfertaCurricular = FK_OfertaCurricular join M_LinhaMatricula lm on PK_OfertaTurno = FK_OfertaTurno join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.M_RegistoDisciplinar r on lm.FK_Matricula = r.FK_Matricula where AnoLectivo = @anoLetivo and FK_SituacaoMatricula in (1, 8) and (DataSituacao is null or DataSituacao > @Data)" & _
               " and AplicacaoOrigem = 1 group by FK_Ano, FK_EscolaAgrupamento, Designacao order by FK_Ano"
 
-        dtRegistos = SQL.Q(BdItem.BdProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", Now.Date))
+        dtRegistos = SQL.Q(BdItem.BdProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", dataSituacao))
 
         For Each row As DataRow In dtRegistos.Rows
 

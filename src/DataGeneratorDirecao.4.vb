@@ -36,11 +36,11 @@ Partial Public Class DataGeneratorDirecao
 
         ' Each row is a count for one combination of year, school, class, grade, sign and date,
         ' not a single record. Only enrolments in the listed situations that have no situation
-        ' date, or one after today, are included.
+        ' date, or one after the generator's situation date, are included.
         Dim lRegistos As List(Of RegistoComportamento) = SQL.Q(
                 BdItem.DashboardProfessorTitularSAISJ,
                 sqlRegisto,
-                SQL.Parameter("anoLetivo", anoLetivo), SQL.Parameter("Data", Now.Date)).ToTypedList(Of RegistoComportamento)
+                SQL.Parameter("anoLetivo", anoLetivo), SQL.Parameter("Data", dataSituacao)).ToTypedList(Of RegistoComportamento)
 
 
         For Each registo In lRegistos

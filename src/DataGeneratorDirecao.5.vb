@@ -25,9 +25,8 @@ Partial Public Class DataGeneratorDirecao
                     " and (DataSituacaoDaMatricula is null or DataSituacaoDaMatricula > @Data)" &
                     "group by FK_Ano, FK_Escola, Designacao, DataFalta order by FK_Ano"
 
-        ' Here the enrolment cut-off is today's date, not dataSituacao, so only students still
-        ' enrolled today are counted.
-        Dim dt = SQL.Q([Shared].BdItem.RegimeGeral, query, SQL.Parameter("anoLetivo", anoLetivo), SQL.Parameter("Data", Now.Date))
+        ' Only students still enrolled on the situation date are counted.
+        Dim dt = SQL.Q([Shared].BdItem.RegimeGeral, query, SQL.Parameter("anoLetivo", anoLetivo), SQL.Parameter("Data", dataSituacao))
         Dim lNiveis = (New DALMISI.NivelEnsinoCollection).Load.ToList
 
 
@@ -125,7 +124,7 @@ Partial Public Class DataGeneratorDirecao
 
         ' The vocational database counts only enrolment situation 1, unlike the 1, 8 and 6 used
         ' for regular enrolments.
-        dt = SQL.Q([Shared].BdItem.Profissional, query, SQL.Parameter("anoLetivo", anoLetivo), SQL.Parameter("Data", Now.Date))
+        dt = SQL.Q([Shared].BdItem.Profissional, query, SQL.Parameter("anoLetivo", anoLetivo), SQL.Parameter("Data", dataSituacao))
 
         'FaltasDisciplinares
         For Each r As DataRow In dt.Rows

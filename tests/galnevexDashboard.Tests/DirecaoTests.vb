@@ -197,6 +197,17 @@ Public Class DirecaoTests
     End Sub
 
     <Fact>
+    Public Sub ASituationDateLeavesOutTheEnrolmentsEndedByThen()
+        SeedTerms()
+        Db.Exec(BdItem.EnsinoBasico, "update M_Matricula set DataSituacaoDaMatricula = '2041-12-31' where PK_Matricula = 40002")
+
+        Dim data = New DataGeneratorDirecao(2041, True, True, "key", New Date(2042, 6, 30)).data
+
+        ' Only the positive grade of the pupil still enrolled is left.
+        Assert.Equal("1 P S=100 QS=100", Series(Turma(data, 7, False).dataSourceMergedSucesso))
+    End Sub
+
+    <Fact>
     Public Sub SemesterYearCountsByTheMainPeriods()
         ' The intercalary period lies inside the first semester and is left out.
         Db.Exec(BdItem.Identificacao, "insert into OrganizacaoPeriodo (Id, AnoLetivo, Inicio, Fim, DesignacaoCurta, Intercalar) values" &
