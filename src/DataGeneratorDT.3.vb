@@ -164,7 +164,7 @@ Partial Public Class DataGeneratorDT
                     "join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno " &
                     "join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular " &
                     "join M_Turma on FK_Turma = PK_Turma " &
-                    "where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1) " &
+                    "where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1, 8) " &
                     "and (DataSituacao is null or DataSituacao > @Now) " &
                     " and M_Turma.FK_EscolaAgrupamento = @idEscola and FK_Ano = @idAno and Designacao = @designacao " &
                     " group by SEXO"
@@ -224,7 +224,7 @@ Partial Public Class DataGeneratorDT
                      "join C_DistribuicaoCurricular on FK_DistribuicaoCurricular = PK_DistribuicaoCurricular " &
                      "join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
                      "join C_Disciplina on FK_Disciplina = PK_Disciplina " &
-                     "where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1) " &
+                     "where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1, 8) " &
                      "and (DataSituacao is null or DataSituacao > @Now) " &
                      "and M_Turma.FK_EscolaAgrupamento = @idEscola and FK_Ano = @idAno " &
                      "and Designacao = @designacao " &

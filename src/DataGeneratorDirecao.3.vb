@@ -19,7 +19,7 @@ Partial Public Class DataGeneratorDirecao
 
         If temProfissional Then
 
-            query = "select DATEPART(DW, M_LinhaMatriculaFalta.DataFalta) Dia, count(PK_LinhaMatriculaFalta) FaltasPorDia from M_LinhaMatriculaFalta join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular join M_Turma on FK_Turma = PK_Turma " &
+            query = "select DATEPART(DW, M_LinhaMatriculaFalta.DataFalta) Dia, count(distinct PK_LinhaMatriculaFalta) FaltasPorDia from M_LinhaMatriculaFalta join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular join M_Turma on FK_Turma = PK_Turma " &
                   " where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1, 8) and (DataSituacao is null or DataSituacao > @Data) " &
                   " group by DATEPART(DW, M_LinhaMatriculaFalta.DataFalta)"
 
@@ -109,7 +109,7 @@ Partial Public Class DataGeneratorDirecao
 
             ' The join to M_TempoTipoFalta can return several rows for one absence. The distinct
             ' makes each absence count once.
-            query = "select SEXO, count(distinct PK_LinhaMatriculaFalta) FaltasPorSexo from M_LinhaMatriculaFalta join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.I_IdentAluno on FK_Aluno = PK_IdentAluno join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1) and (DataSituacao is null or DataSituacao > @Data) " &
+            query = "select SEXO, count(distinct PK_LinhaMatriculaFalta) FaltasPorSexo from M_LinhaMatriculaFalta join M_TempoTipoFalta on PK_LinhaMatriculaFalta = FK_LinhaMatriculaFalta join M_LinhaMatricula on FK_LinhaMatricula = PK_LinhaMatricula join M_Matricula on FK_Matricula = PK_Matricula join " & SQL.GetBdName(BdItem.BdAluno) & ".dbo.I_IdentAluno on FK_Aluno = PK_IdentAluno join M_OfertaTurno on FK_OfertaTurno = PK_OfertaTurno join M_OfertaCurricular on FK_OfertaCurricular = PK_OfertaCurricular join M_Turma on FK_Turma = PK_Turma where AnoLectivo = @anoLetivo and FK_TipoFalta in (1, 4) and FK_SituacaoMatricula in (1, 8) and (DataSituacao is null or DataSituacao > @Data) " &
                     "group by SEXO"
 
             dtFaltas.Merge(SQL.Q(BdItem.BdProfissional, query, SQL.Parameter(Of Integer)("anoLetivo", anoLetivo), SQL.Parameter(Of DateTime)("Data", dataSituacao)))

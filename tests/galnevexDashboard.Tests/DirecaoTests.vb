@@ -197,6 +197,20 @@ Public Class DirecaoTests
     End Sub
 
     <Fact>
+    Public Sub WeekdayAndSexDonutsCountTheSameVocationalAbsences()
+        SeedTerms()
+        ' The Friday vocational absence spans a second time slot; the Saturday one is of an
+        ' enrolment in situation 8.
+        Db.Exec(BdItem.Profissional, "insert into M_TempoTipoFalta (FK_LinhaMatriculaFalta, FK_TipoFalta, HoraInicio) values (40001, 1, '10:00');" &
+                "update M_LinhaMatricula set FK_SituacaoMatricula = 8 where PK_LinhaMatricula = 40004")
+
+        Dim data = New DataGeneratorDirecao(2041, True, True, "key").data
+
+        Assert.Equal("2ª 2ª=1; 3ª 3ª=0; 4ª 4ª=0; 5ª 5ª=0; 6ª 6ª=2; Sab Sab=2", Series(data.dataSourceFaltasPorDiaDaSemana))
+        Assert.Equal("Masculino Masculino=2; Feminino Feminino=4", Series(data.dataSourceFaltasPorGenero))
+    End Sub
+
+    <Fact>
     Public Sub ASituationDateLeavesOutTheEnrolmentsEndedByThen()
         SeedTerms()
         Db.Exec(BdItem.EnsinoBasico, "update M_Matricula set DataSituacaoDaMatricula = '2041-12-31' where PK_Matricula = 40002")

@@ -198,6 +198,12 @@ Public Class DiretorTurmaTests
         Assert.Equal("1:FM=1,FP=0,TPC=0", Flat(dto.dataSourceOutrasFaltas))
         Assert.Equal("1 P:Registos comportamento=0,Faltas disciplinares=0|2 P:Registos comportamento=1,Faltas disciplinares=1|3 P:Registos comportamento=0,Faltas disciplinares=0",
                      Flat(dto.dataSourceIndisciplinaMerged))
+
+        ' Gil's line in situation 8 counts in the sex and subject donuts, as in the weekday one.
+        Db.Exec(BdItem.Profissional, "update M_LinhaMatricula set FK_SituacaoMatricula = 8, DataSituacao = null where PK_LinhaMatricula = 50003")
+        dto = Gerar(Termos, True).GetClassData()
+        Assert.Equal("Masculino:Masculino=4|Feminino:Feminino=1", Flat(dto.dataSourceFaltasPorGenero))
+        Assert.Equal("Matemática:Matemática=5", Flat(dto.dataSourceFaltasPorDisciplina))
     End Sub
 
     <Fact>
